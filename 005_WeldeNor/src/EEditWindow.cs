@@ -1,0 +1,9 @@
+namespace WeldeNor
+{
+/// <summary>
+/// Empty type with no members.
+/// </summary>
+public class EEditWindow
+{
+}
+}

@@ -1,0 +1,275 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.IO;
+using System.Reflection;
+using System.Xml;
+
+namespace WeldeNor
+{
+    partial class PluginBuilder
+    {
+        public PluginBuilder()
+        {
+            // Every new instance replaces the shared static map, so commands mapped before this
+            // constructor ran are dropped.
+            ApppluginMap = new Dictionary<int, IGCPlugin>();
+        }
+        static Dictionary<int, IGCPlugin> ApppluginMap = new Dictionary<int, IGCPlugin>();
+        static public Hashtable AssemblyReferences = new Hashtable();
+        static public Hashtable ClassReferences = new Hashtable();
+
+        unsafe public bool ExecutePlugin(CGC2000Doc* pScribDoc, uint pluginMenuID)
+        {
+            // The unsigned menu id is cast to int, so ids above int.MaxValue look up negative
+            // keys. An unmapped id returns false without running anything.
+            if (ApppluginMap.ContainsKey((int)pluginMenuID))
+            {
+                var APP = new MyScribApp(pScribDoc);
+                ApppluginMap[(int)pluginMenuID].Run(APP);
+                return true;
+            }
+            return false;
+        }
+
+        /// <summary>
+        /// Reads the list from the executable's own folder, not the Extensions subfolder. Results
+        /// from GetPlugin are added without a null check.
+        /// </summary>
+        static public List<IGCPlugin> GetPlugins(string pluginFileName)
+        {
+            string pluginFilePath = Path.GetDirectoryName(Assembly.GetExecutingAssembly().Location);
+            List<string> metaData = ReadPluginFile(pluginFilePath, pluginFileName);
+            List<IGCPlugin> plugins = new List<IGCPlugin>();
+            int i = 0;
+            while (i < metaData.Count)
+            {
+                string assemblyFile = metaData[i];
+                plugins.Add(GetPlugin(pluginFilePath, assemblyFile));
+                i++;
+            }
+            return plugins;
+        }
+        static public Dictionary<int, IGCPlugin> GetPlugins2(string pluginFileName)
+        {
+            string pluginFilePath = Path.GetDirectoryName(Assembly.GetExecutingAssembly().Location);
+
+            // The trailing backslash is harmless because Path.Combine does not add a second
+            // separator.
+            pluginFilePath = pluginFilePath + "\\Extensions\\";
+
+            Dictionary<int, string> commandList = ReadPluginFile2(pluginFilePath, pluginFileName);
+
+            Dictionary<int, IGCPlugin> pluginsDict2 = new Dictionary<int, IGCPlugin>();
+
+            foreach (var par in commandList)
+            {
+                int cmdid = par.Key;
+                string assemblyFile = par.Value;
+                var PP = GetPlugin(pluginFilePath, assemblyFile);
+                // Assemblies that yield no plugin are skipped, so their command id is absent from
+                // the result.
+                if (PP != null)
+                {
+                    // The command ids were already unique keys in commandList, so Add cannot hit a
+                    // duplicate here.
+                    pluginsDict2.Add(cmdid, PP);
+                }
+
+            }
+
+            return pluginsDict2;
+        }
+
+        /// <summary>
+        /// Loads the assembly and scans its types on every call, and creates a new instance each
+        /// time. The first class whose full name ends in "." plus ClassName wins, so a class with
+        /// no namespace never matches.
+        /// </summary>
+        static public object InvokeMethodSlow(string AssemblyName, string ClassName, string MethodName, params object[] args)
+        {
+            Assembly newAssemby = Assembly.LoadFrom(AssemblyName);
+            foreach (Type type in newAssemby.GetTypes())
+            {
+                if (type.IsClass == true)
+                {
+                    if (type.FullName.EndsWith("." + ClassName))
+                    {
+                        object ClassObject = null;
+                        ClassObject = Activator.CreateInstance(type);
+                        return type.InvokeMember(MethodName, BindingFlags.InvokeMethod, null, ClassObject, args);
+                    }
+                }
+            }
+            throw (new Exception("could not invoke method"));
+        }
+        static object InvokeMethod(DynaClassInfo ci, string MethodName, params object[] args)
+        {
+            // OptionalParamBinding lets callers leave out trailing parameters that have default
+            // values.
+            return ci.type.InvokeMember(MethodName, BindingFlags.InvokeMethod | BindingFlags.OptionalParamBinding, null, ci.ClassObject, args);
+        }
+        static public int InvokeMethod(string AssemblyName, string ClassName, string MethodName, params object[] args)
+        {
+
+            var RES = InvokeMethod(GetClassReference(AssemblyName, ClassName), MethodName, args);
+            // A void method or a null return becomes 0. Unboxing needs an exact Int32, so a long
+            // or short result throws InvalidCastException.
+            if (RES == null)
+            {
+                return 0;
+            }
+
+            return (Int32)RES;
+        }
+
+        static List<string> ReadPluginFile(string pluginFilePath, string pluginFileName)
+        {
+            XmlTextReader XTR = null;
+
+            string dataPathName;
+            if (pluginFilePath != null)
+            {
+                dataPathName = Path.Combine(pluginFilePath, pluginFileName);
+            }
+            else
+            {
+                dataPathName = pluginFileName;
+            }
+
+            List<string> plugins = new List<string>();
+            try
+            {
+                XTR = new XmlTextReader(dataPathName);
+                // Without a resolver, external DTDs and entities are not fetched while parsing.
+                XTR.XmlResolver = null;
+                XmlDocument xd = new XmlDocument();
+                xd.Load(XTR);
+
+                // Only Plugin elements directly under a Plugins root are read. A missing Assembly
+                // attribute throws and is wrapped below.
+                foreach (XmlNode item in xd.DocumentElement.SelectNodes("/Plugins/Plugin"))
+                {
+                    string s = "Assembly";
+                    XmlAttribute cmdid = item.Attributes[s];
+
+                    plugins.Add(cmdid.Value);
+                }
+
+            }
+            catch (Exception exc)
+            {
+                throw new PluginFileException("Failed to load XML plugin data file.", exc);
+            }
+            finally
+            {
+                if (XTR != null) XTR.Close();
+            }
+
+            return plugins;
+        }
+
+        static Dictionary<int, string> ReadPluginFile2(string pluginFilePath, string pluginFileName)
+        {
+
+            XmlTextReader XTR = null;
+            string dataPathName;
+            if (pluginFilePath != null)
+            {
+                dataPathName = Path.Combine(pluginFilePath, pluginFileName);
+            }
+            else
+            {
+                dataPathName = pluginFileName;
+            }
+
+
+            Dictionary<int, string> pluginsDict2 = new Dictionary<int, string>();
+            try
+            {
+                XTR = new XmlTextReader(dataPathName);
+                XTR.XmlResolver = null;
+                XmlDocument xd = new XmlDocument();
+                xd.Load(XTR);
+                string s = "commandlist";
+                // Only the first commandlist element is read, and a missing one throws. Every
+                // child node needs both attributes, so even an XML comment child fails the whole
+                // file.
+                foreach (XmlNode item in xd.DocumentElement.GetElementsByTagName(s).Item(0).ChildNodes)
+                {
+                    string r = "cmdid";
+                    string p = "commandcode";
+                    XmlAttribute cmdid = item.Attributes[r];
+                    XmlAttribute cmdcode = item.Attributes[p];
+
+                    // A non-numeric cmdid or a repeated one throws, and the exception surfaces as
+                    // PluginFileException.
+                    int key = Convert.ToInt32(cmdid.Value);
+                    pluginsDict2.Add(key, cmdcode.Value);
+                }
+            }
+            catch (Exception exc)
+            {
+                throw new PluginFileException("Failed to load XML plugin data file.", exc);
+            }
+            finally
+            {
+                if (XTR != null) XTR.Close();
+            }
+
+            return pluginsDict2;
+        }
+
+
+        static DynaClassInfo GetClassReference(string AssemblyName, string ClassName)
+        {
+            // The cache key is a plain concatenation, so "ab"+"c" and "a"+"bc" share one entry.
+            // Cached instances are reused, so state persists between calls.
+            if (ClassReferences.ContainsKey(AssemblyName + ClassName) == true)
+            {
+                return (DynaClassInfo)ClassReferences[AssemblyName + ClassName];
+            }
+            else
+            {
+                if (AssemblyReferences.ContainsKey(AssemblyName) == false)
+                {
+                    String fullExePath = Path.GetDirectoryName(Assembly.GetExecutingAssembly().Location);
+                    // The name is resolved against this assembly's folder. InvokeMethodSlow uses
+                    // the path as given.
+                    String assemblyPath = Path.Combine(fullExePath, AssemblyName);
+
+
+                    Assembly newAssemby = Assembly.LoadFrom(assemblyPath);
+                    AssemblyReferences.Add(AssemblyName, newAssemby);
+                }
+
+
+                Assembly tmpAssemby = (Assembly)AssemblyReferences[AssemblyName];
+
+                if (tmpAssemby != null)
+                {
+
+                    foreach (Type type in tmpAssemby.GetTypes())
+                    {
+                        if (type.IsClass == true)
+                        {
+                            if (type.FullName.EndsWith("." + ClassName))
+                            {
+                                // The type needs a public parameterless constructor, and it is
+                                // instantiated only once per key.
+                                var rv = new DynaClassInfo(type, Activator.CreateInstance(type));
+                                ClassReferences.Add(AssemblyName + ClassName, rv);
+                                return rv;
+                            }
+                        }
+                    }
+                }
+            }
+            // Reached when no class matches. The loaded assembly stays cached anyway.
+            throw (new Exception("could not instantiate class"));
+        }
+
+
+
+    }
+}

@@ -1,0 +1,9 @@
+using System;
+
+namespace WeldeNor
+{
+    class PluginFileException : Exception
+    {
+        static string exceptMesg = "Error in plugin file";
+    }
+}

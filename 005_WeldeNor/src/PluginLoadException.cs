@@ -1,0 +1,9 @@
+using System;
+
+namespace WeldeNor
+{
+    class PluginLoadException : Exception
+    {
+        static string exceptMesg = "Error loading plugin";
+    }
+}

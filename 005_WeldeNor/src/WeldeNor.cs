@@ -1,0 +1,646 @@
+namespace WeldeNor
+{
+	public enum GCB_PHYSLAYER_TYPE
+	{
+		ADHESIVE = 9,
+		ASSMDRAWING = 11,
+		ASSY_DOC = 21,
+		CONDUCTIVE_INK = 18,
+		ENCAPSULATION = 19,
+		FABDRAWING = 10,
+		FIXTURE = 16,
+		LAMINATE = 15,
+		MISC_DRAWING = 12,
+		OTHER = 20,
+		OUTLINE = 7,
+		PARTS = 6,
+		PREPREG = 14,
+		PROBE = 13,
+		RESISTOR = 17,
+		SILKSCREEN = 3,
+		SIGNAL = 2,
+		SOLDERMASK = 4,
+		SOLDERPASTE = 5,
+		STENCIL = 8,
+		THROUGHHOLE = 1,
+		UNKNOWN = 0,
+		/// <summary>
+		/// This is one past the highest kind, 21, so valid kinds are 0 to 21. Names are listed out
+		/// of numeric order, and a new kind needs this raised.
+		/// </summary>
+		RANGE_END = 22
+	}
+
+	/// <summary>
+	/// Each value except NONE is a single bit, so elements combine with bitwise OR. For example,
+	/// TIMESTAMP | PAGENUM is 10.
+	/// </summary>
+	public enum GCB_PRINT_ELEMENTS
+	{
+		NONE = 0,
+		DEFAULT = 1,
+		TIMESTAMP = 2,
+		FILENAME = 4,
+		PAGENUM = 8,
+		OVERRIDE_HEADER = 16,
+		NO_PROD_INFO = 32
+	}
+
+	/// <summary>
+	/// Values are implied as 0 to 4 in this order, so reordering the names changes what the host
+	/// receives.
+	/// </summary>
+	public enum GCB_PRINT_FORMATS
+	{
+		SNAPSHOT,
+		FIT_TO_PAGE,
+		BOARD_1TO1,
+		BED_1TO1,
+		CUSTOM_FMT
+	}
+
+	/// <summary>
+	/// Each value is a single bit, so options combine with bitwise OR. For example, BOTTOM_VIEW |
+	/// CENTER_DATA is 65.
+	/// </summary>
+	public enum GCB_PRINT_OPTIONS
+	{
+		BOTTOM_VIEW = 1,
+		PAGE_PER_LAYER = 2,
+		ROTATE_TO_FIT = 4,
+		SELECTED_ONLY = 8,
+		NO_BANNER_ID = 16,
+		NO_NAV_VIEW = 32,
+		CENTER_DATA = 64,
+		DRAW_BED_EXTENTS = 128,
+		PAGE_PER_DATALAYER = 256,
+		FIT_EACH_LAYER_TO_PAGE = 512,
+		PRINT_IN_BLACK = 1024,
+		DRAW_CORNER_MARKERS = 2048
+	}
+
+	/// <summary>
+	/// The value counts quarter turns, so degrees equal the value times 90. For example, R270 is 3,
+	/// and 3 × 90 = 270.
+	/// </summary>
+	public enum GCB_ROTATION
+	{
+		R0 = 0,
+		R90 = 1,
+		R180 = 2,
+		R270 = 3
+	}
+
+	public enum GCB_SAVE_FILE_OPTION
+	{
+		/// <summary>
+		/// 1001 for TERMINATE_SCRIPT and 1002 for ASK_USER are the same in every prompt-answer enum
+		/// here, so a prompt answer keeps its meaning across prompts.
+		/// </summary>
+		ASK_USER = 1002,
+		TERMINATE_SCRIPT = 1001,
+		REPLACE = 1
+	}
+
+	public enum GCB_SCAN_MODE
+	{
+		ALL = 0,
+		UNSCANNED = 1,
+		NEWLY_TAUGHT = 2,
+		BATCH_TAUGHT = 3,
+		MANUAL = 4,
+		SAME_LIST = 5
+	}
+
+	public enum GCB_SEQUENCE_ORDER
+	{
+		FIRST = 0,
+		LAST = 1
+	}
+
+	public enum GCB_SERP_AXIS
+	{
+		NONE = 0,
+		X = 1,
+		Y = 2
+	}
+
+	public enum GCB_SIGNAL_TYPE
+	{
+		NONE = 0,
+		PLANE = 1,
+		MIXED = 2,
+		/// <summary>
+		/// This is one past MIXED and marks the end of the range, not a signal kind.
+		/// </summary>
+		END = 3
+	}
+
+	public enum GCB_SORT_DIRECTION
+	{
+		ASCENDING = 1,
+		/// <summary>
+		/// The direction is +1 or -1, so multiplying a comparison result by it reverses the order
+		/// for DESCENDING.
+		/// </summary>
+		DESCENDING = -1
+	}
+
+	public enum GCB_SORT_TYPE
+	{
+		SKIP = 0,
+		X_BAND = 1,
+		Y_BAND = 2,
+		APERTURE = 3,
+		DIAMETER = 4,
+		NET_NUMBERS = 5,
+		ORIENTATION = 6,
+		REF_DES = 7,
+		PART_ID = 8,
+		FID_GROUP = 9,
+		TECHNOLOGY_TYPE = 10,
+		USAGE_FREQUENCY = 11,
+		X = 12,
+		Y = 13,
+		FEEDER = 14
+	}
+
+	public enum GCB_STEP_AND_REPEAT_CONDITION
+	{
+		/// <summary>
+		/// Values 0 to 3 match GCB_ROTATION. The mirrored conditions follow from 4.
+		/// </summary>
+		R0 = 0,
+		R90 = 1,
+		R180 = 2,
+		R270 = 3,
+		MX = 4,
+		MY = 5,
+		R90MX = 6,
+		R90MY = 7
+	}
+
+	public enum GCB_TEACH_DATUM
+	{
+		EXTENTS = 1,
+		/// <summary>
+		/// CENTER_OF_GRAVITY is 0, so it is what a default or zeroed value means. The value 2 is
+		/// never used.
+		/// </summary>
+		CENTER_OF_GRAVITY = 0,
+		CENTERLINE_EXTENTS = 3
+	}
+
+	public enum GCB_THERMAL_OPTIONS
+	{
+		EXPAND = 1,
+		DO_NOT_EXPAND = 2,
+		IGNORE_NEG_DATA = 3,
+		ASK_USER = 1002
+	}
+
+	public enum GCB_TOOLS_IN_USE_ACTION
+	{
+		TERMINATE_SCRIPT = 1001,
+		REPLACE = 1,
+		/// <summary>
+		/// REPLACE and REMOVE_DATA are both 1, so the host cannot tell which of the two was passed.
+		/// </summary>
+		REMOVE_DATA = 1
+	}
+
+	public enum GCB_TOOL_COMP_TYPE
+	{
+		LEFT = 1,
+		RIGHT = 2,
+		CODES = 3
+	}
+
+	public enum GCB_TOOL_LIST_TYPE
+	{
+		ALIST,
+		RACK,
+		PROBETABLE,
+		BOM,
+		PACKAGELIST
+	}
+
+	public enum GCB_TOO_FEW_TOOLS_ACTION
+	{
+		OK = 1,
+		TERMINATE_SCRIPT = 1001,
+		ASK_USER = 1002,
+		ADD_TOOLS = 11
+	}
+
+	public enum GCB_TRACE_ATTRIBUTE_TYPE
+	{
+		FIXED_DIM = 1,
+		TEXT,
+		TEAR_DROP,
+		VOID_FILL,
+		SLOT_ROUT,
+		SLOT_DRILL,
+		BARCODE,
+		/// <summary>
+		/// TEXT through BARCODE take 2 to 7 in order, so this bound equals BARCODE's value. Adding
+		/// a kind after BARCODE means raising this too.
+		/// </summary>
+		MAX_N_BOOL_ATTRIBUTES = 7
+	}
+
+	/// <summary>
+	/// INCH is 0, so a default or zeroed value means inches.
+	/// </summary>
+	public enum GCB_UNITS
+	{
+		INCH,
+		MM,
+		MIL,
+		MCRN,
+		/// <summary>
+		/// This equals the count of units, 4, and is not itself a unit.
+		/// </summary>
+		ENDRANGE
+	}
+
+	public enum GCB_VENT_ANGLE
+	{
+		ZERO,
+		A45,
+		A90,
+		AMINUS45
+	}
+
+	public enum GCB_VENT_TYPE
+	{
+		HATCH,
+		CROSSHATCH,
+		DOT,
+		STARBURST,
+		NOHATCH
+	}
+
+	public enum GCB_ZEROSUPPRESS
+	{
+		LEADING,
+		TRAILING,
+		NONE,
+		DECIMAL
+	}
+
+	public enum GCDlgStartupLocation
+	{
+		GCParentCenter,
+		GCApplicationCenter,
+		GCScreenCenter
+	}
+
+	/// <summary>
+	/// Values follow on from NONE = -1 unless set, so PADPAD_GAPERR is 0, 1 and 10 are never used,
+	/// BOARD_EDGE_ERROR is 28 and 29 to 39 are never used.
+	/// </summary>
+	public enum PI_DFM_ERR
+	{
+		NONE = -1,
+		PADPAD_GAPERR,
+		TRACETRACE_GAPERR = 2,
+		ANNULAR_RING_ERROR,
+		PAD_REGN_ERROR,
+		UNTERM_TRACE_ERROR,
+		OVERLAPPED_DRILL,
+		DRILLDRILL_CLEAR,
+		SLIVER_ERROR,
+		HOLE_PAD_GAP_ERROR,
+		HOLE_EDGE_GAP_ERROR = 11,
+		PLANE_PLANE_GAP_ERROR,
+		EXTRAPAD_ERR,
+		NO_DRILL_ERROR,
+		BURIED_PAD,
+		NO_PAD_LAYER_ERROR,
+		EXTRA_DRILL,
+		NO_PAD_DRILL_ERROR,
+		BURIED_DRILL,
+		PAD_REGN_ERROR_FIXED,
+		UNTERM_TRACE_ERROR_FIXED,
+		PINHOLE_ERROR,
+		ACID_TRAP_ERROR,
+		PINHOLE_FIXED,
+		PLATED_DRILL_ERROR,
+		NO_MASK_OPENING_ERROR,
+		NO_PAD_FOR_MASK_ERROR,
+		BOARD_EDGE_ERROR,
+		/// <summary>
+		/// This block runs from 40 to 44, and N_OLD_DRC_ERRORS is 45, one past the last old
+		/// finding, so it can serve as a count or bound for the older codes.
+		/// </summary>
+		PAD_EDGE_GAP_ERROR = 40,
+		TRACE_EDGE_GAP_ERROR,
+		MASK_MASK_GAP_ERROR,
+		MASK_CIRCUIT_GAP_ERROR,
+		MASK_PAD_OPENING_ERROR,
+		N_OLD_DRC_ERRORS,
+		/// <summary>
+		/// Every name from here on takes the previous value plus one, starting at 10000. Inserting
+		/// or reordering a name shifts every later value, which changes codes exchanged with the
+		/// host.
+		/// </summary>
+		PAD_PAD_GAP = 10000,
+		PAD_TRACE_GAP,
+		TRACE_TRACE_GAP,
+		VIA_AR,
+		SL_OUTER_VIA_AR,
+		SL_INNER_VIA_AR,
+		PTH_AR,
+		SL_OUTER_PTH_AR,
+		SL_INNER_PTH_AR,
+		NPTH_AR,
+		SL_OUTER_NPTH_AR,
+		SL_INNER_NPTH_AR,
+		PTH_REGISTRATION,
+		SL_OUTER_PTH_REGISTRATION,
+		SL_INNER_PTH_REGISTRATION,
+		ROUT_TO_COPPER,
+		RT_REGISTRATION,
+		SL_OUTER_RT_REGISTRATION,
+		SL_INNER_RT_REGISTRATION,
+		RT_ANNULAR_RING,
+		SL_OUTER_RT_AR,
+		SL_INNER_RT_AR,
+		RT_2_CU,
+		SL_OUTER_RT_2_CU,
+		SL_INNER_RT_2_CU,
+		VIA_2_COPPER,
+		SL_OUTER_VIA_2_COPPER,
+		SL_INNER_VIA_2_COPPER,
+		PTH_2_COPPER,
+		SL_OUTER_PTH_2_COPPER,
+		SL_INNER_PTH_2_COPPER,
+		SLIVER,
+		SL_OUTER_SLIVER,
+		SL_INNER_SLIVER,
+		MIN_FEATURE,
+		SL_OUTER_MIN_FEATURE,
+		SL_INNER_MIN_FEATURE,
+		MISSING_VIA_COPPER,
+		MISSING_VIA_PAD,
+		MISS_ROUT_CLEARANCE,
+		PAD_TO_PAD,
+		SL_OUTER_PAD_TO_PAD,
+		SL_INNER_PAD_TO_PAD,
+		SP_PAD_TO_PAD,
+		PAD_TO_CIRCUIT,
+		SL_OUTER_PAD_TO_CIRCUIT,
+		SL_INNER_PAD_TO_CIRCUIT,
+		SP_PAD_TO_TRACE,
+		CIRCUIT_TO_CIRCUIT,
+		SL_OUTER_CIRCUIT_TO_CIRCUIT,
+		SL_INNER_CIRCUIT_TO_CIRCUIT,
+		SP_TRACE_TO_TRACE,
+		FIX_VOID,
+		SL_OUTER_FIX_VOID,
+		SL_INNER_FIX_VOID,
+		MIN_VOID,
+		SL_OUTER_MIN_VOID,
+		SL_INNER_MIN_VOID,
+		UNTERM_TRACE,
+		SL_OUTER_UNTERM_TRACE,
+		SL_INNER_UNTERM_TRACE,
+		SL_MISSING_PTH_PAD,
+		SL_LINES,
+		SL_OVERLAP_PERCENT,
+		SL_LINE_NECKDOWN,
+		SL_NPTH_TO_PAD,
+		SL_OUTER_NPTH_TO_PAD,
+		SL_INNER_NPTH_TO_PAD,
+		SL_STUBS,
+		SL_NPTH_TO_CIRCUIT,
+		SL_OUTER_NPTH_TO_CIRCUIT,
+		SL_INNER_NPTH_TO_CIRCUIT,
+		SL_ARC_SIZE,
+		SL_SHAVED_ARCS,
+		SL_SHAVED_LINES,
+		SL_CONDUCTOR_WIDTH,
+		SL_SMDPAD_SUMMARY,
+		SL_CAD_SHORT,
+		SL_SAME_NET_SPACING,
+		SL_CAD_SPACING,
+		SL_SPACING_LENGTH,
+		DRL_SECND_DRILLEDHOLES,
+		DRL_DUPLICATE_HOLES,
+		DRL_TOUCHING_HOLES,
+		DRL_CLOSE_HOLES,
+		DRL_MISSING_HOLES,
+		DRL_EXTRA_HOLES,
+		DRL_SHORT_LAYER,
+		DRL_MINIMUM_RING,
+		DRL_DRILL_DRILL,
+		DRL_DRILL_EDGE,
+		DRL_DRILL_PAD,
+		DRL_DRILL_TRACE,
+		DRL_MISSING_PADS,
+		DRL_LASER_VIA_ANALYSIS,
+		BRD_VIA_TO_VIA_SUMMARY,
+		BRD_VIA_TO_PTH_SUMMARY,
+		BRD_VIA_TO_NPTH_SUMMARY,
+		BRD_VIA_TO_ROUT_SUMMARY,
+		BRD_PTH_TO_PTH_SUMMARY,
+		BRD_PTH_TO_NPTH_SUMMARY,
+		BRD_PTH_TO_ROUT_SUMMARY,
+		BRD_NPTH_TO_NPTH_SUMMARY,
+		BRD_NPTH_TO_ROUT_SUMMARY,
+		BRD_NPTH_TO_ROUT_PERCENT_SUMMARY,
+		PG_PAD_TO_COPPER,
+		PG_NPTH_TO_COPPER,
+		PG_PTH_TO_COPPER,
+		PG_PTH_AR,
+		PG_MIN_NEG_FEATURE,
+		PG_VOID,
+		PG_PLANE_TO_PLANE,
+		PG_PAD_REG,
+		PRF_FEATURE_2PROFILE,
+		PRF_FEATURE_2STEP_REPEAT,
+		PRF_ARC_LENGTH_LT_RBRADIUS,
+		PRF_DRILL_EDGE,
+		PRF_COPPER_EDGE,
+		PRF_EDGE_CUT_COPPER,
+		PRF_SILK_EDGE,
+		SM_PAD_PAD_SPACING,
+		SM_PAD_NONPAD_SPACING,
+		SM_NONPAD_NONPAD_SPACING,
+		SM_MISSING_SMD_CLEARANCE,
+		SM_NPTH_TOUCHES_MASK,
+		SM_MISSING_NPTH_CLEARANCE,
+		SM_MISSING_PTH_CLEARANCE,
+		SM_MISSING_VIA_CLEARANCE,
+		SM_MASK_MASK_CLEARANCE,
+		SM_CIRCUIT_MASK_CLEARANCE,
+		SM_EXPOSED_COPPER_CLEARANCE,
+		SM_PAD_REG,
+		SM_PTH_TO_MASK,
+		SM_NPTH_TO_MASK,
+		SM_VIA_TO_MASK,
+		SM_CDRILL_TO_MASK,
+		SM_NO_BRIDGE,
+		SM_ROUT_SPACING,
+		SM_COVERAGE,
+		SM_UNDRIILED_PAD_GASKET,
+		SM_SMD_PAD_GASKET,
+		SM_PTH_PAD_GASKET,
+		SM_VIA_PAD_GASKET,
+		SM_NPTH_PAD_GASKET,
+		SM_FID_PAD_GASKET,
+		SM_PAD_AR,
+		SM_SMD_AR,
+		SM_FID_AR,
+		SM_PTH_PAD_AR,
+		SM_NPTH_PAD_AR,
+		SM_VIA_PAD_AR,
+		SM_FID_PAD_AR,
+		SM_UNDRL_PAD_AR,
+		SM_LARGE_VIA_DIA,
+		SM_SOLDER_BRIDGING,
+		SM_EXPOSED_COPPER,
+		SM_EXPOSED_CU_PERCENTAGE,
+		SS_MIN_FEATURE,
+		SS_SM_CLEARANCE,
+		SS_PAD_CLEARANCE,
+		SS_DRILL_CLRAEANCE,
+		SP_AREA_RATIO,
+		SP_ASPECT_RATIO,
+		SP_VIA_PAD,
+		SP_TH_PAD,
+		DC_SHORT_LL,
+		DS_ANN_RING,
+		DS_SPACE,
+		PG_THERMAL_CONNECTIONS,
+		PG_THERMAL_SPOKE_WIDTH,
+		PG_THERMAL_MULTI_LYRS,
+		PG_NO_CU_ON_VIA
+	}
+
+	public enum PI_ERR
+	{
+		OK = 1,
+		UNDEFINE = 0,
+		ACSP_TEMPLATE_RANGE = 70,
+		ACTION_RANGE = 123,
+		ADJ_NET_ID_RANGE = 184,
+		ALIST_NO_EXIST = 45,
+		ALIST_RANGE = 44,
+		APER_BAD_TYPE = 43,
+		APER_NOT_IN_LIST = 133,
+		APER_NOT_WRITABLE_CUSTOM = 107,
+		APER_NUM_RANGE = 46,
+		ARG_MUST_BE_POSITIVE = 223,
+		/// <summary>
+		/// This is the only negative result. OK is 1 and UNDEFINE is 0, so a zero result is not
+		/// success.
+		/// </summary>
+		BAD_COLOR_INDEX = -1,
+		BAD_LAYER_GROUP = 86,
+		BAD_OBJECT = 174,
+		BAD_PRTFORMAT = 210,
+		BAD_PRTHDR = 211,
+		BAD_PRTOPT = 209,
+		C_PAD_PATTERN_NOT_DEFINED = 239,
+		CANNOT_REMOVE_ONLY_TOOL = 101,
+		CANNOT_USE_PART_DATA = 225,
+		CANNOT_USE_PROBE_DATA = 226,
+		CAP_FILE_NOT_FOUND = 252,
+		CAPLIST_NO_VALUE = 202,
+		CHARSET_RANGE = 165,
+		DATA_NOT_SAVED = 126,
+		DCODE_NUM_RANGE = 214,
+		DIST_RANGE = 110,
+		DRAW_STYLE_RANGE = 74,
+		DRILL_NUM_RANGE = 33,
+		DUPE_DCODE = 249,
+		FEATURE_NOT_ENABLED = 4,
+		FILE_EXISTS = 122,
+		FILE_NAME_LEN = 113,
+		FILE_OPEN_FAILED = 92,
+		FILE_OPEN_WRITE_FAILED = 91,
+		FILE_WRITE_FAILED = 104,
+		FILL_OUTLINES_RANGE = 192,
+		FILL_TYPE_RANGE = 191,
+		FILM_SIZE_RANGE = 182,
+		FIRE_ADDRESS_RANGE = 179,
+		FIRE_SCAN_RANGE = 181,
+		FONT_RANGE = 224,
+		HEEL_TOE_EDITS_PATTERN_NOT_DEFINED = 247,
+		HOMEPLATE_PATTERN_NOT_DEFINED = 257,
+		INSERT_BUFFER_EMPTY = 65,
+		INSERT_BUFFER_MEM = 66,
+		INVALID_ARG = 128,
+		INVALID_FOR_EDIT_LAYERS_MODE = 97,
+		INVALID_FOR_EDIT_TRACES_MODE = 157,
+		INVALID_LIST = 196,
+		INVALID_SHAPE = 251,
+		LAYER_BAD_EDIT_STATUS = 28,
+		LAYER_GROUP_SYNTAX = 217,
+		LAYER_LIST_FULL = 94,
+		LAYER_LOADED = 121,
+		LAYER_RANGE = 12,
+		LAYER_USES_ALIST = 25,
+		LIST_BEFORE_FIRST = 145,
+		LIST_PAST_LAST = 146,
+		LOAD_DATA_EXISTS = 160,
+		MARK_DATA_ON_MULTI_LAYERS = 253,
+		MARKED_DATA_NOT_SUITABLE_FOR_C_PADS = 238,
+		MARKED_DATA_NOT_SUITABLE_FOR_HEEL_TOE_EDITS = 248,
+		MARKED_DATA_NOT_SUITABLE_FOR_HOMEPLATE = 236,
+		MARKED_DATA_NOT_SUITABLE_FOR_ROUNDIE_APER = 255,
+		MARKED_PADS_NOT_IDENTICAL = 235,
+		MEM = 2,
+		MERGE_TECHNIQUE_RANGE = 127,
+		MORE_THAN_ONE_PAD_MARKED = 258,
+		MULTIPLE_APERTURE_LISTS = 200,
+		NEG_ARG = 108,
+		NET_ID_RANGE = 183,
+		NETLIST_LINEARIZE_RANGE = 117,
+		NETLIST_LOOP_TEST_POINT_STRAT_RANGE = 189,
+		NETLIST_PTH_OPTIONS_RANGE = 168,
+		NETLIST_RANGE = 170,
+		NETLIST_TEST_POINT_STRAT_RANGE = 188,
+		NO_LYRDATA = 84,
+		NO_MASK_LAYER = 72,
+		NO_NETLIST = 85,
+		NO_PASTE_LAYER = 71,
+		NO_PDF = 172,
+		NO_PHYSICAL_LAYERS = 207,
+		NON_ORTHOGONAL_ROTATION = 100,
+		NOTHING_MARKED = 63,
+		ONLY_VALID_FOR_EDIT_LAYERS_MODE = 96,
+		OVERLAP_PERCENT_RANGE = 155,
+		PART_NOT_FOUND = 124,
+		PART_PIN_RANGE = 186,
+		PERCENT_RANGE = 194,
+		PHYSICAL_LAYER_RANGE = 187,
+		POLARITY_RANGE = 180,
+		RACK_NO_EXIST = 32,
+		RACK_RANGE = 31,
+		RACK_SAVE = 38,
+		ROTATE_RANGE = 150,
+		ROUNDIE_APER_NOT_DEFINED = 256,
+		SERP_AXIS_RANGE = 242,
+		SORT_ARG = 204,
+		SORT_DIR_RANGE = 206,
+		SORT_TYPE_RANGE = 205,
+		SYNTAX = 161,
+		TOO_FEW_TOOLS = 131,
+		TOOL_IN_USE = 51,
+		TOOL_LIST_FULL = 102,
+		TRANS_TOO_LARGE = 109,
+		UNDO_LAST_EDIT = 62,
+		UNITS_RANGE = 5,
+		USER_CANCEL = 3,
+		USER_STOP = 166,
+		ZSUPP_RANGE = 164,
+		/// <summary>
+		/// This has the same value, 165, as CHARSET_RANGE. A returned 165 cannot tell the two
+		/// apart, and a switch cannot have a case for both.
+		/// </summary>
+		STENCIL_BAR_EXIST = 165
+	}
+}

@@ -1,0 +1,41 @@
+using System;
+using System.Runtime.InteropServices;
+using System.Xml.Serialization;
+
+namespace MilaRen
+{
+    public partial class EPhysicalLayers : IPhysicalLayers, IDisposable
+    {
+        public EPhysicalLayers()
+        {
+        }
+
+        private void Cleanup()
+        {
+        }
+        /// <summary>
+        /// The flag picks copy (true) or move (false); m is the layer to act on and n is the layer
+        /// to place it after.
+        /// </summary>
+        virtual public PI_ERR CopyMthPhysicalLayerAfterNth(int m, int n)
+        {
+            return CopyMoveMthPhysicalLayerAfterNthHelper(m, n, true);
+        }
+        virtual public PI_ERR MoveMthPhysicalLayerAfterNth( int m, int n)
+        {
+            return CopyMoveMthPhysicalLayerAfterNthHelper(m, n, false);
+        }
+
+        protected virtual void Dispose([MarshalAs(UnmanagedType.U1)] bool disposing)
+        {
+        }
+        /// <summary>
+        /// This class holds no fields, so Dispose only suppresses finalization.
+        /// </summary>
+        public void Dispose()
+        {
+            Dispose(true);
+            System.GC.SuppressFinalize(this);
+        }
+    }
+}
