@@ -47,13 +47,10 @@ Module UtilFuncs
         Dim lngHwnd As Integer
         Dim ReturnValue As Integer
 
-        lngHwnd = GetSystemMenu(frm.Handle.ToInt32, 0)
-        ' Position 6 is removed before position 5. Removing 5 first would shift the later item
-        ' down one place, and the second call would hit the wrong entry.
-        lngReturn = RemoveMenu(lngHwnd, 6, MF_BYPOSITION)
-        ReturnValue = RemoveMenu(lngHwnd, 5, MF_BYPOSITION)
-        ' True only when both removals succeed.
-        Return Not (lngReturn = 0) And Not (ReturnValue = 0)
+        ' user32's system menu calls (GetSystemMenu/RemoveMenu) fail under Mono: the managed
+        ' equivalent takes the window's Close button away.
+        frm.ControlBox = False
+        Return True
 
     End Function  '戻り値：成功→True、失敗→False
 

@@ -297,7 +297,7 @@ errhandler:
                 xlwbook.Close(False)
 
                 ' Releasing the COM references lets Excel exit once Quit has been called.
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(xlwbook)
+                If System.Runtime.InteropServices.Marshal.IsComObject(xlwbook) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(xlwbook)
                 xlwbook = Nothing
             End If
 
@@ -305,7 +305,7 @@ errhandler:
             If Not IsNothing(xls) Then
                 xls.Quit()
 
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(xls)
+                If System.Runtime.InteropServices.Marshal.IsComObject(xls) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(xls)
                 xls = Nothing
 
                 ' if the workbook is not nothing - kill the process
@@ -366,7 +366,7 @@ errhandler:
                 If Not IsNothing(xlwbook) Then
                     xlwbook.Close(False)
 
-                    System.Runtime.InteropServices.Marshal.ReleaseComObject(xlwbook)
+                    If System.Runtime.InteropServices.Marshal.IsComObject(xlwbook) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(xlwbook)
                     xlwbook = Nothing
                 End If
 
@@ -374,7 +374,7 @@ errhandler:
                 If Not IsNothing(xls) Then
                     xls.Quit()
 
-                    System.Runtime.InteropServices.Marshal.ReleaseComObject(xls)
+                    If System.Runtime.InteropServices.Marshal.IsComObject(xls) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(xls)
                     xls = Nothing
 
                     ' if the workbook is not nothing - kill the process
@@ -685,10 +685,9 @@ errhandler:
 
 	' For each string box, set the correct value to make upper case
 	Private Sub SetColumnNameUpperCase(ByVal txtDataColumn As TextBox)
-		'InitStyle caches the current window style
-		InitStyle = GetWindowLong(txtDataColumn.Handle.ToInt32, GWL_STYLE)
-		'Set the edit box style to uppercase now
-		SetWindowLong(txtDataColumn.Handle.ToInt32, GWL_STYLE, InitStyle Or ES_UPPERCASE)
+		' The ES_UPPERCASE style set through user32 (Get/SetWindowLong) fails under Mono: the
+		' managed equivalent makes the edit box upper case
+		txtDataColumn.CharacterCasing = CharacterCasing.Upper
 
 	End Sub
 
@@ -741,7 +740,8 @@ errhandler:
 
             ' GetObject attaches to whichever Excel instance is registered as running, which need
             ' not be the one created in Load.
-            xls = CType(GetObject(, "Excel.Application"), Excel.Application)
+            ' GetObject fails where no Excel is registered (Mono): the instance created in Load is used
+            If xls Is Nothing Then xls = CType(GetObject(, "Excel.Application"), Excel.Application)
             xlwbook = xls.ActiveWorkbook
             xlSheet = xls.ActiveCell.Worksheet
             If xlSheet Is Nothing Then  ' no book?
@@ -1137,6 +1137,58 @@ ErrorHandler:
 
         ' Return result
         IsRowRangeValid = bIsRangeValid
+
+    End Function
+
+    ' Checks the data row ranges in the text box, a list of "$first:$last," entries, and keeps
+    ' them as ranges of the sheet in m_arrRowRanges (from index 1). When the list is empty or an
+    ' entry is invalid the default row range of the sheet is kept there instead, the range the
+    ' callers fall back to; an invalid entry is reported and selected in the text box if asked
+    Private Function AreRowRangesValid(ByVal bShowMsg As Boolean) As Boolean
+        Dim strEntry As String
+        Dim nRangeCount As Integer
+        Dim bAreValid As Boolean
+
+        bAreValid = True
+        nRangeCount = 0
+        ReDim m_arrRowRanges(0)
+
+        ' The list ends with a comma, so empty entries are skipped
+        For Each strEntry In Split(txtRowRanges.Text, ",")
+            strEntry = Trim(strEntry)
+            If Len(strEntry) > 0 Then
+                If Not IsRowRangeValid(strEntry) Then
+                    bAreValid = False
+                    If bShowMsg Then
+                        MsgBox("Invalid data row range: " & strEntry & vbLf & "Please enter the row ranges as $first:$last, each followed by a comma.")
+                        txtRowRanges.SelectionStart = InStr(txtRowRanges.Text, strEntry) - 1
+                        txtRowRanges.SelectionLength = Len(strEntry)
+                    End If
+                    Exit For
+                End If
+
+                ' Keep the range of the sheet
+                nRangeCount = nRangeCount + 1
+                If Not xlSheet Is Nothing Then
+                    ReDim Preserve m_arrRowRanges(nRangeCount)
+                    m_arrRowRanges(nRangeCount) = xlSheet.Range(strEntry)
+                End If
+            End If
+        Next
+
+        If nRangeCount = 0 Then bAreValid = False
+
+        ' Use the whole used range of the sheet when no valid ranges are given
+        If Not bAreValid Then
+            ReDim m_arrRowRanges(0)
+            If Not xlSheet Is Nothing And Len(m_strDefaultRowRanges) > 0 Then
+                ReDim m_arrRowRanges(1)
+                m_arrRowRanges(1) = xlSheet.Range(m_strDefaultRowRanges)
+            End If
+        End If
+
+        ' Return result
+        AreRowRangesValid = bAreValid
 
     End Function
 

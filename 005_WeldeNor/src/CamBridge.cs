@@ -1,8 +1,10 @@
+using System;
+using System.Text.RegularExpressions;
 using System.Windows.Forms;
 
 namespace WeldeNor
 {
-    public abstract partial class CamBridge
+    public abstract partial class Gf
     {
         #region [--Global Function--]
 
@@ -16,7 +18,7 @@ namespace WeldeNor
         /// </summary>
         internal static void DisplayPIErrMsg(int nErrVal)
         {
-            MessageBox.Show(CamBridge.RetrieveErrString(CamBridge.PlugInErrVal(nErrVal)), "Error Message");
+            MessageBox.Show(Gf.RetrieveErrString(Gf.PlugInErrVal(nErrVal)), "Error Message");
         }
 
 
@@ -366,6 +368,19 @@ namespace WeldeNor
             get { return (GCB_UNITS)(int)gutl_gcb_get_job_unit(gutl_gcb_get_my_gcb()); }
             set { gutl_gcb_set_job_unit(gutl_gcb_get_my_gcb(), (uint)value); }
         }
+        public static GCB_DRAW_STYLE GCBDrawStyle
+        {
+            get { return (GCB_DRAW_STYLE)gutl_gcb_draw_style_get_val(gutl_gcb_get_my_gcb()); }
+            set { gutl_gcb_draw_style_set_val(gutl_gcb_get_my_gcb(), (int)value); }
+        }
+        /// <summary>
+        /// Whether negative layers are drawn black. Only a native value of exactly 1 reads as true.
+        /// </summary>
+        public static bool GCBNegLayersBlack
+        {
+            get { return gutl_gcb_neg_layers_black_get_val(gutl_gcb_get_my_gcb()) == 1; }
+            set { gutl_gcb_neg_layers_black_set_val(gutl_gcb_get_my_gcb(), value ? 1 : 0); }
+        }
         #endregion
 
         #region [--Global Method--]
@@ -390,8 +405,8 @@ namespace WeldeNor
             while (nUnUsedLyrCnt < 1536)
             {
                 // The loop stops at the first slot where gutl_gcb_layer_list_lyr_in_use returns
-                // non-zero. The index of that slot becomes the layer ID.
-                if (gutl_gcb_layer_list_lyr_in_use(gutl_gcb_get_gfx_layer(gutl_gcb_get_my_gcb(), (uint)nUnUsedLyrCnt)) != 0)
+                // zero. The index of that slot becomes the layer ID.
+                if (gutl_gcb_layer_list_lyr_in_use(gutl_gcb_get_gfx_layer(gutl_gcb_get_my_gcb(), (uint)nUnUsedLyrCnt)) == 0)
                     break;
 
                 nUnUsedLyrCnt++;
@@ -465,7 +480,8 @@ namespace WeldeNor
         }
 
         /// <summary>
-        /// Set the current view to view the bottom side of the art
+        /// Set the current view to view the bottom side of the art (a second call turns it back to
+        /// the top, as 004's toggle button expects; IsBottomSideView tells which side is shown)
         /// </summary>
         public static void ViewBottomSide()
         {
@@ -527,7 +543,7 @@ namespace WeldeNor
             bool bReturn;
             bReturn = true; // initialize as though a job is not active.
             if (HasActiveJob())
-                bReturn = gutl_gcb_valid_data_in_pad_window(gutl_gcb_get_my_gcb()) == 1;
+                bReturn = gutl_gcb_do_not_update_view_get_val(gutl_gcb_get_my_gcb()) == 1;
             return bReturn;
         }
 
@@ -578,6 +594,319 @@ namespace WeldeNor
             // This only posts an interrupt request with argument 1 to the editor and returns at
             // once. Any work it triggers runs on the editor's side.
             gutl_gcb_PutInterruptRequest(gutl_gcb_get_my_gcb(), 1);
+        }
+
+        /// <summary>
+        /// Vents (thieves) a layer with a pattern of pads of aperture nAperNum (a number of the
+        /// layer's aperture list), dSpacing apart, inside the bed less dEdge, keeping dMargin clear
+        /// of the data of the keep-out layer group. The last argument is accepted and not used.
+        /// </summary>
+        public static PI_ERR DoVent(GCB_VENT_TYPE eType, EDatalayer eLayer, string sKeepOutGroup, double dMargin, double dEdge,
+                                    int nAperNum, GCB_VENT_ANGLE eAngle, double dSpacing, bool bOption = false)
+        {
+            return PlugInErrVal(gutl_gcb_vent(gutl_gcb_get_my_gcb(), eLayer.LayerID, sKeepOutGroup, dMargin, dEdge, nAperNum, dSpacing));
+        }
+
+        /// <summary>
+        /// Teaches a custom aperture from the editable data into file sPath: an editor service the
+        /// stand-in does not model, so nothing is written and OK is returned.
+        /// </summary>
+        public static PI_ERR TeachCustomAperture(string sPath, bool b1, int nTeachType, GCB_DATUM_DATATYPE eDatum, double d1, double d2,
+                                                 double d3, bool b2, bool b3, string s1, bool b4)
+        {
+            gutl_gcb_teach_custom_aperture(sPath);
+            return PlugInErrVal(1);
+        }
+        #endregion
+
+        #region [--Units and strings--]
+        /// <summary>
+        /// Millimetres in one INCH, MM, MIL and MCRN, in GCB_UNITS order.
+        /// </summary>
+        static readonly double[] MmPerUnit = { 25.4, 1.0, 0.0254, 0.001 };
+
+        /// <summary>
+        /// Converts a length between units. An out-of-range unit shows UNITS_RANGE and returns the
+        /// value unchanged.
+        /// </summary>
+        public static double ConvertUnits(double dValue, GCB_UNITS eFrom, GCB_UNITS eTo)
+        {
+            if (eFrom < GCB_UNITS.INCH || eFrom > GCB_UNITS.MCRN || eTo < GCB_UNITS.INCH || eTo > GCB_UNITS.MCRN)
+            {
+                DisplayPIErrMsg(5);
+                return dValue;
+            }
+            return dValue * MmPerUnit[(int)eFrom] / MmPerUnit[(int)eTo];
+        }
+
+        /// <summary>
+        /// The unit's name as shown next to a value: "inch", "mm", "mil" or "micron"; "" for any
+        /// other value.
+        /// </summary>
+        public static string GetUnitString(GCB_UNITS eUnit)
+        {
+            switch (eUnit)
+            {
+                case GCB_UNITS.INCH: return "inch";
+                case GCB_UNITS.MM: return "mm";
+                case GCB_UNITS.MIL: return "mil";
+                case GCB_UNITS.MCRN: return "micron";
+            }
+            return "";
+        }
+
+        /// <summary>
+        /// Formats like the editor's message strings: the first string is the format, and each
+        /// "%n" or "%n!fmt!" in it is replaced by string n that follows ("%1!s!" by the second
+        /// string). A number with no string left stays as written.
+        /// </summary>
+        public static string PrintfString(params string[] args)
+        {
+            return Regex.Replace(args[0], @"%(\d+)(![^!]*!)?", m =>
+            {
+                int n = int.Parse(m.Groups[1].Value);
+                return n < args.Length ? args[n] : m.Value;
+            });
+        }
+
+        /// <summary>
+        /// The editor's string resource nID.
+        /// </summary>
+        public static string GetStringFromID(int nID)
+        {
+            return gutl_gcb_load_string(nID);
+        }
+
+        /// <summary>
+        /// The unit dialog of the editor: the stand-in shows none and keeps nUnit.
+        /// </summary>
+        public static int ChooseUnits(int nUnit, ref string sMsg)
+        {
+            return nUnit;
+        }
+        #endregion
+
+        #region [--Cursor--]
+        public static double CursorAbsX()
+        {
+            return gutl_gcb_crosshair_xy_in_english(gutl_gcb_get_my_gcb()).X;
+        }
+        public static double CursorAbsY()
+        {
+            return gutl_gcb_crosshair_xy_in_english(gutl_gcb_get_my_gcb()).Y;
+        }
+        /// <summary>
+        /// The crosshair measured from the user origin set by ZeroUser.
+        /// </summary>
+        public static double CursorUserX()
+        {
+            return CursorAbsX() - gutl_gcb_user_origin(gutl_gcb_get_my_gcb()).X;
+        }
+        public static double CursorUserY()
+        {
+            return CursorAbsY() - gutl_gcb_user_origin(gutl_gcb_get_my_gcb()).Y;
+        }
+        /// <summary>
+        /// The crosshair measured from the relative origin set by ZeroRelative.
+        /// </summary>
+        public static double RelativeX()
+        {
+            return CursorAbsX() - gutl_gcb_rel_origin(gutl_gcb_get_my_gcb()).X;
+        }
+        public static double RelativeY()
+        {
+            return CursorAbsY() - gutl_gcb_rel_origin(gutl_gcb_get_my_gcb()).Y;
+        }
+        /// <summary>
+        /// Moves the crosshair to the absolute point (x, y).
+        /// </summary>
+        public static void JumpXY(EDistance eX, EDistance eY)
+        {
+            gutl_gcb_jump_xy(gutl_gcb_get_my_gcb(), eX.Value, eY.Value);
+        }
+        /// <summary>
+        /// Moves the crosshair to the part with reference designator sRefdes. PART_NOT_FOUND when
+        /// there is none.
+        /// </summary>
+        public static PI_ERR JumpPart(string sRefdes, int nPin)
+        {
+            return PlugInErrVal(gutl_gcb_jump_part(gutl_gcb_get_my_gcb(), sRefdes, nPin));
+        }
+        /// <summary>
+        /// The absolute point (x, y) becomes the user origin. ZeroUser(0, 0) releases it.
+        /// </summary>
+        public static void ZeroUser(EDistance eX, EDistance eY)
+        {
+            gutl_gcb_new_user_origin(gutl_gcb_get_my_gcb(), (eX.Value, eY.Value));
+        }
+        public static void CarryCrosshair(bool bYes)
+        {
+            gutl_gcb_carry_crosshair(bYes);
+        }
+        public static void DisplayThisLocation(double dX, double dY)
+        {
+            gutl_gcb_display_location(dX, dY);
+        }
+        #endregion
+
+        #region [--Marked data and the buffer--]
+        /// <summary>
+        /// Marks the item of the editable layers nearest the crosshair.
+        /// </summary>
+        public static PI_ERR Mark()
+        {
+            return PlugInErrVal(gutl_gcb_mark_at_crosshair(gutl_gcb_get_my_gcb()));
+        }
+        /// <summary>
+        /// Marks all the data of the layers of the group text, whatever their edit status; with
+        /// no text, all the data of the editable layers.
+        /// </summary>
+        public static PI_ERR MarkAll(string sLayerGroup = "")
+        {
+            return PlugInErrVal(gutl_gcb_mark_all(gutl_gcb_get_my_gcb(), string.IsNullOrEmpty(sLayerGroup) ? null : sLayerGroup));
+        }
+        /// <summary>
+        /// Unmarks the data of the layers of the group text; with no text or "ALL", of every layer.
+        /// </summary>
+        public static PI_ERR Unmark(string sLayerGroup = "")
+        {
+            bool bAll = string.IsNullOrEmpty(sLayerGroup) || string.Equals(sLayerGroup, "all", StringComparison.OrdinalIgnoreCase);
+            return PlugInErrVal(gutl_gcb_unmark(gutl_gcb_get_my_gcb(), bAll ? null : sLayerGroup));
+        }
+        public static PI_ERR OffsetMarked(EDistance eDx, EDistance eDy)
+        {
+            return PlugInErrVal(gutl_gcb_offset_marked(gutl_gcb_get_my_gcb(), eDx.Value, eDy.Value));
+        }
+        /// <summary>
+        /// Turns the marked data counter-clockwise by dAngle degrees about (dX, dY), flashes and
+        /// texts with it. The flag is accepted and not used.
+        /// </summary>
+        public static PI_ERR Rotate(double dX, double dY, double dAngle, bool bOption = true)
+        {
+            return PlugInErrVal(gutl_gcb_rotate_marked(gutl_gcb_get_my_gcb(), dX, dY, dAngle));
+        }
+        /// <summary>
+        /// Mirrors the marked data across the vertical line through eX (flashes and texts turned
+        /// over). The flag is accepted and not used.
+        /// </summary>
+        public static PI_ERR MirrorXMarked(EDistance eX, bool bOption)
+        {
+            return PlugInErrVal(gutl_gcb_mirror_marked(gutl_gcb_get_my_gcb(), 0, eX.Value));
+        }
+        /// <summary>
+        /// Mirrors the marked data across the horizontal line through eY.
+        /// </summary>
+        public static PI_ERR MirrorYMarked(EDistance eY, bool bOption)
+        {
+            return PlugInErrVal(gutl_gcb_mirror_marked(gutl_gcb_get_my_gcb(), 1, eY.Value));
+        }
+        /// <summary>
+        /// Copies the marked data to the buffer; the crosshair is the buffer's reference point.
+        /// </summary>
+        public static PI_ERR CopyToBuffer()
+        {
+            return PlugInErrVal(gutl_gcb_to_buffer(gutl_gcb_get_my_gcb(), 0));
+        }
+        /// <summary>
+        /// Moves the marked data to the buffer (deleting it from the job).
+        /// </summary>
+        public static PI_ERR DeleteToBuffer()
+        {
+            return PlugInErrVal(gutl_gcb_to_buffer(gutl_gcb_get_my_gcb(), 1));
+        }
+        /// <summary>
+        /// Inserts the buffer on the layers it came from, its reference point put at (eX, eY). The
+        /// inserted data is marked in place of the earlier marks.
+        /// </summary>
+        public static PI_ERR InsertBuffer(EDistance eX, EDistance eY)
+        {
+            return PlugInErrVal(gutl_gcb_insert_buffer(gutl_gcb_get_my_gcb(), null, eX.Value, eY.Value, 0));
+        }
+        /// <summary>
+        /// Inserts the buffer on every layer of the group text: shifted by (eX, eY) when bRelative,
+        /// else with its reference point put at (eX, eY). The inserted data is marked in place of the
+        /// earlier marks. The last three flags are accepted and not used.
+        /// </summary>
+        public static PI_ERR InsertBufferTo(string sLayerGroup, bool bRelative, EDistance eX, EDistance eY,
+                                            bool bOption1 = false, bool bOption2 = false, bool bOption3 = false)
+        {
+            return PlugInErrVal(gutl_gcb_insert_buffer(gutl_gcb_get_my_gcb(), sLayerGroup, eX.Value, eY.Value, bRelative ? 1 : 0));
+        }
+        #endregion
+
+        #region [--Job, bed and host--]
+        /// <summary>
+        /// The job's bed extents as a new rectangle (the same values as EBedExtents).
+        /// </summary>
+        public static ERect GetBedExtents()
+        {
+            ERect eRect = new ERect();
+            eRect.Set(EBedExtents.xMin, EBedExtents.yMin, EBedExtents.xMax, EBedExtents.yMax);
+            return eRect;
+        }
+        public static void SetBedSize(EDistance eXMin, EDistance eYMin, EDistance eXMax, EDistance eYMax)
+        {
+            gutl_gcb_set_bed_size(gutl_gcb_get_my_gcb(), eXMin.Value, eYMin.Value, eXMax.Value, eYMax.Value);
+        }
+        /// <summary>
+        /// The path of the open job's file ("" when it has none).
+        /// </summary>
+        public static string GetCurrentGWKFilePath()
+        {
+            return gutl_gcb_get_job_file(gutl_gcb_get_my_gcb());
+        }
+        /// <summary>
+        /// The editor's default folder for files of that type. The second argument is left as it is.
+        /// </summary>
+        public static string GetDefaultFilePath(EGCDefaultFilePathTYPE eType, ref string sSubFolder)
+        {
+            return gutl_gcb_get_default_path(gutl_gcb_get_my_gcb(), (int)eType);
+        }
+        public static void GetGCProductInfo(ref string sAppName, ref string sProductName)
+        {
+            (sAppName, sProductName) = gutl_gcb_product_info();
+        }
+        /// <summary>
+        /// The window handle of the editor's main window.
+        /// </summary>
+        public static IntPtr GetAppMainWinHwnd()
+        {
+            return gutl_gcb_get_main_wnd();
+        }
+        /// <summary>
+        /// Whether the licence permits feature nFeature.
+        /// </summary>
+        public static bool LicewnPermited(int nFeature)
+        {
+            return gutl_gcb_feature_permitted(nFeature) == 1;
+        }
+        public static bool IsBottomSideView()
+        {
+            return gutl_gcb_bottom_view_get_val(gutl_gcb_get_my_gcb()) == 1;
+        }
+        public static void ZoomIn()
+        {
+            gutl_gcb_zoom_in();
+        }
+        /// <summary>
+        /// Redraws the data windows and the graphics window.
+        /// </summary>
+        public static void RedisplayAllWindows()
+        {
+            RedisplayAllDataWindows();
+            RedisplayGraphicsWindow();
+        }
+        public static void SetMainFrameActive()
+        {
+            gutl_gcb_set_main_frame_active();
+        }
+        /// <summary>
+        /// Shows the form class sClassName of assembly sAssemblyFile in a floating window of the
+        /// editor.
+        /// </summary>
+        public static void ShowFloatDialog(string sAssemblyFile, string sClassName, string sTitle, string s1, int n1)
+        {
+            gutl_gcb_show_float_dialog(sAssemblyFile, sClassName, sTitle, s1, n1);
         }
         #endregion
     }

@@ -76,6 +76,96 @@ namespace WeldeNor
             }
         }
 
+        /// <summary>
+        /// Apertures are numbered 1..NApers (NApers is the highest number in use, 0 for an empty list).
+        /// </summary>
+        public virtual int NApers
+        {
+            get
+            {
+                int n = 0;
+
+                if (invalidate() == true)
+                {
+                    n = Module1.ToolListCount(GetAperList());
+                }
+
+                return n;
+            }
+        }
+
+        public virtual int Count => NApers;
+
+        public EAper Aper(int nth) => this[nth];
+
+        public EAper Apers(int nth) => this[nth];
+
+        /// <summary>
+        /// Adds an empty aperture after number nAfter, so AddAper(NApers) appends one; the later
+        /// apertures move up one, and the features using them follow.
+        /// </summary>
+        public void AddAper(int nAfter)
+        {
+            if (invalidate() == true)
+            {
+                Module1.ToolListInsert(GetAperList(), nAfter);
+            }
+        }
+
+        /// <summary>
+        /// Removes the apertures no feature of the list's layers uses and numbers the rest 1..N in
+        /// order; RemoveUnused does the same.
+        /// </summary>
+        public void Compress()
+        {
+            if (invalidate() == true)
+            {
+                Module1.ToolListRemoveUnused(GetAperList());
+            }
+        }
+
+        public void RemoveUnused() => Compress();
+
+        /// <summary>
+        /// True when the list holds no apertures and has no name.
+        /// </summary>
+        public virtual bool IsEmpty
+        {
+            get
+            {
+                bool b = false;
+
+                if (invalidate() == true)
+                {
+                    b = Module1.ToolListIsEmpty(GetAperList()) != 0;
+                }
+
+                return b;
+            }
+        }
+
+        public virtual string Name
+        {
+            get
+            {
+                string s = string.Empty;
+
+                if (invalidate() == true)
+                {
+                    s = Module1.ToolListGetName(GetAperList());
+                }
+
+                return s;
+            }
+            set
+            {
+                if (invalidate() == true)
+                {
+                    Module1.ToolListSetName(GetAperList(), value);
+                }
+            }
+        }
+
         #endregion
 
         #region Protected Methods
@@ -88,11 +178,16 @@ namespace WeldeNor
             nAListNum = m_nAListNum;
             if (nAListNum <= 0 || nAListNum > 128)
             {
-                CamBridge.DisplayPIErrMsg("Invalid EAList object.");
+                Gf.DisplayPIErrMsg("Invalid EAList object.");
                 b = false;
             }
 
             return b;
+        }
+
+        unsafe CGCToolList* GetAperList()
+        {
+            return Module1.DocGetAList(Module1.GetCurrentJob(), m_nAListNum);
         }
 
         #endregion

@@ -16,7 +16,12 @@ namespace WeldeNor
             }
         }
 
-        public static EAList ThisList(int nth)
+        public static EAList get_ThisList(int nth)
+        {
+            return new EAList(nth);
+        }
+
+        public EAList AList(int nth)
         {
             return new EAList(nth);
         }

@@ -124,6 +124,97 @@ namespace WeldeNor
 			}
 		}
 
+		public virtual unsafe GCB_APER_TYPE Type
+		{
+			get
+			{
+				int result = 0;
+				if (this.invalidate())
+				{
+					result = Module1.AperGetType(this.m_pAper);
+				}
+				GC.KeepAlive(this);
+				return (GCB_APER_TYPE)result;
+			}
+		}
+
+		/// <summary>
+		/// Dim1 and Dim2 are in the job's units; for a custom aperture they are its width and height.
+		/// </summary>
+		public virtual unsafe double Dim1
+		{
+			get
+			{
+				double result = 0.0;
+				if (this.invalidate())
+				{
+					result = Module1.AperGetDim1(this.m_pAper);
+				}
+				GC.KeepAlive(this);
+				return result;
+			}
+		}
+
+		public virtual unsafe double Dim2
+		{
+			get
+			{
+				double result = 0.0;
+				if (this.invalidate())
+				{
+					result = Module1.AperGetDim2(this.m_pAper);
+				}
+				GC.KeepAlive(this);
+				return result;
+			}
+		}
+
+		/// <summary>
+		/// The name of a custom aperture (the name of the file it was made from); empty for a standard one.
+		/// </summary>
+		public virtual unsafe string CustomName
+		{
+			get
+			{
+				string result = string.Empty;
+				if (this.invalidate())
+				{
+					result = Module1.AperGetCustomName(this.m_pAper);
+				}
+				GC.KeepAlive(this);
+				return result;
+			}
+		}
+
+		/// <summary>
+		/// Makes this a standard aperture of the type with sizes dDim1, dDim2 in the job's units. VB
+		/// callers spelling it SetNoncustom reach this member too.
+		/// </summary>
+		public virtual unsafe void SetNonCustom(GCB_APER_TYPE type, double dDim1, double dDim2)
+		{
+			if (this.invalidate())
+			{
+				Module1.AperSetNonCustom(this.m_pAper, (int)type, dDim1, dDim2);
+			}
+			GC.KeepAlive(this);
+		}
+
+		/// <summary>
+		/// Makes this a custom aperture of the type from the custom-aperture (.cap) file; false when
+		/// the file cannot be read.
+		/// </summary>
+		[return: MarshalAs(UnmanagedType.U1)]
+		public virtual unsafe bool SetCustom(GCB_APER_TYPE type, string sFileName)
+		{
+			bool result = false;
+			if (this.invalidate())
+			{
+				result = Module1.AperSetCustom(this.m_pAper, (int)type, sFileName) != 0;
+			}
+			GC.KeepAlive(this);
+			return result;
+		}
+
 		public virtual unsafe void Mirror([MarshalAs(UnmanagedType.U1)] bool bAboutX)
 		{
 			if (this.invalidate())
@@ -185,11 +276,16 @@ namespace WeldeNor
 			// instances (-1, -1) always fail.
 			if (nAperNum <= 0 || nAperNum > 16384 || nAperListNum <= 0 || nAperListNum > 128 || m_pAper == null)
 			{
-				CamBridge.DisplayPIErrMsg("Invalid EAper object.");
+				Gf.DisplayPIErrMsg("Invalid EAper object.");
 				result = false;
 			}
 			GC.KeepAlive(this);
 			return result;
+		}
+
+		private unsafe CGCAperture* GetAperRef()
+		{
+			return Module1.DocGetAper(Module1.GetCurrentJob(), m_nAperListNum, m_nAperNum);
 		}
 
 		protected virtual void Dispose([MarshalAs(UnmanagedType.U1)] bool disposing)

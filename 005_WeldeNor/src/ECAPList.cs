@@ -150,7 +150,7 @@ namespace WeldeNor
 			// Only a null pointer is rejected here. There is no index to check.
 			if (this.m_pCap == null)
 			{
-				CamBridge.DisplayPIErrMsg("Invalid ECAPList object.");
+				Gf.DisplayPIErrMsg("Invalid ECAPList object.");
 				result = false;
 			}
 			GC.KeepAlive(this);

@@ -340,7 +340,7 @@ namespace WeldeNor
 				else
 				{
 					// A numeric message code is shown rather than text.
-					CamBridge.DisplayPIErrMsg(128);
+					Gf.DisplayPIErrMsg(128);
 				}
 			}
 			GC.KeepAlive(this);
@@ -391,11 +391,16 @@ namespace WeldeNor
 			// Valid only for component 1..16384 with a resolved pointer.
 			if (m_pComp == null || num <= 0 || num > 16384)
 			{
-				CamBridge.DisplayPIErrMsg("Invalid EComponent object.");
+				Gf.DisplayPIErrMsg("Invalid EComponent object.");
 				result = false;
 			}
 			GC.KeepAlive(this);
 			return result;
+		}
+
+		private unsafe CGCComponent* GetCompRef()
+		{
+			return Module1.DocGetComp(Module1.GetCurrentJob(), m_nCompNum);
 		}
 
 		protected virtual void Dispose([MarshalAs(UnmanagedType.U1)] bool disposing)

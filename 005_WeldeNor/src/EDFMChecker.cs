@@ -135,7 +135,7 @@ public unsafe partial class EDFMChecker : IDisposable
 		}
 
 		if ( !bDone )
-                        CamBridge.DisplayPIErrMsg("Error running function Execute()");
+                        Gf.DisplayPIErrMsg("Error running function Execute()");
 	}
 
 
@@ -326,7 +326,7 @@ public unsafe partial class EDFMChecker : IDisposable
                 // Only a null pointer is detected; a pointer already released by cleanup is not.
                 if ( m_mrcPtr == null)
                 {
-                        CamBridge.DisplayPIErrMsg("Invalid EDFMChecker object.");
+                        Gf.DisplayPIErrMsg("Invalid EDFMChecker object.");
                         bValid = false;
                 }//if
 
@@ -340,6 +340,12 @@ public unsafe partial class EDFMChecker : IDisposable
                 {
                         Cleanup_DFMChecker();
                 }
+        }
+
+        unsafe private void Cleanup_DFMChecker()
+        {
+                Module1.DisposeBdfmChecker(m_mrcPtr, 1);
+                m_mrcPtr = null;
         }
 
         public void Dispose()

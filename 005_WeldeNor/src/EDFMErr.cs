@@ -38,6 +38,12 @@ public unsafe partial class EDFMErr : IDisposable
 
         }//EDFMErr
 
+        unsafe public EDFMErr(EDFMErr eErr)
+        {
+                PlugInDFMError* pError = (PlugInDFMError*)Module1.@new(312ul);
+                m_errPtr = (pError != null) ? Module1.PlugInDFMError_assigopt(pError, eErr.m_errPtr) : null;
+        }
+
         /// <summary>
         /// An invalid source yields a fresh, independently allocated error rather than null.
         /// </summary>
@@ -240,7 +246,7 @@ public unsafe partial class EDFMErr : IDisposable
 		{
                 if ( m_errPtr == null )
                 {
-                        CamBridge.DisplayPIErrMsg("Invalid EDFMErr object.");
+                        Gf.DisplayPIErrMsg("Invalid EDFMErr object.");
                         bValid = false;
                 }//if
 		}//unsafe
@@ -263,6 +269,12 @@ public unsafe partial class EDFMErr : IDisposable
                 {
                         Clean_DFMErr();
                 }
+        }
+
+        unsafe private void Clean_DFMErr()
+        {
+                Module1.DisposePlugInDfmError(m_errPtr, 1);
+                m_errPtr = null;
         }
 
 

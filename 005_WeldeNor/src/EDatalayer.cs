@@ -351,6 +351,14 @@ public class EDatalayer : IDatalayer, IDisposable
 
                         return nNum;
                 } //PadAperNum
+                set
+                {
+                        // The tool (from 1) the pads made next get.
+                        if ( invalidate() )
+                        {
+                                unsafe { Module1.SetLyrPadAperNum( Module1.Getlayer( Module1.Getgeager(), (uint)m_nId ), value - 1 ); }
+                        }
+                }
         }
 
         public virtual int TraceAperNum
@@ -370,6 +378,14 @@ public class EDatalayer : IDatalayer, IDisposable
 
                         return nNum;
                 } //TraceAperNum
+                set
+                {
+                        // The tool (from 1) the traces, arcs, boxes and texts made next get.
+                        if ( invalidate() )
+                        {
+                                unsafe { Module1.SetLyrTrAperNum( Module1.Getlayer( Module1.Getgeager(), (uint)m_nId ), value - 1 ); }
+                        }
+                }
 
         }
 
@@ -650,7 +666,7 @@ public class EDatalayer : IDatalayer, IDisposable
                 // show host error message 12.
                 if ( id < 0 || id > 1536)
                 {
-                        CamBridge.DisplayPIErrMsg(12);
+                        Gf.DisplayPIErrMsg(12);
                         bValid = false;
                 }//if
 
@@ -679,6 +695,195 @@ public class EDatalayer : IDatalayer, IDisposable
 
 
 
+
+        public virtual string Name
+        {
+                get
+                {
+                        string sName = null;
+                        if (invalidate())
+                        {
+                                unsafe { sName = Module1.GetLayerName(Module1.Getlayer(Module1.Getgeager(), (uint)m_nId)); }
+                        }
+                        return sName;
+                }
+                set
+                {
+                        if (invalidate())
+                        {
+                                unsafe { Module1.SetLayerName(Module1.Getlayer(Module1.Getgeager(), (uint)m_nId), value); }
+                        }
+                }
+        }
+
+        /// <summary>
+        /// The group text that selects this one layer by its place ("P2.1", "U.3", "H.1"); setting it
+        /// binds the wrapper to the first layer the text selects (no layer leaves the id unchanged).
+        /// </summary>
+        public virtual string LayerGroupText
+        {
+                get
+                {
+                        string sText = null;
+                        if (invalidate())
+                        {
+                                unsafe { sText = Module1.GetLayerGroupText(Module1.Getlayer(Module1.Getgeager(), (uint)m_nId)); }
+                        }
+                        return sText;
+                }
+                set
+                {
+                        unsafe { LayerID = Module1.LayerGroupNthId(Module1.Getgeager(), value, 1); }
+                }
+        }
+
+        // Layer facts.
+
+        /// <summary>The file the layer was loaded from ("" for a layer made in the editor).</summary>
+        public virtual unsafe string FileName
+        {
+                get { return invalidate() ? Module1.GetLyrFileName(Module1.Getlayer(Module1.Getgeager(), (uint)m_nId)) : null; }
+        }
+
+        /// <summary>An identifier that stays with the layer while it is moved or renamed.</summary>
+        public virtual unsafe string GUID
+        {
+                get { return invalidate() ? Module1.GetLyrGuid(Module1.Getlayer(Module1.Getgeager(), (uint)m_nId)) : null; }
+        }
+
+        /// <summary>The text the editor shows for the layer: its name.</summary>
+        public virtual string TextDescription
+        {
+                get { return Name; }
+        }
+
+        /// <summary>
+        /// The layer's number in its area: for a data layer (type PHYSICAL) its physical layer, for a
+        /// hole/rout (ROUT) or unassigned (UNASSIGNED) layer its position there; 0 for an invalid id.
+        /// </summary>
+        public virtual unsafe int GetPhysicalLayerNum(ref GCB_LAYER_TYPE eType)
+        {
+                if (!invalidate())
+                        return 0;
+                int type;
+                int num = Module1.GetLyrPhysNum(Module1.Getlayer(Module1.Getgeager(), (uint)m_nId), &type);
+                eType = (GCB_LAYER_TYPE)type;
+                return num;
+        }
+
+        /// <summary>True when parts lie on the layer.</summary>
+        public virtual unsafe bool IsPartLayer()
+        {
+                return invalidate() && Module1.LyrHasParts(Module1.Getlayer(Module1.Getgeager(), (uint)m_nId)) != 0;
+        }
+
+        /// <summary>
+        /// Gives the layer tool list nList (from 1, as ToolListNum reads it). The list's kind follows
+        /// the layer (aperture list, or rack on a hole/rout layer), and a list too short for the
+        /// layer's tools is left so, whatever eAction asks.
+        /// </summary>
+        public virtual unsafe PI_ERR SetToolList(GCB_TOOL_LIST_TYPE eType, int nList, GCB_TOO_FEW_TOOLS_ACTION eAction)
+        {
+                if (!invalidate())
+                        return PI_ERR.BAD_OBJECT;
+                return Gf.PlugInErrVal(Module1.SetLyrToolList(Module1.Getlayer(Module1.Getgeager(), (uint)m_nId), nList));
+        }
+
+        /// <summary>Takes the layer and its data out of the job. bNoPrompt: the stand-in never asks.</summary>
+        public virtual unsafe PI_ERR Unload(bool bNoPrompt = true)
+        {
+                if (!invalidate())
+                        return PI_ERR.BAD_OBJECT;
+                return Gf.PlugInErrVal(Module1.UnloadLayer(Module1.Getlayer(Module1.Getgeager(), (uint)m_nId)));
+        }
+
+        // New features, in job units. The layer's current tools are used: PadAperNum for pads,
+        // TraceAperNum for traces, arcs, boxes and texts. What is made comes marked.
+
+        /// <summary>A pad at x,y. nShape (pad shape or polarity choice) keeps the aperture's own.</summary>
+        public virtual PI_ERR CreatePad(EDistance x, EDistance y, int nShape = 0)
+        {
+                return CreatePad(x.Value, y.Value, nShape);
+        }
+
+        public virtual unsafe PI_ERR CreatePad(double x, double y, int nShape = 0)
+        {
+                if (!invalidate())
+                        return PI_ERR.BAD_OBJECT;
+                return Gf.PlugInErrVal(Module1.LayerCreatePad(Module1.Getlayer(Module1.Getgeager(), (uint)m_nId), x, y, nShape));
+        }
+
+        /// <summary>A trace from x1,y1 to x2,y2. nMode (how it joins the marked set) has nothing to choose here.</summary>
+        public virtual unsafe PI_ERR CreateTrace(EDistance x1, EDistance y1, EDistance x2, EDistance y2, int nMode = 0)
+        {
+                if (!invalidate())
+                        return PI_ERR.BAD_OBJECT;
+                return Gf.PlugInErrVal(Module1.LayerCreateTrace(Module1.Getlayer(Module1.Getgeager(), (uint)m_nId), x1.Value, y1.Value, x2.Value, y2.Value, nMode));
+        }
+
+        /// <summary>An arc about xc,yc from x1,y1 to x2,y2 in direction eDir.</summary>
+        public virtual unsafe PI_ERR CreateArc(EDistance xc, EDistance yc, EDistance x1, EDistance y1, EDistance x2, EDistance y2, GCB_DIRECTION eDir)
+        {
+                if (!invalidate())
+                        return PI_ERR.BAD_OBJECT;
+                return Gf.PlugInErrVal(Module1.LayerCreateArc(Module1.Getlayer(Module1.Getgeager(), (uint)m_nId), xc.Value, yc.Value, x1.Value, y1.Value, x2.Value, y2.Value, eDir == GCB_DIRECTION.CW ? 1 : 0));
+        }
+
+        /// <summary>
+        /// The outline of the box with corners x1,y1 and x2,y2, as four traces in direction eDir. The
+        /// stand-in draws square corners whatever eType and dSize (chamfer or corner radius) ask.
+        /// </summary>
+        public virtual unsafe PI_ERR CreateBox(EDistance x1, EDistance y1, EDistance x2, EDistance y2, GCB_DIRECTION eDir, GCB_BOX_TYPE eType, EDistance dSize)
+        {
+                if (!invalidate())
+                        return PI_ERR.BAD_OBJECT;
+                return Gf.PlugInErrVal(Module1.LayerCreateBox(Module1.Getlayer(Module1.Getgeager(), (uint)m_nId), x1.Value, y1.Value, x2.Value, y2.Value, eDir == GCB_DIRECTION.CW ? 1 : 0, (int)eType, dSize.Value));
+        }
+
+        /// <summary>
+        /// The text sText from x,y, dHeight high, turned by dRotation degrees, mirrored when bMirror,
+        /// each character dWidthRatio * dHeight wide. The stand-in keeps no font, stroke width
+        /// (dLineWidth) or spacing (dSpacing); bOption has nothing to choose here.
+        /// </summary>
+        public virtual unsafe PI_ERR CreateText(string sText, EDistance x, EDistance y, EDistance dHeight, double dRotation, bool bMirror, GCB_FONT eFont,
+                                                bool bOption, EDistance dLineWidth, double dWidthRatio, double dSpacing)
+        {
+                if (!invalidate())
+                        return PI_ERR.BAD_OBJECT;
+                return Gf.PlugInErrVal(Module1.LayerCreateText(Module1.Getlayer(Module1.Getgeager(), (uint)m_nId), sText, x.Value, y.Value, dHeight.Value, dRotation, bMirror ? 1 : 0, dWidthRatio));
+        }
+
+        /// <summary>Adds a step-and-repeat copy of the layer's data at offset dx,dy under eCond, marked when bMarked.</summary>
+        public virtual unsafe PI_ERR AddStepAndRepeat(GCB_STEP_AND_REPEAT_CONDITION eCond, double dx, double dy, bool bMarked)
+        {
+                if (!invalidate())
+                        return PI_ERR.BAD_OBJECT;
+                return Gf.PlugInErrVal(Module1.LayerAddStepRepeat(Module1.Getlayer(Module1.Getgeager(), (uint)m_nId), (int)eCond, dx, dy, bMarked ? 1 : 0));
+        }
+
+        /// <summary>The bounds of the layer's data with its tools' sizes (all 0 for an empty layer).</summary>
+        public virtual ERect GetLayerExtents()
+        {
+                return Extents(0);
+        }
+
+        /// <summary>The bounds of the centre lines of the layer's data, leaving out the tools' sizes.</summary>
+        public virtual ERect CenterLineExtents()
+        {
+                return Extents(1);
+        }
+
+        private unsafe ERect Extents(int bCenterLine)
+        {
+                ERect rct = new ERect();
+                if (invalidate())
+                {
+                        double* ext = stackalloc double[4];
+                        Module1.GetLyrExtents(Module1.Getlayer(Module1.Getgeager(), (uint)m_nId), bCenterLine, ext);
+                        rct.Set(ext[0], ext[1], ext[2], ext[3]);
+                }
+                return rct;
+        }
 }//EDatalayer.cs
 
 } //namespace WeldeNor

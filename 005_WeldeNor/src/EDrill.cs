@@ -56,6 +56,39 @@ namespace WeldeNor
 				GC.KeepAlive(this);
 				return eDistance;
 			}
+			set
+			{
+				if (this.invalidate())
+				{
+					Module1.DrillSetFeed(this.m_pDrill, value.Value);
+				}
+				GC.KeepAlive(this);
+			}
+		}
+
+		/// <summary>
+		/// The drill's diameter in the job's units.
+		/// </summary>
+		public virtual unsafe EDistance Diam
+		{
+			get
+			{
+				EDistance eDistance = new EDistance();
+				if (this.invalidate())
+				{
+					eDistance.Value = Module1.DrillGetDiam(this.m_pDrill);
+				}
+				GC.KeepAlive(this);
+				return eDistance;
+			}
+			set
+			{
+				if (this.invalidate())
+				{
+					Module1.DrillSetDiam(this.m_pDrill, value.Value);
+				}
+				GC.KeepAlive(this);
+			}
 		}
 
 		public virtual unsafe int Spindle
@@ -70,6 +103,14 @@ namespace WeldeNor
 				GC.KeepAlive(this);
 				return result;
 			}
+			set
+			{
+				if (this.invalidate())
+				{
+					Module1.DrillSetSpindle(this.m_pDrill, value);
+				}
+				GC.KeepAlive(this);
+			}
 		}
 
 		public virtual unsafe int TCode
@@ -83,6 +124,14 @@ namespace WeldeNor
 				}
 				GC.KeepAlive(this);
 				return result;
+			}
+			set
+			{
+				if (this.invalidate())
+				{
+					Module1.ToolSetCode((CGCApertureOrDrillTool*)this.m_pDrill, (uint)value);
+				}
+				GC.KeepAlive(this);
 			}
 		}
 
@@ -152,11 +201,16 @@ namespace WeldeNor
 			// Valid only for drill 1..16384 in rack 1..128 with a non-null pointer.
 			if (nDrillNum <= 0 || nDrillNum > 16384 || nRackNum <= 0 || nRackNum > 128 || m_pDrill == null)
 			{
-				CamBridge.DisplayPIErrMsg("Invalid EDrill object.");
+				Gf.DisplayPIErrMsg("Invalid EDrill object.");
 				result = false;
 			}
 			GC.KeepAlive(this);
 			return result;
+		}
+
+		private unsafe CGCDrill* GetDrillRef()
+		{
+			return Module1.DocGetDrill(Module1.GetCurrentJob(), m_nRackNum, m_nDrillNum);
 		}
 
 		protected virtual void Dispose([MarshalAs(UnmanagedType.U1)] bool disposing)

@@ -17,6 +17,8 @@ namespace WeldeNor
         /// EGCDefaultFilePathLast equals the count of real entries, so it can bound a loop or size
         /// an array over the path types and must stay one past the highest.
         /// </summary>
-        EGCDefaultFilePathLast = 11
+        EGCDefaultFilePathLast = 11,
+        // The consumers' spelling (006): the job's work folder.
+        dfpJOB_WKP = EGCDefaultFilePathJob
     }
 }

@@ -35,6 +35,12 @@ namespace WeldeNor
             GC.KeepAlive(this);
         }
 
+        public ENetCompareErr(ENetCompareErr eErr)
+        {
+            PlugInNetCompareError* pMem = (PlugInNetCompareError*)Module1.@new(80ul);
+            m_errPtr = (pMem != null) ? Module1.PlugInNetCompareError_assigopt(pMem, eErr.m_errPtr) : null;
+        }
+
         #endregion
 
         #region Public Methods
@@ -155,7 +161,7 @@ namespace WeldeNor
 
             if (m_errPtr == null)
             {
-                CamBridge.DisplayPIErrMsg("Invalid ENetCompareErr object.");
+                Gf.DisplayPIErrMsg("Invalid ENetCompareErr object.");
                 b = false;
             }
 
@@ -178,6 +184,12 @@ namespace WeldeNor
             {
                 ReleaseNative();
             }
+        }
+
+        void ReleaseNative()
+        {
+            Module1.DisposePlugInNetCompareError(m_errPtr, 1);
+            m_errPtr = null;
         }
 
         public void Dispose()

@@ -35,6 +35,12 @@ namespace WeldeNor
             m_errPtr = pList;
             GC.KeepAlive(this);
         }
+
+        public ENetCompareErrList()
+        {
+            PlugInNetCompareErrorList* pMem = (PlugInNetCompareErrorList*)Module1.@new(56ul);
+            m_errPtr = (pMem != null) ? Module1.fou(pMem, Module1.PlugInNetCompareErrorList_default()) : null;
+        }
         #endregion
 
         #region Public Methods
@@ -275,7 +281,7 @@ namespace WeldeNor
 
             if (m_errPtr == null)
             {
-                CamBridge.DisplayPIErrMsg("Invalid ENetCompareErrList object.");
+                Gf.DisplayPIErrMsg("Invalid ENetCompareErrList object.");
                 b = false;
             }
 
@@ -294,6 +300,12 @@ namespace WeldeNor
             {
                 ReleaseNative();
             }
+        }
+
+        void ReleaseNative()
+        {
+            Module1.DisposePlugInNetCompareErrorList(m_errPtr, 1);
+            m_errPtr = null;
         }
 
         public void Dispose()

@@ -141,7 +141,7 @@ namespace WeldeNor
 				if (this.invalidate())
 				{
 					double value = 0.0;
-					long uIntForm = Module1.PackageGetHeight(this.m_pPackage);
+					long uIntForm = Module1.PackageGetLeadHeight(this.m_pPackage);
 					value = Module1.ConvertUIntToDistance(Module1.GetCurrentJob(), uIntForm);
 					eDistance.Value = value;
 				}
@@ -188,11 +188,16 @@ namespace WeldeNor
 			// Valid only for package 1..16384 with a non-null pointer.
 			if (m_pPackage == null || num <= 0 || num > 16384)
 			{
-				CamBridge.DisplayPIErrMsg("Invalid EPackage object.");
+				Gf.DisplayPIErrMsg("Invalid EPackage object.");
 				result = false;
 			}
 			GC.KeepAlive(this);
 			return result;
+		}
+
+		private unsafe CGCPackage* GetPackageRef()
+		{
+			return Module1.DocGetPackage(Module1.GetCurrentJob(), m_nPackageNum);
 		}
 
 		protected virtual void Dispose([MarshalAs(UnmanagedType.U1)] bool disposing)

@@ -26,7 +26,7 @@ namespace WeldeNor
         {
             if ((nlyrId < 0) || (nlyrId > 1536))
             {
-                CamBridge.DisplayPIErrMsg(12);
+                Gf.DisplayPIErrMsg(12);
             }
             // A non-null rectangle that fails IsValid() leaves m_pR null, so the list is then
             // invalid rather than covering the whole layer.
@@ -129,7 +129,7 @@ namespace WeldeNor
         {
             if ((nlyrId < 0) || (nlyrId > 1536))
             {
-                CamBridge.DisplayPIErrMsg(12);
+                Gf.DisplayPIErrMsg(12);
             }
             PadIterator* iterBuffer = (PadIterator*)Module1.@new(56uL);
             bool iterDone = false;
@@ -244,7 +244,7 @@ namespace WeldeNor
         /// <summary>
         /// The pad iterator is passed as a point iterator for the coordinate calls.
         /// </summary>
-        public virtual unsafe double PointX
+        public virtual unsafe double x
         {
             get
             {
@@ -266,7 +266,7 @@ namespace WeldeNor
             }
         }
 
-        public virtual unsafe double PointY
+        public virtual unsafe double y
         {
             get
             {
@@ -289,11 +289,20 @@ namespace WeldeNor
         }
 
         /// <summary>
-        /// Tool numbers are 1-based here and 0-based natively, so tool 1 is stored as 0. There is
-        /// no getter.
+        /// Tool numbers are 1-based here and 0-based natively, so tool 1 is stored as 0.
         /// </summary>
         public virtual unsafe int PadToolNum
         {
+            get
+            {
+                int result = 0;
+                if (invalidate())
+                {
+                    result = Module1.BlockGetIndex((NativeBlockAlpha*)m_pR) + 1;
+                }
+                GC.KeepAlive(this);
+                return result;
+            }
             set
             {
                 if (invalidate())
@@ -417,6 +426,98 @@ namespace WeldeNor
                 }
                 GC.KeepAlive(this);
             }
+        }
+
+        public virtual unsafe bool IsMarked
+        {
+            [return: MarshalAs(UnmanagedType.U1)]
+            get
+            {
+                bool result = false;
+                if (invalidate())
+                {
+                    result = Module1.BlockIsMarked((NativeBlockAlpha*)m_pR) != 0;
+                }
+                GC.KeepAlive(this);
+                return result;
+            }
+            [param: MarshalAs(UnmanagedType.U1)]
+            set
+            {
+                if (invalidate())
+                {
+                    Module1.BlockSetMarked((NativeBlockAlpha*)m_pR, (byte)(value ? 1u : 0u));
+                }
+                GC.KeepAlive(this);
+            }
+        }
+
+        /// <summary>
+        /// Deletes the current pad from its layer; the next Next() moves to the pad after it.
+        /// </summary>
+        public virtual unsafe void DeleteThisPad()
+        {
+            if (invalidate())
+            {
+                Module1.PadDelete(m_pR);
+            }
+            GC.KeepAlive(this);
+        }
+
+        public virtual unsafe ERect GetPadExtents()
+        {
+            ERect result = new ERect();
+            if (invalidate())
+            {
+                double* ext = stackalloc double[4];
+                Module1.PadGetExtents(m_pR, ext);
+                result.Set(ext[0], ext[1], ext[2], ext[3]);
+            }
+            GC.KeepAlive(this);
+            return result;
+        }
+
+        /// <summary>
+        /// Sets user attribute sName of the current pad to sValue, adding it when the pad has none
+        /// of that name.
+        /// </summary>
+        public virtual unsafe void SetPointUserAttribute(string sName, string sValue)
+        {
+            if (invalidate())
+            {
+                Module1.PadSetUserAttr(m_pR, sName, sValue);
+            }
+            GC.KeepAlive(this);
+        }
+
+        /// <summary>
+        /// True, with its value, when the current pad has user attribute sName.
+        /// </summary>
+        [return: MarshalAs(UnmanagedType.U1)]
+        public virtual unsafe bool GetPointUserAttribute(string sName, out string sValue)
+        {
+            sValue = null;
+            if (invalidate())
+            {
+                sValue = Module1.PadGetUserAttr(m_pR, sName);
+            }
+            GC.KeepAlive(this);
+            return sValue != null;
+        }
+
+        /// <summary>
+        /// True, with its value, when the pad's nth (1-based) user attribute is called sName.
+        /// </summary>
+        [return: MarshalAs(UnmanagedType.U1)]
+        public virtual unsafe bool GetPointUserNthAttribute(int nthAttribute, string sName, out string sValue)
+        {
+            sValue = null;
+            if (invalidate())
+            {
+                sValue = Module1.PadGetNthUserAttr(m_pR, nthAttribute, sName);
+            }
+            GC.KeepAlive(this);
+            return sValue != null;
         }
 
         public virtual unsafe void SetPointBooleanAttribute(int nAttribute, [MarshalAs(UnmanagedType.U1)] bool bValue)
@@ -704,7 +805,7 @@ namespace WeldeNor
             bool result = true;
             if (m_pR == null)
             {
-                CamBridge.DisplayPIErrMsg("Invalid PadRef object");
+                Gf.DisplayPIErrMsg("Invalid PadRef object");
                 result = false;
             }
             GC.KeepAlive(this);
@@ -720,6 +821,14 @@ namespace WeldeNor
             {
                 ReleaseNative();
             }
+        }
+
+        private unsafe void ReleaseNative()
+        {
+            Module1.delete(m_pR, 56uL);
+            Module1.delete(m_pGCRct, 16uL);
+            m_pR = null;
+            m_pGCRct = null;
         }
 
         public void Dispose()

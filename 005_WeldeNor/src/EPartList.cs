@@ -29,6 +29,14 @@ namespace WeldeNor
             }
         }
 
+        private unsafe void jpx()
+        {
+            Module1.delete(m_pR, 56ul);
+            Module1.delete(m_pGCRct, 16ul);
+            m_pR = null;
+            m_pGCRct = null;
+        }
+
         /// <summary>
         /// Builds an iterator over the parts on layer nlyrId, optionally limited to rct and to
         /// marked parts; the accepted layer range is 0 to 1536 inclusive.
@@ -39,7 +47,7 @@ namespace WeldeNor
             {
                 // The error message is shown, but construction still goes on with the given layer
                 // id.
-                CamBridge.DisplayPIErrMsg(12);
+                Gf.DisplayPIErrMsg(12);
             }
             // A null rectangle means the whole layer; a rectangle that is not valid leaves m_pR
             // null, so every later call reports an invalid object.
@@ -331,7 +339,7 @@ namespace WeldeNor
         /// <summary>
         /// The iterator is read through its point view to get the X position of the current part.
         /// </summary>
-        public virtual unsafe double PositionX
+        public virtual unsafe double x
         {
             get
             {
@@ -355,9 +363,9 @@ namespace WeldeNor
         }
 
         /// <summary>
-        /// The iterator is read through its point view, like PositionX.
+        /// The iterator is read through its point view, like x.
         /// </summary>
-        public virtual unsafe double PositionY
+        public virtual unsafe double y
         {
             get
             {
@@ -667,7 +675,7 @@ namespace WeldeNor
             {
                 if (invalidate())
                 {
-                    Module1.gpy(m_pR, (short)value);
+                    Module1.PartSetValUnits2(m_pR, (short)value);
                 }
 
                 GC.KeepAlive(this);
@@ -817,6 +825,117 @@ namespace WeldeNor
         }
 
         /// <summary>
+        /// Places the iterator before the first part, so the next Next() lands on the first one.
+        /// </summary>
+        public virtual unsafe void GoBeforeFirst()
+        {
+            if (invalidate())
+            {
+                Module1.BlockGoBeforeFirst((NativeBlockAlpha*)m_pR);
+            }
+            GC.KeepAlive(this);
+        }
+
+        public virtual unsafe bool IsMarked
+        {
+            [return: MarshalAs(UnmanagedType.U1)]
+            get
+            {
+                bool marked = false;
+                if (invalidate())
+                {
+                    marked = (Module1.BlockIsMarked((NativeBlockAlpha*)m_pR) != 0) ? true : false;
+                }
+                GC.KeepAlive(this);
+                return marked;
+            }
+            [param: MarshalAs(UnmanagedType.U1)]
+            set
+            {
+                if (invalidate())
+                {
+                    Module1.BlockSetMarked((NativeBlockAlpha*)m_pR, value ? (byte)1 : (byte)0);
+                }
+                GC.KeepAlive(this);
+            }
+        }
+
+        public virtual unsafe string RefDes
+        {
+            get
+            {
+                string refdes = string.Empty;
+                if (invalidate())
+                {
+                    refdes = Module1.PartGetRefDes(m_pR);
+                }
+                GC.KeepAlive(this);
+                return refdes;
+            }
+        }
+
+        /// <summary>
+        /// The part number: the name of the part's component (BOM entry).
+        /// </summary>
+        public virtual unsafe string PartNumber
+        {
+            get
+            {
+                string partnum = string.Empty;
+                if (invalidate())
+                {
+                    partnum = Module1.PartGetPartNumber(m_pR);
+                }
+                GC.KeepAlive(this);
+                return partnum;
+            }
+        }
+
+        public virtual unsafe string PackageName
+        {
+            get
+            {
+                string name = string.Empty;
+                if (invalidate())
+                {
+                    name = Module1.PartGetPackageName(m_pR);
+                }
+                GC.KeepAlive(this);
+                return name;
+            }
+        }
+
+        public virtual unsafe string PackageAliasName
+        {
+            get
+            {
+                string alias = string.Empty;
+                if (invalidate())
+                {
+                    alias = Module1.PartGetPackageAlias(m_pR);
+                }
+                GC.KeepAlive(this);
+                return alias;
+            }
+        }
+
+        /// <summary>
+        /// The part's extents: its package body about the part's point, turned by its rotation.
+        /// </summary>
+        public virtual unsafe ERect GetPartExtents()
+        {
+            ERect rect = new ERect();
+            if (invalidate())
+            {
+                double* ext = stackalloc double[4];
+                Module1.PartGetExtents(m_pR, ext);
+                rect.Set(ext[0], ext[1], ext[2], ext[3]);
+            }
+            GC.KeepAlive(this);
+            return rect;
+        }
+
+        /// <summary>
         /// The native call runs for nPinNum, but this method returns 0 whatever the pin number is.
         /// </summary>
         public virtual unsafe int GetPartPinShape(int nPinNum)
@@ -893,7 +1012,7 @@ namespace WeldeNor
             bool status = true;
             if (m_pR == null)
             {
-                CamBridge.DisplayPIErrMsg("Invalid PartRef object");
+                Gf.DisplayPIErrMsg("Invalid PartRef object");
                 status = false;
             }
             GC.KeepAlive(this);

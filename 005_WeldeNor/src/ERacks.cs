@@ -21,6 +21,11 @@ namespace WeldeNor
             return new ERack(nth);
         }
 
+        public ERack Rack(int nth)
+        {
+            return new ERack(nth);
+        }
+
         #endregion
     }
 }

@@ -163,7 +163,7 @@ namespace WeldeNor
             {
                 if (invalidate())
                 {
-                    Module1.gpd(m_pSR, value);
+                    Module1.StepRepeatSetYOffset(m_pSR, value);
                 }
 
                 GC.KeepAlive(this);
@@ -226,6 +226,21 @@ namespace WeldeNor
             return status;
         }
 
+        /// <summary>
+        /// Moves to the next entry; false past the last one.
+        /// </summary>
+        [return: MarshalAs(UnmanagedType.U1)]
+        public unsafe bool Next()
+        {
+            bool status = false;
+            if (invalidate())
+            {
+                status = Module1.StepRepeatNext(m_pSR) == 1;
+            }
+            GC.KeepAlive(this);
+            return status;
+        }
+
         [return: MarshalAs(UnmanagedType.U1)]
         public unsafe bool Original()
         {
@@ -249,7 +264,7 @@ namespace WeldeNor
             var m_pSR1 = m_pSR;
             if ((m_pSR1 == null) || (Module1.gpn(m_pSR1) == 0))
             {
-                CamBridge.DisplayPIErrMsg("Invalid step and repeate object.");
+                Gf.DisplayPIErrMsg("Invalid step and repeate object.");
                 value = false;
             }
 
@@ -266,6 +281,12 @@ namespace WeldeNor
             {
                 jpy();
             }
+        }
+
+        private unsafe void jpy()
+        {
+            Module1.delete(m_pSR, 48ul);
+            m_pSR = null;
         }
 
         public void Dispose()

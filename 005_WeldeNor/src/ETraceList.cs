@@ -28,7 +28,7 @@ namespace WeldeNor
             // The upper bound is exclusive here (1536 is rejected), while EPadList accepts 1536.
             if ((nlyrId < 0) || (nlyrId >= 1536))
             {
-                CamBridge.DisplayPIErrMsg(12);
+                Gf.DisplayPIErrMsg(12);
             }
             // A non-null rectangle that fails IsValid() creates no iterator at all, so m_pR stays
             // null and later calls report an invalid object instead of falling back to the whole
@@ -139,7 +139,7 @@ namespace WeldeNor
         {
             if ((nlyrId < 0) || (nlyrId >= 1536))
             {
-                CamBridge.DisplayPIErrMsg(12);
+                Gf.DisplayPIErrMsg(12);
             }
             // Runs even after the range check above has failed, because that check only shows a
             // message.
@@ -657,6 +657,62 @@ namespace WeldeNor
             return result;
         }
 
+        public virtual unsafe bool IsMarked
+        {
+            [return: MarshalAs(UnmanagedType.U1)]
+            get
+            {
+                bool result = false;
+                if (invalidate())
+                {
+                    result = Module1.LineIsMarked((NativeBlockBeta*)m_pR) != 0;
+                }
+                GC.KeepAlive(this);
+                return result;
+            }
+            [param: MarshalAs(UnmanagedType.U1)]
+            set
+            {
+                if (invalidate())
+                {
+                    Module1.LineSetMarked((NativeBlockBeta*)m_pR, (byte)(value ? 1u : 0u));
+                }
+                GC.KeepAlive(this);
+            }
+        }
+
+        /// <summary>
+        /// The trace's extents: its ends (and the part of its circle an arc sweeps) grown by half its
+        /// aperture's width.
+        /// </summary>
+        public virtual unsafe ERect GetTraceExtents()
+        {
+            ERect result = new ERect();
+            if (invalidate())
+            {
+                double* ext = stackalloc double[4];
+                Module1.LineGetExtents(m_pR, ext);
+                result.Set(ext[0], ext[1], ext[2], ext[3]);
+            }
+            GC.KeepAlive(this);
+            return result;
+        }
+
+        /// <summary>
+        /// True, with its value, when the trace's nth (1-based) user attribute is called sName.
+        /// </summary>
+        [return: MarshalAs(UnmanagedType.U1)]
+        public virtual unsafe bool GetLineUserNthAttribute(int nthAttribute, string sName, out string sValue)
+        {
+            sValue = null;
+            if (invalidate())
+            {
+                sValue = Module1.LineGetNthUserAttr(m_pR, nthAttribute, sName);
+            }
+            GC.KeepAlive(this);
+            return sValue != null;
+        }
+
         /// <summary>
         /// The native count is narrowed to int.
         /// </summary>
@@ -784,7 +840,7 @@ namespace WeldeNor
             bool result = true;
             if (m_pR == null)
             {
-                CamBridge.DisplayPIErrMsg("Invalid LineRef object");
+                Gf.DisplayPIErrMsg("Invalid LineRef object");
                 result = false;
             }
             GC.KeepAlive(this);
@@ -801,6 +857,14 @@ namespace WeldeNor
             {
                 ReleaseNative();
             }
+        }
+
+        private unsafe void ReleaseNative()
+        {
+            Module1.delete(m_pR, 56uL);
+            Module1.delete(m_pGCRct, 16uL);
+            m_pR = null;
+            m_pGCRct = null;
         }
 
         public void Dispose()

@@ -32,6 +32,18 @@ namespace WeldeNor
         POEX = 12,
         POIN = 13,
         END = 14,
+        // The consumers' spellings (003/006), by name and use; gcbAPR_* take the values of the same calls in ClsAct_CreatePinNew.vb,
+        // gTYPE_SQUARE the octagon of the same calls there (ClsAct_CreatePHS.vb), and the square spellings passed a width and a height are rectangles.
+        GCB_ROUND = ROUND, GCB_APER_ROUND = ROUND, GCB_APER_TYPE_ROUND = ROUND, GCB_APT_ROUND = ROUND, GCB_AT_ROUND = ROUND, GCBAT_ROUND = ROUND,
+        GCBD_APER_ROUND = ROUND, GCBD_AT_ROUND = ROUND, NONSTD_CIRCLE = ROUND, RoundAper = ROUND, gcbApertureTypeRound = ROUND, gTYPE_DRILL = ROUND,
+        GCB_OCTAGON = OCTAGON, GCBAT_SQUARE = SQUARE, GCBD_APER_SQUARE = SQUARE, gTYPE_OVAL = OBLONG,
+        GCB_RECT = RECTANGLE, GCB_APER_RECT = RECTANGLE, GCB_APER_TYPE_RECTANGLE = RECTANGLE, GCBD_APER_RECTANGLE = RECTANGLE, Rectangular = RECTANGLE,
+        gcbApertureTypeRectangular = RECTANGLE, gTYPE_RECTANGLE = RECTANGLE, NONSTD_BOX = RECTANGLE, GCB_APER_FLASH_AUTO_CROSSHAIR = RECTANGLE,
+        GCB_AT_SQUARE = RECTANGLE, GCB_NC_Square = RECTANGLE,
+        GCB_AT_DONUT = DONUT, GCBAT_DONUT = DONUT, ROUND_DONUT = DONUT, gcbApertureTypeDonut = DONUT,
+        CUSTOM_APER = CUSTOM, CustomApertype = CUSTOM, GCAT_CUSTOM = CUSTOM, GCBD_CUSTOM = CUSTOM, GCB_APER_CUSTOM = CUSTOM, GCB_AT_CUSTOM_FILE = CUSTOM,
+        GCB_APER_FLASH_USHAPE_BYUSER = CUSTOM, GCB_CU_FontList = CUSTOM, gcbApertureTypeCustomSymbol = CUSTOM,
+        gcbAPR_SQUARE = ROUND, gcbAPR_DONUT = OCTAGON, gcbAPR_RECTANGLE = SQUARE, gTYPE_SQUARE = OCTAGON,
     }
 
     public enum GCB_ASR_TYPE : int
@@ -58,6 +70,8 @@ namespace WeldeNor
         SIMPLE = 0,
         CHAMFER = 1,
         ROUND = 2,
+        // The consumers' spellings (003/006); every caller draws a plain box with corner size 0.
+        GCB_STANDARD = SIMPLE, GCB_LINE = SIMPLE, GCBD_BOX_OUTLINE = SIMPLE, BOX_TYPE_OUTLINE = SIMPLE, GCB_BOX_CORNER = SIMPLE,
     }
 
     public enum GCB_CAP_TYPE : int
@@ -116,6 +130,12 @@ namespace WeldeNor
         /// </summary>
         MAX_COLOR_CODE = 255,
         BAD_COLOR_INDEX = -1,
+        // The consumers' spellings (006); navy is taken as BLUE and olive as BROWN (dark yellow).
+        CGC_COLOR_BLUE = BLUE, COLOR_BLUE = BLUE, GCBLUE = BLUE, GCB_BLUE = BLUE, GCB_CLR_BLUE = BLUE, GCB_COLOR_BLUE = BLUE, GCB_COLOR_NAVY = BLUE,
+        GCB_CLR_GREEN = GREEN, GCB_COLOR_GREEN = GREEN, DARK_GREEN = GREEN, GCB_COLOR_CYAN = CYAN,
+        COLOR_RED = RED, GCB_CLR_RED = RED, GCB_COLOR_RED = RED, GCRED = RED,
+        CGC_COLOR_BROWN = BROWN, GCB_BROWN = BROWN, GCB_COLOR_OLIVE = BROWN,
+        CGC_COLOR_YELLOW = YELLOW, COLOR_YELLOW = YELLOW, GCB_COLOR_YELLOW = YELLOW, gcyellow = YELLOW, COLOR_WHITE = WHITE,
     }
 
     public enum GCB_CPAD_PATTERN : int
@@ -131,6 +151,8 @@ namespace WeldeNor
         PADS = 0,
         TRACES = 1,
         BOTH_PADS_AND_TRACES = 2,
+        // The consumers' spelling (006): the custom aperture is taught from the whole layer, pads and the box traces.
+        GCB_DATUM_DATATYPE_MM = BOTH_PADS_AND_TRACES,
     }
 
     public enum GCB_DFM_CATEGORY : int
@@ -249,6 +271,8 @@ namespace WeldeNor
     {
         CCW = 0,
         CW = 1,
+        // The consumers' spellings (003/006); positive is counterclockwise, right-turning clockwise.
+        GCB_CW = CW, GCB_DIR_CW = CW, GCB_RIGHT = CW, GCB_CCW = CCW, DIR_CCW = CCW, GCBD_DIR_POSITIVE = CCW,
     }
 
     public enum GCB_DRAW_STYLE : int
@@ -259,6 +283,10 @@ namespace WeldeNor
         MIX_COLORS = 3,
         DIRECTIONAL_DISPLAY = 4,
         PANEL = 5,
+        // The consumers' spellings (004); all-filled is the normal display, the silhouette and outline styles have no
+        // counterpart and take new values (004 switches on all six, so they must differ).
+        GCBDS_ALLFILLED = NORMAL, GCBDS_FILLSILHOUETTE = 6, GCBDS_FILLSELECTEDSILHOUETTE = 7, GCBDS_OUTLINEALL = 8, GCBDS_OUTLINESELECTED = 9,
+        GCBDS_OUTLINESILHOUETTE = 10,
     }
 
     public enum GCB_EDIT_MODE : int
@@ -271,6 +299,8 @@ namespace WeldeNor
         TRACES = 1,
         BOTH = 2,
         LAYERS = 3,
+        // The consumers' spellings (003): border traces are drawn in TRACES mode, step-and-repeat copies are moved in LAYERS mode.
+        GCB_EM_EDIT_MODE_GERBER_BORDER = TRACES, GCB_EM_EDIT_MODE_GENERIC = LAYERS,
     }
 
     public enum GCB_FILE_EXISTS_ACTION : int
@@ -375,6 +405,10 @@ namespace WeldeNor
         /// expecting every value to be named.
         /// </summary>
         TTF_TOT = 40,
+        // The consumers' spellings (006); a three-way font choice (dialog index 0, 1, 2) maps to NORMAL, FONT2, FONT3.
+        GCB_F_Default = NORMAL, GCB_FONT_NORMAL = NORMAL, GCB_FONT_GCB = NORMAL, GCBF_STROKE = NORMAL, GCB_FT_STANDARD = NORMAL,
+        GCB_FONT_CURRENT = NORMAL, ADVANCED_PCB = NORMAL, GCB_FT_UPPER_CASE = FONT2, GCB_FONT_GOLD = FONT2, GCB_FT_UPPER_VARIABLE = FONT3,
+        Arial = TTF_ARIAL, GCFT_ARIAL = TTF_ARIAL, gFont_ARIAL = TTF_ARIAL, ArialBold = TTF_ARLBLK, gFont_SIMPLEX_B = TTF_DXF_SPLX,
     }
 
     public enum GCB_HOMEPLATE_PATTERN : int
@@ -402,6 +436,8 @@ namespace WeldeNor
         ALL = 0,
         MARKED = 1,
         MARKED_PANELIZED = 2,
+        // The consumers' spelling (006).
+        gcbAREA_DEFAULT = ALL,
     }
 
     public enum GCB_LAYER_EDIT_STATUS : int
@@ -409,6 +445,25 @@ namespace WeldeNor
         HIDE = 0,
         VIEW = 1,
         EDIT = 2,
+        INVISIBLE = HIDE,
+        // The consumers' spellings (003/004/006): off/none/hidden hide the layer; read-only, display, locked, static and
+        // unmarked leave it visible; work, on, editable, active and marked make it editable.
+        EditOff = HIDE, GCB_EDIT_OFF = HIDE, GCB_LAYER_EDIT_OFF = HIDE, GCB_LAYER_EDIT_STATUS_OFF = HIDE, gEDIT_OFF = HIDE, gcbMakeOff = HIDE,
+        GCB_LAYER_EDIT_NONE = HIDE, GCB_LES_NONE = HIDE, GCB_LES_NONE_LAYER = HIDE, GCBD_LES_NONE = HIDE, GCLE_INVISIBLE = HIDE, HIDDEN = HIDE,
+        gcbLAYER_EDIT_STATUS_NOT_VISIBLE = HIDE,
+        GCBD_LAYER_READONLY = VIEW, GCBD_LES_READ_ONLY = VIEW, CGC_LAYER_EDIT_STATUS_READONLY = VIEW, GCB_LAYER_EDIT_READONLY = VIEW,
+        GCB_EDIT_VIEWONLY = VIEW, gcbLAYER_EDIT_STATUS_VIEW_ONLY = VIEW, GCB_LAYER_EDIT_STATUS_VIEW = VIEW, GCB_LAYER_EDIT_STATUS_VIEW_ONLY = VIEW,
+        GCB_LAYER_EDIT_STATUS_DISPLAY_ONLY = VIEW, GCB_LAYER_EDIT_STATUS_MARK_VIEW = VIEW, GCB_LAYER_EDIT_SHOW = VIEW, gcbVISIBLE = VIEW,
+        GCB_LYR_AVAILABLE = VIEW, GCB_LES_LOCKED = VIEW, GCB_LAYER_EDIT_STATIC = VIEW, ELS_PERM = VIEW, GCBFINISHEDITLAYER = VIEW, GCB_DONTCARE = VIEW,
+        GCB_EDIT_STATUS_AMBIGUOUS = VIEW, GCB_EDITSTATUS_UNMARKED = VIEW, EDIT_UNMARKED = VIEW, LAYER_EDIT_NOTEDIT = VIEW,
+        EditNew = EDIT, EDIT_MARKED = EDIT, GCBD_LAYER_WRITEENABLED = EDIT, GCB_LAYER_EDIT_WITHIN_RANGE = EDIT, GCB_LAYER_EDIT_ALL = EDIT,
+        GCB_EDITSTATUS_EDITABLE = EDIT, GCB_EDIT_ON = EDIT, GCB_EDIT_ON_USE_NEW_LAYERS = EDIT, GCB_LAY_WORK = EDIT, GCB_LAY_WORK_NO_DISP = EDIT,
+        GCB_LES_UNLOCKED = EDIT, GCB_WORKANDDONTCARE = EDIT, LAYER_EDIT_NOW = EDIT, gcbLAYER_EDIT_STATUS_FULLY_EDITABLE = EDIT, GCBD_LES_EDITABLE = EDIT,
+        GCB_EDIT_STATUS_EDITABLE = EDIT, GCB_LES_CURRENT_LAYER = EDIT, gEDIT_ON = EDIT, gcbMakeWork = EDIT, GCB_EDIT_EDITABLE = EDIT,
+        GCB_LAYER_EDIT_CHANGE = EDIT, GCB_LES_EDITABLE = EDIT, GCB_LES_ON = EDIT, GCBLES_ACTIVE = EDIT, GCBLES_EDITABLE = EDIT, GCB_LAYER_EDITING = EDIT,
+        GCB_LAYER_EDIT_STATUS_BOARD = EDIT, GCB_LAYER_EDIT_STATUS_WORK = EDIT, GCB_LAYER_EDIT_WRITABLE = EDIT, GCB_LES_ETCH = EDIT,
+        GCB_LYR_EDITABLE = EDIT, GCLE_SELECTABLE = EDIT, SIGNAL_LAYER = EDIT, UNLOCKED = EDIT, gcbEDITABLE = EDIT, gcbLAYER_EDIT_SINGLE = EDIT,
+        gsSET_WORK_LAYERS = EDIT,
     }
 
     public enum GCB_LAYER_PLATING : int
@@ -416,8 +471,10 @@ namespace WeldeNor
         PLATED = 0,
         UNPLATED = 1,
         MIXED_PLATED = 2,
+        PLATED_TOP = PLATED,
+        PLATED_BOTTOM = 3,
         /// <summary>
-        /// The error value 23 is well outside the valid 0 to 2, so a range check rejects it.
+        /// The error value 23 is well outside the valid 0 to 3, so a range check rejects it.
         /// </summary>
         ERR_BAD_PLATING = 23,
     }
@@ -431,6 +488,11 @@ namespace WeldeNor
         /// Error value 22 lies outside the valid 0 to 2, like the plating error code 23.
         /// </summary>
         ERR_BAD_POLARITY = 22,
+        // The consumers' spellings (006); power/ground planes are negative. gcbPOS_POLARITY stands where ClsAct_CreatePinNew.vb has
+        // NEGATIVE (and ClsAct_CreatePHS.vb gPOLARITY_NEGATIVE) in the same calls, so it is NEG despite its name.
+        GCB_LAYER_POSITIVE = POS, GCBD_LP_POSITIVE = POS, GCB_LP_POSITIVE = POS, GCB_POS = POS, GCB_POS_POLARITY = POS, gcbPositivePolarity = POS,
+        GCB_LAYER_NEGATIVE = NEG, NEGATIVE = NEG, GCBD_LP_NEGATIVE = NEG, GCBLP_NEGATIVE = NEG, GCB_LP_NEGATIVE = NEG, GCLP_NEGATIVE = NEG,
+        NegativeLayer = NEG, gPOLARITY_NEGATIVE = NEG, GCB_PWRGND = NEG, gcbPOS_POLARITY = NEG,
     }
 
     public enum GCB_LAYER_TYPE : int
@@ -443,6 +505,11 @@ namespace WeldeNor
         UNASSIGNED = 2,
         ROUT = 0,
         UNLOADED = -1,
+        // The consumers' spellings (003/004): data/geometry layers are PHYSICAL, drill data ROUT, other and fabrication layers
+        // UNASSIGNED, unknown or invalid UNLOADED.
+        GCB_LAYER_TYPE_PHYSICAL = PHYSICAL, gcbDataLayer = PHYSICAL, GCBLT_GEOM = PHYSICAL, GCBLT_CMPS = PHYSICAL, PHL_LAYER_TYPE_CAD_XY = PHYSICAL,
+        GCB_LAYER_TYPE_UNASSIGNED = UNASSIGNED, gcbLayerTypeOther = UNASSIGNED, GCBLT_OTHER = UNASSIGNED, PHL_LAYER_TYPE_FAB = UNASSIGNED,
+        gcbDrillRoutLayer = ROUT, GCBLT_ATTR = ROUT, gcbLayerEnumsInvalid = UNLOADED, PHL_LAYER_TYPE_UNKNOWN = UNLOADED,
     }
 
     public enum GCB_LOADED_DATA_ACTION : int
@@ -649,5 +716,32 @@ namespace WeldeNor
         BOTTOM = 1,
         INNER = 2,
         NONE = 3,
+        // The consumers' spellings (003/004/006); component side is TOP, solder side BOTTOM. Per the same calls elsewhere,
+        // GCB_PHYSLAYER_SIDE_BOTH marks inner layers, and the pair NON_/ELECTRICAL_LAYER of ClsAct_CreatePinNew.vb stands for TOP/BOTTOM.
+        GCB_PHYSLAYER_SIDE_TOP = TOP, GCB_SIDE_TOP = TOP, GCB_PHYSLAYER_SIDE_FRONT = TOP, GCPHYSSIDE_TOP = TOP, GCB_PLS_TOP = TOP,
+        GCB_PHYSLAYER_COMPONENT = TOP, GCB_PHYSLAYER_TOP = TOP, gcbPHYSLAYER_SIDE_TOP = TOP, GCBD_PLS_TOP = TOP, GCB_PS_TOP = TOP, GCB_TOP = TOP,
+        PHL_SIDE_TOP = TOP, TopOrIn1Side = TOP, NON_ELECTRICAL_LAYER = TOP,
+        GCB_PHYSLAYER_SIDE_BOT = BOTTOM, GCB_PHYSLAYER_SIDE_BACK = BOTTOM, GCB_PHYSLAYER_SOLDER = BOTTOM, GCB_SIDE_BOTTOM = BOTTOM,
+        GCPHYSSIDE_BOTTOM = BOTTOM, SolderSide = BOTTOM, BOT = BOTTOM, GCB_PS_BOTTOM = BOTTOM, gcbPHYSLAYER_SIDE_BOTTOM = BOTTOM,
+        GCBD_PLS_BOTTOM = BOTTOM, GCB_BOTTOM = BOTTOM, GCB_PHYSLAYER_BOTTOM = BOTTOM, GCB_PLS_BOT = BOTTOM, GCB_PLS_BOTTOM = BOTTOM,
+        PHL_SIDE_BOTTOM = BOTTOM, ELECTRICAL_LAYER = BOTTOM,
+        GCBD_PLS_INNER = INNER, GCB_PS_INNER = INNER, InnerSide = INNER, GCB_PHYSLAYER_SIDE_INNER = INNER, B_A_INS_LAYER = INNER, GCB_PLS_INNER = INNER,
+        gcbPHYSLAYER_SIDE_INNER = INNER, GCB_PHYSLAYER_INTERNAL = INNER, GCPHYSSIDE_INNER = INNER, GCB_PHYSLAYER_SIDE_BOTH = INNER,
+        GCB_PHYSLAYER_SIDE_NONE = NONE, gcbTOP_AND_BOT_PHYSLAYER_SIDE = NONE, GCB_PHYSLAYER_BOTH = NONE,
+    }
+
+    /// <summary>
+    /// Constants that 006 ClsAct_CreateJobNo.vb imports; it takes GCB_POL_OPTION from here for the third argument of
+    /// EDatalayer.CreatePad.
+    /// </summary>
+    public static class GCConst
+    {
+        public enum GCB_POL_OPTION : int
+        {
+            /// <summary>
+            /// Dark, the pad's own polarity: the 0 that every other CreatePad call in 006 passes.
+            /// </summary>
+            GCB_POL_OPTION_DARK = 0,
+        }
     }
 }

@@ -2,6 +2,11 @@ namespace WeldeNor
 {
     public class Globals
     {
+        /// <summary>
+        /// Orientation 0 (no rotation), as 006 passes it to EDatalayer.CreatePad.
+        /// </summary>
+        public const int Orient0 = 0;
+
         public static unsafe GCB_EDIT_MODE GCBEDITMODE
         {
             get
@@ -46,7 +51,7 @@ namespace WeldeNor
                         Module1.hew(Module1.fsu(), 3);
                         break;
                     default:
-                        CamBridge.DisplayPIErrMsg("Invalid Edit Mode.");
+                        Gf.DisplayPIErrMsg("Invalid Edit Mode.");
                         break;
                 }
             }
@@ -70,7 +75,7 @@ namespace WeldeNor
                 }
                 else
                 {
-                    CamBridge.DisplayPIErrMsg(5);
+                    Gf.DisplayPIErrMsg(5);
                 }
             }
         }

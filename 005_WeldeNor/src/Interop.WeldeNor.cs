@@ -208,7 +208,7 @@ namespace WeldeNor
             if(invalidate())
                 nFail= Module1.PlugInDFMErrorList_updateToGWK(m_errPtr);
 
-            PI_ERR eError = CamBridge.PlugInErrVal(nFail);
+            PI_ERR eError = Gf.PlugInErrVal(nFail);
             GC.KeepAlive(this);
 
             return eError;
@@ -220,7 +220,7 @@ namespace WeldeNor
             if(invalidate())
                 nFail= Module1.PlugInDFMErrorList_acquireAllErrs(m_errPtr);
 
-            PI_ERR eError = CamBridge.PlugInErrVal(nFail);
+            PI_ERR eError = Gf.PlugInErrVal(nFail);
             GC.KeepAlive(this);
 
             return eError;
@@ -231,7 +231,7 @@ namespace WeldeNor
             if(invalidate())
                 nFail= Module1.PlugInDFMErrorList_acquireCheckers(m_errPtr, (uint)nCheckID);
 
-            PI_ERR eError = CamBridge.PlugInErrVal(nFail);         
+            PI_ERR eError = Gf.PlugInErrVal(nFail);         
             GC.KeepAlive(this);
             
             return eError;
@@ -285,7 +285,7 @@ namespace WeldeNor
                     (int)(nCategory)
                     );
 
-            PI_ERR eError = CamBridge.PlugInErrVal(nFail);
+            PI_ERR eError = Gf.PlugInErrVal(nFail);
             GC.KeepAlive(this);
             
             return eError;
@@ -313,7 +313,7 @@ namespace WeldeNor
             bool ret = true;
             if(null==m_errPtr)
             {
-                CamBridge.DisplayPIErrMsg("Invalid EDFMErrList object.");
+                Gf.DisplayPIErrMsg("Invalid EDFMErrList object.");
                 ret = false;
             }
             GC.KeepAlive(this);
@@ -329,6 +329,12 @@ namespace WeldeNor
             {
                 ReleaseNative();
             }
+        }
+
+        unsafe private void ReleaseNative()
+        {
+            Module1.DisposePlugInDfmErrorList(m_errPtr, 1);
+            m_errPtr = null;
         }
 
         public void Dispose()

@@ -5,6 +5,9 @@ using System.IO;
 using System.Reflection;
 using System.Xml;
 
+[assembly: System.Runtime.CompilerServices.InternalsVisibleTo("Host")]
+[assembly: System.Runtime.CompilerServices.InternalsVisibleTo("WeldeNor.Tests")]
+
 namespace WeldeNor
 {
     partial class PluginBuilder
@@ -78,7 +81,70 @@ namespace WeldeNor
 
             }
 
+            // The loaded commands become the map ExecutePlugin runs.
+            ApppluginMap = pluginsDict2;
             return pluginsDict2;
+        }
+
+        /// <summary>
+        /// A new instance of the plug-in class in the assembly; null when it holds none. The
+        /// command code is the assembly file, optionally followed by ",ClassName" to pick one of
+        /// several plug-ins, matched as GetClassReference matches names.
+        /// </summary>
+        static IGCPlugin GetPlugin(string pluginFilePath, string assemblyFile)
+        {
+            string[] code = assemblyFile.Split(',');
+            Assembly assembly = Assembly.LoadFrom(Path.Combine(pluginFilePath, code[0].Trim()));
+            foreach (Type type in assembly.GetTypes())
+            {
+                if (type.IsClass && !type.IsAbstract && typeof(IGCPlugin).IsAssignableFrom(type)
+                    && (code.Length < 2 || type.FullName.EndsWith("." + code[1].Trim())))
+                {
+                    return (IGCPlugin)Activator.CreateInstance(type);
+                }
+            }
+            return null;
+        }
+
+        [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
+        public static unsafe bool LoadRealWinform(string msdllpath, string msFormName, int HWDParent, tagRECT* pRct) {
+            string dllPath;
+            if (System.String.IsNullOrWhiteSpace(msdllpath)) {
+                dllPath = "C:\\GC2010\\Debug\\ExtensionsA\\winformEbd.dll";
+            }
+            else {
+                dllPath = msdllpath;
+            }
+            System.Reflection.Assembly a = default(System.Reflection.Assembly);
+            if (System.String.IsNullOrWhiteSpace(msdllpath)) {
+                a = System.Reflection.Assembly.GetExecutingAssembly();
+            }
+            else {
+                a = System.Reflection.Assembly.LoadFile(dllPath);
+            }
+            string formName;
+            if (System.String.IsNullOrWhiteSpace(msFormName)) {
+                formName = " winformEbd.UserControl1";
+            }
+            else {
+                formName = msFormName;
+            }
+            System.Type t = a.GetType(formName);
+            if ((t == null)) {
+                return false;
+            }
+            System.Windows.Forms.Form o = ((System.Windows.Forms.Form)(System.Activator.CreateInstance(t)));
+            // A nonzero handle makes the form owned by that window; Control.FromHandle returns
+            // null for a window not created by Windows Forms, which leaves the dialog without an
+            // owner.
+            if ((HWDParent != 0)) {
+                System.Windows.Forms.IWin32Window owner = System.Windows.Forms.Control.FromHandle(new System.IntPtr(HWDParent));
+                o.ShowDialog(owner);
+            }
+            else {
+                o.ShowDialog();
+            }
+            return true;
         }
 
         /// <summary>

@@ -46,41 +46,37 @@ namespace WeldeNor
 
     public class EDistance : IDisposable
     {
-        private int m_lid;
+        private double m_dValue;
 
         public EDistance(EDistance d)
         {
-            // A copy takes the same id, so the original and the copy both read the same native
-            // distance.
-            this.m_lid = d.m_lid;
+            // A copy takes the same value; later changes to either one do not reach the other.
+            this.m_dValue = d.m_dValue;
         }
 
         public EDistance()
         {
-            this.m_lid = 0;
+            this.m_dValue = 0.0;
+        }
+
+        public EDistance(double d)
+        {
+            this.m_dValue = d;
         }
 
         private unsafe void dtor()
         {
         }
 
-        public virtual unsafe double Value
+        public virtual double Value
         {
             get
             {
-                double result;
-                try
-                {
-                    // The id is widened to long to match the native call's parameter.
-                    long toGdistanceObj = (long)this.m_lid;
-                    result = global::Module1.GdistanceDValue(global::Module1.CreateGLObj(), toGdistanceObj);
-                }
-                finally
-                {
-                    // This keeps the wrapper reachable until the native call has returned.
-                    GC.KeepAlive(this);
-                }
-                return result;
+                return this.m_dValue;
+            }
+            set
+            {
+                this.m_dValue = value;
             }
         }
 
@@ -108,7 +104,7 @@ namespace WeldeNor
 
         public EPoint(EPoint p)
         {
-            // Each coordinate gets a new EDistance that holds the same id as the source, not a
+            // Each coordinate gets a new EDistance that holds the same value as the source, not a
             // shared reference to the source's EDistance object.
             this.m_pdx = new EDistance(p.m_pdx);
             this.m_pdy = new EDistance(p.m_pdy);
@@ -116,7 +112,7 @@ namespace WeldeNor
 
         public EPoint(EDistance pdx, EDistance pdy)
         {
-            // The passed distances are copied by id, so later reassigning pdx or pdy does not
+            // The passed distances are copied by value, so later changing pdx or pdy does not
             // change this point.
             this.m_pdx = new EDistance(pdx);
             this.m_pdy = new EDistance(pdy);
@@ -200,6 +196,11 @@ namespace WeldeNor
         /// does nothing when it is null.
         /// </summary>
         private unsafe global::PlugInRect* m_pRct;
+
+        public unsafe ERect()
+        {
+            this.m_pRct = global::Module1.GLABSRECTSInit((global::PlugInRect*)global::Module1.@new(24UL));
+        }
 
         private unsafe void dtor()
         {
@@ -443,7 +444,7 @@ namespace WeldeNor
             bool result = true;
             if (this.m_pRct == null)
             {
-                CamBridge.DisplayPIErrMsg("ERect object is NULL");
+                Gf.DisplayPIErrMsg("ERect object is NULL");
                 result = false;
             }
             GC.KeepAlive(this);

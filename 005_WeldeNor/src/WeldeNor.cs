@@ -28,7 +28,24 @@ namespace WeldeNor
 		/// This is one past the highest kind, 21, so valid kinds are 0 to 21. Names are listed out
 		/// of numeric order, and a new kind needs this raised.
 		/// </summary>
-		RANGE_END = 22
+		RANGE_END = 22,
+		// The consumers' spellings (004/006), by name and by the kind each caller handles: copper (inner/outer, "board", "plating",
+		// "rout") is SIGNAL, mask SOLDERMASK, silk/legend SILKSCREEN, and the fourth printed kind of 006 ("sai", plug hole) has no
+		// counterpart and is OTHER, as GCB_PT_OTHER; INNER_/BOTTOM_/TOP_/SIGNAL_LAYER of ClsAct_CreatePinNew.vb follow ClsAct_CreatePin.vb.
+		GCB_LAYER_SIGNAL = SIGNAL, GCBD_PLT_SIGNAL = SIGNAL, GCB_PHYSLAYER_SIGNAL = SIGNAL, GCB_PHYSLAYER_TYPE_SIGNAL = SIGNAL, GCB_PLT_ELECTRICAL = SIGNAL,
+		GCB_PT_SIGNAL = SIGNAL, GCB_SIGNAL = SIGNAL, GCB_PHYSLAYER_BOARD = SIGNAL, GCB_PHYSLAYER_PLATING = SIGNAL, GCB_PLT_BASE = SIGNAL,
+		GCPHYSTYPE_ROUT = SIGNAL, RoutingLayer = SIGNAL, TYPE_COMPONENT = SIGNAL, GCB_PHYSLAYER_TYPE_COMP = SIGNAL,
+		gcbPHYSLAYER_SOLDER_JOINT = SIGNAL, INNER_LAYER = SIGNAL,
+		GCB_LAYER_SOLDERMASK = SOLDERMASK, GCB_PHYSLAYER_MASK = SOLDERMASK, GCB_PHYSLAYER_SOLDERMASK = SOLDERMASK, GCB_PHYSLAYER_TYPE_MASK = SOLDERMASK,
+		GCB_PLT_MASK = SOLDERMASK, GCB_PLT_SOLDER_MASK = SOLDERMASK, GCPHYSTYPE_SOLDMASK = SOLDERMASK, gcbPHYSLAYER_SOLDER_MASK = SOLDERMASK,
+		SOLDER = SOLDERMASK, GCB_PT_DRILL_CONTACT = SOLDERMASK, BOTTOM_LAYER = SOLDERMASK,
+		SILK = SILKSCREEN, GCB_LAYER_SILKSCREEN = SILKSCREEN, GCB_PHYSLAYER_LEGEND = SILKSCREEN, GCB_PHYSLAYER_SILK = SILKSCREEN,
+		GCB_PHYSLAYER_TYPE_SILKSCREEN = SILKSCREEN, GCB_PLT_SILK = SILKSCREEN, GCB_PLT_SILK_SCREEN = SILKSCREEN, GCB_PT_SILKSCREEN_SMT = SILKSCREEN,
+		GCPHYSTYPE_SILKSCREEN = SILKSCREEN, gcbPHYSLAYER_SILK_SCREEN = SILKSCREEN, TOP_LAYER = SILKSCREEN,
+		GCB_PHYSLAYER_SAI = OTHER, GCB_PLT_EXTERNAL = OTHER, GCPHYSTYPE_PLUG_HOLE = OTHER, GCB_PHYSLAYER_TYPE_COMPONENT = OTHER,
+		gcbPHYSLAYER_COMPONENT = OTHER, SIGNAL_LAYER = OTHER, GCB_LAYER_VCUT = OTHER, GCB_PT_OTHER = OTHER, GCB_PLT_SOLD = OTHER,
+		GCB_PHYSLAYER_SILKSCREEN = OTHER,
+		GCB_PHYSLAYER_LAMINATE = LAMINATE, GCB_PHYSLAYER_OUTLINE = OUTLINE, gcbOUTLINE = OUTLINE, gcbBOM = PARTS
 	}
 
 	/// <summary>
@@ -177,7 +194,9 @@ namespace WeldeNor
 		MX = 4,
 		MY = 5,
 		R90MX = 6,
-		R90MY = 7
+		R90MY = 7,
+		// The consumers' spelling (003): an unrotated, unmirrored copy.
+		GCB_OFF = R0
 	}
 
 	public enum GCB_TEACH_DATUM
@@ -222,7 +241,13 @@ namespace WeldeNor
 		RACK,
 		PROBETABLE,
 		BOM,
-		PACKAGELIST
+		PACKAGELIST,
+		// The consumers' spellings (003/006): lists taken from EALists are ALIST, from ERacks RACK; CAD-XY (part) layers use the BOM.
+		GCBD_TLT_SINGLE = RACK, GCBD_TOOLLIST_EXCELLON = RACK, GCBTL_DRILL = RACK, gcbDRILLTOOL = RACK, TOOL_LIST_CAD_XY = BOM,
+		ABOVE_MISC_INFO_TOOL_LIST = ALIST, AperList = ALIST, BASIC = ALIST, CGC_TOOL_LIST_SYSTEM = ALIST, GCBD_TOOLLIST_GERBER = ALIST,
+		GCBTOOLLIST = ALIST, GCB_FROMTABLE = ALIST, GCB_TLT_APER = ALIST, GCB_TLT_PANEL = ALIST, GCB_TLT_PRIMARY = ALIST, GCB_TOOL_LIST_CREATED = ALIST,
+		GCB_TOOL_LIST_TYPE_SMD = ALIST, GCB_TOOL_PUNCH = ALIST, GCB_TOOL_TABLE_ALL_TOOLS = ALIST, HOLE_TOOL = ALIST, TOOL_LIST_ACTIVE = ALIST,
+		TOOL_LIST_CUSTOM = ALIST, TOOL_LIST_NC = ALIST, gcbOwnToolList = ALIST, gttATTRIBUTE_LIST = ALIST
 	}
 
 	public enum GCB_TOO_FEW_TOOLS_ACTION
@@ -230,7 +255,13 @@ namespace WeldeNor
 		OK = 1,
 		TERMINATE_SCRIPT = 1001,
 		ASK_USER = 1002,
-		ADD_TOOLS = 11
+		ADD_TOOLS = 11,
+		// The consumers' spellings (006): add/create/insert/append ADD_TOOLS, skip/none/any OK, fail/error TERMINATE_SCRIPT.
+		AddTools = ADD_TOOLS, CGC_TOO_FEW_TOOLS_ACTION_ADD_ROUND_PADSTACK = ADD_TOOLS, CREATE_TOOL = ADD_TOOLS, GCBFINDANDCREATEMISSINGTOOLS = ADD_TOOLS,
+		GCBD_TFTA_INSERT_AT_MARKERS = ADD_TOOLS, GCB_TFTA_ADD_CYCLIC = ADD_TOOLS, GCB_TOO_FEW_ADD_REPEAT_TOOLS = ADD_TOOLS,
+		GCB_TOO_FEW_TOOLS_ACTION_CREATE_TOOLS = ADD_TOOLS, TOO_FEW_TOOLS_APPEND = ADD_TOOLS, gcbToolListTooFewToolsCreateMissingTools = ADD_TOOLS,
+		gaANY = OK, GCB_TOO_FEW_SKIP = OK, GCBD_TFTA_AUTO_ALIGN = OK, GCB_DO_NOTHING_OR_SCALE = OK, DRILL_ANY_WAY = OK, GCB_DONTADDNEWHOLE = OK,
+		GCB_TFTA_EmptyUsed = OK, TOO_FEW_NONE = OK, FAIL_INSUFF_TOOLS = TERMINATE_SCRIPT, GCB_TFTA_VERIFY_RUN_ERROR = TERMINATE_SCRIPT
 	}
 
 	public enum GCB_TRACE_ATTRIBUTE_TYPE
@@ -261,7 +292,12 @@ namespace WeldeNor
 		/// <summary>
 		/// This equals the count of units, 4, and is not itself a unit.
 		/// </summary>
-		ENDRANGE
+		ENDRANGE,
+		// The consumers' spellings (003/006). gUNITS_INCHES and the "current" spellings stand where other files set units 2 for
+		// cursor reads and small fixed offsets (+4, +90, +100, text 140), so they are MIL despite their names.
+		GCB_INCHES = INCH, GCB_UNITS_INCHES = INCH, gcbINCH = INCH, GCB_MM = MM, GCB_UNITS_MILLIMETERS = MM, gcbMM = MM,
+		GCB_MIL = MIL, GCB_MILS = MIL, GCU_MIL = MIL, gcbMIL = MIL, GCB_MICRONS = MCRN,
+		gUNITS_INCHES = MIL, GCBU_CURRENT = MIL, GCB_UNITS_CURRENT = MIL
 	}
 
 	public enum GCB_VENT_ANGLE
@@ -269,7 +305,9 @@ namespace WeldeNor
 		ZERO,
 		A45,
 		A90,
-		AMINUS45
+		AMINUS45,
+		// The consumers' spellings (006).
+		GCB_VENT_0 = ZERO, GCB_PERPENDICULAR = A90
 	}
 
 	public enum GCB_VENT_TYPE
@@ -278,7 +316,9 @@ namespace WeldeNor
 		CROSSHATCH,
 		DOT,
 		STARBURST,
-		NOHATCH
+		NOHATCH,
+		// The consumers' spellings (006): a boundary vent of round pads is DOT, a pattern drawn with a trace aperture HATCH.
+		GCB_VENT_USE_BOUNDARY = DOT, GCB_VENT_USE_PATTERN = HATCH
 	}
 
 	public enum GCB_ZEROSUPPRESS
@@ -642,5 +682,21 @@ namespace WeldeNor
 		/// apart, and a switch cannot have a case for both.
 		/// </summary>
 		STENCIL_BAR_EXIST = 165
+	}
+
+	/// <summary>
+	/// Units as 006 Frm_SetCuArea.vb names them. Inches is units 2 (MIL): Frm_SetFont2.vb makes the same CreateText call
+	/// (at 1000, 1000, height 150, width 12) after setting units 2, and 150 inches would be no label.
+	/// </summary>
+	public enum GCBMultilayerUnits
+	{
+		Inches = GCB_UNITS.MIL
+	}
+
+	/// <summary>
+	/// Imported by 006 ClsAct_CreateJobNo.vb, which uses nothing from it.
+	/// </summary>
+	public static class WeldeNorMethods
+	{
 	}
 }

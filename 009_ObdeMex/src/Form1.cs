@@ -148,7 +148,13 @@ namespace ObdeMex
                 int nPixel = _ndefault;
 
                 if (string.IsNullOrEmpty((string)dataGridView2[1, i].Value)==false) {
-                    nPixel = Int32.Parse((string)dataGridView2[1, i].Value);
+                    // ParseCell only warns, so a value such as "12abc" may still be in the cell.
+                    if (Int32.TryParse((string)dataGridView2[1, i].Value, out nPixel) == false) {
+                        MessageBox.Show("Invalid input");
+                        dataGridView2.ClearSelection();
+                        dataGridView2.Rows[i].Cells[1].Selected = true;
+                        return;
+                    }
                 }
                 string[] strArrCol1 = strCell1.Split('-');
                 int nS = -1;
@@ -179,7 +185,8 @@ namespace ObdeMex
                 // Rows whose range can't be read are skipped without a message. For example, "-5"
                 // splits into "" and "5", which gives start 5 and no end, and "6-3" has its end
                 // below its start.
-                if (nS < 0 || nE < 1 || nE <= nS) {
+                // An end past 999 would overflow the table, so such a row is skipped as well.
+                if (nS < 0 || nE < 1 || nE <= nS || nE > 999) {
                     continue;
                 }
 
@@ -290,7 +297,12 @@ namespace ObdeMex
                 int nGrayLevel = _ndefault;
 
                 if (string.IsNullOrEmpty((string)dataGridView2[1, i].Value)==false) {
-                    nGrayLevel = Int32.Parse((string)dataGridView2[1, i].Value);
+                    if (Int32.TryParse((string)dataGridView2[1, i].Value, out nGrayLevel) == false) {
+                        MessageBox.Show("Invalid input");
+                        dataGridView2.ClearSelection();
+                        dataGridView2.Rows[i].Cells[1].Selected = true;
+                        return;
+                    }
                 }
 
                 string[] strArrCol1 = strCell1.Split('-');
@@ -325,7 +337,8 @@ namespace ObdeMex
                 }
                 // Unlike pixel mode, an end equal to the start is kept, so a single slot such as
                 // "7-7" or "7" works.
-                if (nS < 0 || nE < 1 || nE < nS) {
+                // An end past 998 would overflow the table, so such a row is skipped.
+                if (nS < 0 || nE < 1 || nE < nS || nE > 998) {
                     continue;
                 }
                 // A start of 0 is moved to 1, so slot 0 never comes from a range and always takes
@@ -375,10 +388,10 @@ namespace ObdeMex
             }
             Settings.Default.ColSetting3 = mysColl;
 
-            // save default pixel
+            // save default gray level, which Form1_Load reads from DefGray
             int nDefPixel = int.Parse(textBox1.Text);
             if (nDefPixel >= 0) {
-                Settings.Default.DefPixel = (UInt32)(nDefPixel);
+                Settings.Default.DefGray = nDefPixel;
             }
 
             Settings.Default.Save();
@@ -468,7 +481,7 @@ namespace ObdeMex
 
         private void ParseCell(int ncol, int nrow)
         {
-            string strFilter  = "^([0-9])$*";
+            string strFilter  = "^([0-9]+)$";
             // This pattern also accepts open forms such as "12-" and "-5", which the OK handlers
             // later skip.
             string strFilter2 = "^([0-9]*)(-[0-9]*)?$";

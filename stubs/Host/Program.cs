@@ -1,0 +1,103 @@
+// Stand-in for the host editor program (a PCB CAM editor, not rebuilt). It loads a job file into
+// the board document, reads the plug-in command list Extensions/Commands.xml through
+// PluginBuilder.GetPlugins2 and shows one menu item per command. Command line:
+//   Host.exe <job.xml>                                       the editor window with its plug-in menu
+//   Host.exe <job.xml> run <cmdid>                           runs one command
+//   Host.exe <job.xml> call <assembly> <class> <method> [arg ...]      PluginBuilder.InvokeMethod
+//   Host.exe <job.xml> callslow <assembly> <class> <method> [arg ...]  PluginBuilder.InvokeMethodSlow
+// <assembly> for call is relative to the folder of WeldeNor.dll (e.g. Extensions\CopperBalance.dll).
+// An argument is passed as an int, else a double, else a string; "_" passes null (an out argument)
+// and "a|b|c" an array (of ints when every item is one, else of strings).
+// After run and call it prints what the method returns and every argument (out values), then
+// saves the job file.
+using System;
+using System.Collections.Generic;
+using System.Globalization;
+using System.IO;
+using System.Linq;
+using System.Windows.Forms;
+using WeldeNor;
+
+namespace HostStandIn
+{
+    static class Program
+    {
+        [STAThread]
+        static unsafe int Main(string[] args)
+        {
+            if (args.Length == 0)
+            {
+                Console.Error.WriteLine("usage: Host.exe <job.xml> [run <cmdid> | call|callslow <assembly> <class> <method> [arg ...]]");
+                return 2;
+            }
+            string job = Path.GetFullPath(args[0]);
+            if (File.Exists(job)) Board.Load(job); else Board.Current = new Board { FilePath = job };
+
+            var builder = new PluginBuilder();
+            Dictionary<int, IGCPlugin> commands = PluginBuilder.GetPlugins2("Commands.xml");
+            var window = new Form { Text = "Host editor - " + Path.GetFileName(job), Width = 800, Height = 600 };
+            Editor.MainWindow = window.Handle;
+
+            if (args.Length == 1)
+            {
+                var menu = new MenuStrip();
+                var plugins = new ToolStripMenuItem("Plug-ins");
+                foreach (var command in commands)
+                {
+                    uint id = (uint)command.Key;
+                    plugins.DropDownItems.Add(command.Value.Name, null, (s, e) => builder.ExecutePlugin(Module1.Getgeager(), id));
+                }
+                var file = new ToolStripMenuItem("File");
+                file.DropDownItems.Add("Save", null, (s, e) => Board.Current.Save(job));
+                menu.Items.Add(file);
+                menu.Items.Add(plugins);
+                window.MainMenuStrip = menu;
+                window.Controls.Add(menu);
+                Application.Run(window);
+                return 0;
+            }
+
+            if (args[1] == "run" && args.Length == 3)
+            {
+                Console.WriteLine("returns: " + builder.ExecutePlugin(Module1.Getgeager(), uint.Parse(args[2])));
+            }
+            else if ((args[1] == "call" || args[1] == "callslow") && args.Length >= 5)
+            {
+                object[] values = args.Skip(5).Select(Parse).ToArray();
+                object result = args[1] == "call"
+                    ? PluginBuilder.InvokeMethod(args[2], args[3], args[4], values)
+                    : PluginBuilder.InvokeMethodSlow(args[2], args[3], args[4], values);
+                Console.WriteLine("returns: " + Show(result));
+                for (int i = 0; i < values.Length; i++)
+                    Console.WriteLine("arg " + i + ": " + Show(values[i]));
+            }
+            else
+            {
+                Console.Error.WriteLine("unknown command: " + string.Join(" ", args.Skip(1)));
+                return 2;
+            }
+            Board.Current.Save(job);
+            return 0;
+        }
+
+        static object Parse(string s)
+        {
+            if (s == "_") return null;
+            if (s.Contains("|"))
+            {
+                string[] items = s.Split('|');
+                return items.All(i => int.TryParse(i, out _)) ? (object)items.Select(int.Parse).ToArray() : items;
+            }
+            if (int.TryParse(s, NumberStyles.Integer, CultureInfo.InvariantCulture, out int i)) return i;
+            if (double.TryParse(s, NumberStyles.Float, CultureInfo.InvariantCulture, out double d)) return d;
+            return s;
+        }
+
+        static string Show(object value)
+        {
+            if (value is System.Collections.IEnumerable list && !(value is string))
+                return "[" + string.Join(", ", list.Cast<object>().Select(Show)) + "]";
+            return Convert.ToString(value, CultureInfo.InvariantCulture) ?? "null";
+        }
+    }
+}
