@@ -15,8 +15,8 @@ namespace CADXYForm.Tests
         {
             string[] sA = null; int nUnit = -1, importTag = -1; double dScale = 0; string sPath = null;
             int result = Ui.Run(() => new CADXYInput().GetCADXYResult(out sA, out nUnit, out dScale, out importTag, out sPath),
-                () => Ui.PickFile(SpaceFile),
-                () => Ui.OnForm("Import CAD-XY File: ", f =>
+                Ui.PickFile(SpaceFile),
+                Ui.OnPreview("Import CAD-XY File: ", f =>
                 {
                     Ui.Get<ComboBox>(f, "cbUnit").SelectedIndex = 1;
                     Ui.Get<TextBox>(f, "tbScale").Text = "2.5";
@@ -40,8 +40,8 @@ namespace CADXYForm.Tests
         {
             string[] sA = null; int nUnit, importTag; double dScale; string sPath;
             int result = Ui.Run(() => new CADXYInput().GetCADXYResult(out sA, out nUnit, out dScale, out importTag, out sPath),
-                () => Ui.PickFile(SpaceFile),
-                () => Ui.OnForm("Import CAD-XY File: ", f => Ui.Get<Button>(f, "btCancel").PerformClick()));
+                Ui.PickFile(SpaceFile),
+                Ui.OnPreview("Import CAD-XY File: ", f => Ui.Get<Button>(f, "btCancel").PerformClick()));
 
             Assert.Equal(0, result);
             Assert.Empty(sA);
@@ -51,7 +51,7 @@ namespace CADXYForm.Tests
         public void CommaFileKeepsQuotedCommasAndEmptyFieldsAndDropsTheHeading()
         {
             Form1 form = new Form1 { _filepath = Path.Combine(Data, "placement_comma.csv") };
-            Ui.Run(() => form.ShowDialog(), () => Ui.OnForm("CAD-XY File", f => Ui.Get<Button>(f, "btOK").PerformClick()));
+            Ui.Run(() => form.ShowDialog(), Ui.OnPreview("CAD-XY File", f => Ui.Get<Button>(f, "btOK").PerformClick()));
 
             Assert.Equal(new[] {
                 "C1|1.250|0.500|CAP 100N, 16V|C0603|90|Top|",
@@ -62,7 +62,7 @@ namespace CADXYForm.Tests
         public void FieldGridAndHeaderLinesChooseWhatIsRead()
         {
             Form1 form = new Form1 { _filepath = SpaceFile };
-            Ui.Run(() => form.ShowDialog(), () => Ui.OnForm("CAD-XY File", f =>
+            Ui.Run(() => form.ShowDialog(), Ui.OnPreview("CAD-XY File", f =>
             {
                 DataGridView fields = Ui.Get<DataGridView>(f, "dgvFields");
                 fields.Rows[3].Cells[1].Value = "5"; // part id from the package field
