@@ -151,6 +151,38 @@ public unsafe partial class EDFMErr : IDisposable
                 }
         }
 
+        /// <summary>The id of the layer the error lies on (0 for an invalid error).</summary>
+        public virtual int LayerID
+        {
+                get
+                {
+                        int nVal = 0;
+
+                        if (invalidate())
+                                nVal = Module1.get_LayerID(Module1.pluginDFMErrorGetResult(m_errPtr));
+
+                        return nVal;
+                }
+        }
+
+        /// <summary>Where the error lies, in job units.</summary>
+        public virtual EPoint PointXY
+        {
+                get
+                {
+                        EPoint p = new EPoint();
+
+                        if (invalidate())
+                        {
+                                CGCDFMResult* er = Module1.pluginDFMErrorGetResult(m_errPtr);
+                                p.X = new EDistance(Module1.get_ErrX(er));
+                                p.Y = new EDistance(Module1.get_ErrY(er));
+                        }
+
+                        return p;
+                }
+        }
+
 /** Fixed */
         public virtual bool Fixed
         {

@@ -231,6 +231,13 @@ public class EDatalayer : IDatalayer, IDisposable
 
                         return (GCB_COLOR)nColor;
                 } //TraceColor
+                set
+                {
+                        if ( invalidate() )
+                        {
+                                unsafe { Module1.SetTrLyrClr( Module1.Getlayer( Module1.Getgeager(), (uint)m_nId ), (int)value ); }
+                        }
+                }
         }
 
         public virtual GCB_COLOR PadColor
@@ -250,6 +257,13 @@ public class EDatalayer : IDatalayer, IDisposable
 
                         return (GCB_COLOR)nColor;
                 } //PadColor
+                set
+                {
+                        if ( invalidate() )
+                        {
+                                unsafe { Module1.SetPadLyrClr( Module1.Getlayer( Module1.Getgeager(), (uint)m_nId ), (int)value ); }
+                        }
+                }
         }
 
         /// <summary>
@@ -438,6 +452,13 @@ public class EDatalayer : IDatalayer, IDisposable
 
                         return (GCB_LAYER_POLARITY)nPolarity;
                 } //Polarity
+                set
+                {
+                        if ( invalidate() )
+                        {
+                                unsafe { Module1.SetLayerPolarity( Module1.Getlayer( Module1.Getgeager(), (uint)m_nId ), (int)value ); }
+                        }
+                }
 
         }
 
@@ -782,7 +803,7 @@ public class EDatalayer : IDatalayer, IDisposable
         /// the layer (aperture list, or rack on a hole/rout layer), and a list too short for the
         /// layer's tools is left so, whatever eAction asks.
         /// </summary>
-        public virtual unsafe PI_ERR SetToolList(GCB_TOOL_LIST_TYPE eType, int nList, GCB_TOO_FEW_TOOLS_ACTION eAction)
+        public virtual unsafe PI_ERR SetToolList(GCB_TOOL_LIST_TYPE eType, int nList, GCB_TOO_FEW_TOOLS_ACTION eAction = GCB_TOO_FEW_TOOLS_ACTION.OK)
         {
                 if (!invalidate())
                         return PI_ERR.BAD_OBJECT;
@@ -842,7 +863,7 @@ public class EDatalayer : IDatalayer, IDisposable
 
         /// <summary>
         /// The text sText from x,y, dHeight high, turned by dRotation degrees, mirrored when bMirror,
-        /// each character dWidthRatio * dHeight wide. The stand-in keeps no font, stroke width
+        /// each character dWidthRatio * dHeight wide, in font eFont. The stand-in keeps no stroke width
         /// (dLineWidth) or spacing (dSpacing); bOption has nothing to choose here.
         /// </summary>
         public virtual unsafe PI_ERR CreateText(string sText, EDistance x, EDistance y, EDistance dHeight, double dRotation, bool bMirror, GCB_FONT eFont,
@@ -850,7 +871,7 @@ public class EDatalayer : IDatalayer, IDisposable
         {
                 if (!invalidate())
                         return PI_ERR.BAD_OBJECT;
-                return Gf.PlugInErrVal(Module1.LayerCreateText(Module1.Getlayer(Module1.Getgeager(), (uint)m_nId), sText, x.Value, y.Value, dHeight.Value, dRotation, bMirror ? 1 : 0, dWidthRatio));
+                return Gf.PlugInErrVal(Module1.LayerCreateText(Module1.Getlayer(Module1.Getgeager(), (uint)m_nId), sText, x.Value, y.Value, dHeight.Value, dRotation, bMirror ? 1 : 0, dWidthRatio, (int)eFont));
         }
 
         /// <summary>Adds a step-and-repeat copy of the layer's data at offset dx,dy under eCond, marked when bMarked.</summary>

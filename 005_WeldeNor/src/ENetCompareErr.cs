@@ -35,6 +35,12 @@ namespace WeldeNor
             GC.KeepAlive(this);
         }
 
+        /// <summary>Wraps an error the host hands out (a list's nth error).</summary>
+        internal ENetCompareErr(PlugInNetCompareError* piErr)
+        {
+            m_errPtr = piErr;
+        }
+
         public ENetCompareErr(ENetCompareErr eErr)
         {
             PlugInNetCompareError* pMem = (PlugInNetCompareError*)Module1.@new(80ul);

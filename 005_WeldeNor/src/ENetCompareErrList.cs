@@ -181,6 +181,18 @@ namespace WeldeNor
             }
         }
 
+        /// <summary>The nth (from 1) error of the list; an invalid list gives an empty ENetCompareErr.</summary>
+        public virtual ENetCompareErr GetNthErr(int nth)
+        {
+            if (invalidate() == true)
+            {
+                ENetCompareErr err = new ENetCompareErr(Module1.PlugInNetCompareErrorList_nthErr(m_errPtr, nth - 1));
+                GC.KeepAlive(this);
+                return err;
+            }
+            return new ENetCompareErr();
+        }
+
         public virtual void RemoveErr(int nth)
         {
             if (invalidate() == true)

@@ -24,6 +24,20 @@ namespace WeldeNor
 
 		public virtual int Index => this.m_nPackageNum;
 
+		public virtual unsafe string Name
+		{
+			get
+			{
+				string result = null;
+				if (this.invalidate())
+				{
+					result = Module1.PackageGetName(this.m_pPackage);
+				}
+				GC.KeepAlive(this);
+				return result;
+			}
+		}
+
 		public virtual unsafe int PinCount
 		{
 			get

@@ -19,6 +19,12 @@ namespace WeldeNor
             }
         }
 
+        /// <summary>Number of packages in the job (numbered from 1).</summary>
+        public virtual int Count
+        {
+            get { return Module1.DocPackageCount(Module1.Getgeager()); }
+        }
+
         public static EPackage Package(int nth)
         {
             return new EPackage(nth);

@@ -549,6 +549,23 @@ namespace WeldeNor
             GC.KeepAlive(this);
         }
 
+        /// <summary>
+        /// The string of the current item when it is a text; null for a pad.
+        /// </summary>
+        public virtual unsafe string Text
+        {
+            get
+            {
+                string result = null;
+                if (invalidate())
+                {
+                    result = Module1.PadGetText(m_pR);
+                }
+                GC.KeepAlive(this);
+                return result;
+            }
+        }
+
         public virtual unsafe void DelPointAttributes()
         {
             if (invalidate())

@@ -860,6 +860,22 @@ namespace WeldeNor
             }
         }
 
+        /// <summary>
+        /// Gives the current part the component (part number) sPartNumber; when the job has none of
+        /// that name and bCreate, a copy of the part's own component under that name. False when
+        /// nothing changed.
+        /// </summary>
+        public virtual unsafe bool SetPartNumber(string sPartNumber, bool bCreate)
+        {
+            bool done = false;
+            if (invalidate())
+            {
+                done = Module1.PartSetPartNumber(m_pR, sPartNumber, bCreate ? 1 : 0) != 0;
+            }
+            GC.KeepAlive(this);
+            return done;
+        }
+
         public virtual unsafe string RefDes
         {
             get

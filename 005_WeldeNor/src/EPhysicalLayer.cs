@@ -155,6 +155,12 @@ namespace WeldeNor
 			get { return this.invalidate() ? Module1.PhysLayerGetGuid(Module1.Getgeager(), this.m_nPhyLyr) : null; }
 		}
 
+		/// <summary>The layer-group text of the physical layer's data layers ("P2").</summary>
+		public virtual string LayerGroup
+		{
+			get { return "P" + this.m_nPhyLyr; }
+		}
+
 		/// <summary>Deletes this physical layer with its data layers; the ones after it move up a number.</summary>
 		public virtual unsafe PI_ERR Delete()
 		{

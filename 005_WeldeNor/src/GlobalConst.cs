@@ -287,6 +287,8 @@ namespace WeldeNor
         // counterpart and take new values (004 switches on all six, so they must differ).
         GCBDS_ALLFILLED = NORMAL, GCBDS_FILLSILHOUETTE = 6, GCBDS_FILLSELECTEDSILHOUETTE = 7, GCBDS_OUTLINEALL = 8, GCBDS_OUTLINESELECTED = 9,
         GCBDS_OUTLINESILHOUETTE = 10,
+        // 006 ("default draw style: outline").
+        GCB_DRAW_STYLE_WIREFRAME = GCBDS_OUTLINEALL,
     }
 
     public enum GCB_EDIT_MODE : int
@@ -301,6 +303,8 @@ namespace WeldeNor
         LAYERS = 3,
         // The consumers' spellings (003): border traces are drawn in TRACES mode, step-and-repeat copies are moved in LAYERS mode.
         GCB_EM_EDIT_MODE_GERBER_BORDER = TRACES, GCB_EM_EDIT_MODE_GENERIC = LAYERS,
+        // 006 ("default editing mode: visual"): pads and traces alike.
+        GCB_EDIT_MODE_VISUALS = BOTH,
     }
 
     public enum GCB_FILE_EXISTS_ACTION : int
@@ -463,7 +467,7 @@ namespace WeldeNor
         GCB_LAYER_EDIT_CHANGE = EDIT, GCB_LES_EDITABLE = EDIT, GCB_LES_ON = EDIT, GCBLES_ACTIVE = EDIT, GCBLES_EDITABLE = EDIT, GCB_LAYER_EDITING = EDIT,
         GCB_LAYER_EDIT_STATUS_BOARD = EDIT, GCB_LAYER_EDIT_STATUS_WORK = EDIT, GCB_LAYER_EDIT_WRITABLE = EDIT, GCB_LES_ETCH = EDIT,
         GCB_LYR_EDITABLE = EDIT, GCLE_SELECTABLE = EDIT, SIGNAL_LAYER = EDIT, UNLOCKED = EDIT, gcbEDITABLE = EDIT, gcbLAYER_EDIT_SINGLE = EDIT,
-        gsSET_WORK_LAYERS = EDIT,
+        gsSET_WORK_LAYERS = EDIT, GCB_LAYER_STATUS_NEW = EDIT,
     }
 
     public enum GCB_LAYER_PLATING : int
@@ -743,5 +747,53 @@ namespace WeldeNor
             /// </summary>
             GCB_POL_OPTION_DARK = 0,
         }
+    }
+
+    // Enum types that 006 names and no enum here holds; each member is the value of the enum that means it
+    // (the callers pass them where that enum is taken, Option Strict Off).
+
+    /// <summary>EDatalayer.CreateTrace's mode (CLSMain_BelbeRix.vb): the one mode, 0.</summary>
+    public enum GCB_CREATE_TRACE_MODE : int { FROM_MARKED_SET = 0 }
+
+    /// <summary>EDatalayer.CreatePad's shape (CLSMain_BelbeRix.vb): the aperture's own, 0.</summary>
+    public enum GCB_CREATE_PAD_SHAPE : int { USE_APER_DEF = 0 }
+
+    /// <summary>ELayerGroup.SetEditStatus (Frm_SetCheckBreakHole.vb, Frm_SetCuArea.vb).</summary>
+    public enum GCBLayerEditStatus : int
+    {
+        Off = GCB_LAYER_EDIT_STATUS.HIDE, ReadOnly = GCB_LAYER_EDIT_STATUS.VIEW, Edit = GCB_LAYER_EDIT_STATUS.EDIT,
+    }
+
+    /// <summary>ELayerGroup.SetEditStatus (Frm_SetJobNo.vb).</summary>
+    public enum GCE_LAYER_EDIT_STATUS : int
+    {
+        GCD_LAYER_READ_ONLY = GCB_LAYER_EDIT_STATUS.VIEW, GCD_LAYER_EDITABLE = GCB_LAYER_EDIT_STATUS.EDIT,
+    }
+
+    /// <summary>Layer colours (Frm_SetJobNo.vb).</summary>
+    public enum GCE_COLOR : int { GCD_BLUE = GCB_COLOR.BLUE, GCD_RED = GCB_COLOR.RED, GCD_YELLOW = GCB_COLOR.YELLOW }
+
+    /// <summary>
+    /// Layer colours by use (Frm_SetCheckBreakHole.vb): the keep-out layer red as Frm_SetBar_Out.vb colours its "keepout",
+    /// the second layer red pads and yellow traces as the other preview forms colour theirs.
+    /// </summary>
+    public enum gcbColors : int
+    {
+        gcbKEEPOUT_Color = GCB_COLOR.RED, gcbComponent_Legend_Color = GCB_COLOR.RED, gcbDrill_Symbol_Color = GCB_COLOR.YELLOW,
+    }
+
+    /// <summary>EDatalayer.SetToolList's list type and too-few action (Frm_SetJobNo.vb): an aperture list, tools added.</summary>
+    public enum GCE_TOOL_LIST_TYPE : int { GCD_TOOL_LIST_STANDARD = GCB_TOOL_LIST_TYPE.ALIST }
+
+    public enum GCE_TOO_FEW_TOOLS_ACTION : int { GCD_TOO_FEW_TOOLS_ADJUST = GCB_TOO_FEW_TOOLS_ACTION.ADD_TOOLS }
+
+    /// <summary>Units as Globals.GCBUNITS takes them (Frm_SetCheckLine.vb, CLSMain_BelbeRix.vb, FrmEditPanel.vb).</summary>
+    public enum GCB_UNIT : int { GCBDU_MILLS = GCB_UNITS.MIL }
+
+    public enum GCB_GLOBAL_DISTANCE_UNITS : int { MILS = GCB_UNITS.MIL }
+
+    public enum EUnits : int
+    {
+        GCBUNIT_INCHES = GCB_UNITS.INCH, GCBUNIT_MM = GCB_UNITS.MM, GCBUNIT_MILS = GCB_UNITS.MIL, GCBUNIT_MICRONS = GCB_UNITS.MCRN,
     }
 }

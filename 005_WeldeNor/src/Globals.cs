@@ -7,6 +7,9 @@ namespace WeldeNor
         /// </summary>
         public const int Orient0 = 0;
 
+        /// <summary>Mil units as 006 Frm_SetProcess.vb sets GCBUNITS.</summary>
+        public const int GCB_UNIT_MIL = (int)GCB_UNITS.MIL;
+
         public static unsafe GCB_EDIT_MODE GCBEDITMODE
         {
             get

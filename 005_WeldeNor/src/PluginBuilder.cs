@@ -95,7 +95,18 @@ namespace WeldeNor
         {
             string[] code = assemblyFile.Split(',');
             Assembly assembly = Assembly.LoadFrom(Path.Combine(pluginFilePath, code[0].Trim()));
-            foreach (Type type in assembly.GetTypes())
+            Type[] types;
+            try
+            {
+                types = assembly.GetTypes();
+            }
+            catch (ReflectionTypeLoadException ex)
+            {
+                // Types that need an assembly this runtime lacks (WPF under Mono) are left out;
+                // the plug-in classes among the others still load.
+                types = Array.FindAll(ex.Types, t => t != null);
+            }
+            foreach (Type type in types)
             {
                 if (type.IsClass && !type.IsAbstract && typeof(IGCPlugin).IsAssignableFrom(type)
                     && (code.Length < 2 || type.FullName.EndsWith("." + code[1].Trim())))

@@ -64,6 +64,9 @@ namespace WeldeNor
             this.m_dValue = d;
         }
 
+        /// <summary>A plain number where a distance is taken (006 passes numbers to OffsetMarked, InsertBufferTo, ...).</summary>
+        public static implicit operator EDistance(double d) => new EDistance(d);
+
         private unsafe void dtor()
         {
         }

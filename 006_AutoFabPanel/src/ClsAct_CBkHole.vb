@@ -1,4 +1,6 @@
 Imports WeldeNor
+Imports AutoFabPanel.DLGV_PinMain
+Imports AutoFabPanel.DLGV_JobInfo
 
 ''' <summary>
 ''' Places one check-hole pad per rack drill beside the panel, on the first layer of the RunLayer

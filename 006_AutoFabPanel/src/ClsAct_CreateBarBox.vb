@@ -1,4 +1,5 @@
 Imports WeldeNor
+Imports AutoFabPanel.DLGV_JobInfo
 
 ''' <summary>
 ''' Draws rectangle outlines with a 10-mil round trace, around either the panel or the bed extents.

@@ -1,4 +1,5 @@
 Imports WeldeNor
+Imports AutoFabPanel.DLGV_JobInfo
 
 ''' <summary>
 ''' Fills the bed with dots, star spokes, corner stiffening lines and side lines. dedgedist carries

@@ -315,7 +315,7 @@ Public Class ClsDBAct_GetRC
                     ' Four fixed positions, read from columns tg1 to tg4 and tg1_logo to tg4_logo.
                     ' Both arrays must accept indexes 1 to 4.
                     For ipos As Integer = 1 To 4
-                        DLGV_TG.brunMao(ipos) = dbdr("tg" & ipos)
+                        DLGV_TG.TGPointCreation(ipos) = dbdr("tg" & ipos)
                         DLGV_TG.TGPointShape(ipos) = dbdr("tg" & ipos & "_logo")
                     Next
                 End If
@@ -377,7 +377,7 @@ Public Class ClsDBAct_GetRC
                     ' Five fixed marks, read from columns t1 to t5, tm1 to tm5 and tl1 to tl5. All
                     ' three arrays must accept indexes 1 to 5.
                     For ipos As Integer = 1 To 5
-                        DLGV_JobNo.MarkPcs(ipos) = dbdr("t" & ipos)
+                        DLGV_JobNo.chkPos(ipos) = dbdr("t" & ipos)
                         DLGV_JobNo.DropMirror(ipos) = dbdr("tm" & ipos)
                         DLGV_JobNo.DropLayerSide(ipos) = dbdr("tl" & ipos)
                     Next

@@ -422,10 +422,10 @@ Public Class ClsDBAct_SaveRC
         sqnumcm(DLGV_TG.DistPanel) & _
         sqnumcm(DLGV_TG.CreateSide) & _
         sqnumcm(DLGV_TG.HoleLayerMode) & _
-        sqnumcm(DLGV_TG.Item(1)) & _
-        sqnumcm(DLGV_TG.Item(2)) & _
-        sqnumcm(DLGV_TG.Item(3)) & _
-        sqnumcm(DLGV_TG.Item(4)) & _
+        sqnumcm(DLGV_TG.TGPointCreation(1)) & _
+        sqnumcm(DLGV_TG.TGPointCreation(2)) & _
+        sqnumcm(DLGV_TG.TGPointCreation(3)) & _
+        sqnumcm(DLGV_TG.TGPointCreation(4)) & _
         sqtcoma(DLGV_TG.TGPointShape(1)) & _
         sqtcoma(DLGV_TG.TGPointShape(2)) & _
         sqtcoma(DLGV_TG.TGPointShape(3)) & _
@@ -521,19 +521,19 @@ Public Class ClsDBAct_SaveRC
         sqnumcm(DLGV_JobNo.Unit) & _
         sqnumcm(DLGV_JobNo.FontHeight) & _
         sqnumcm(DLGV_JobNo.FontType) & _
-        sqnumcm(DLGV_JobNo.Item(1)) & _
+        sqnumcm(DLGV_JobNo.chkPos(1)) & _
         sqnumcm(DLGV_JobNo.DropMirror(1)) & _
         sqnumcm(DLGV_JobNo.DropLayerSide(1)) & _
-        sqnumcm(DLGV_JobNo.Item(2)) & _
+        sqnumcm(DLGV_JobNo.chkPos(2)) & _
         sqnumcm(DLGV_JobNo.DropMirror(2)) & _
         sqnumcm(DLGV_JobNo.DropLayerSide(2)) & _
-        sqnumcm(DLGV_JobNo.Item(3)) & _
+        sqnumcm(DLGV_JobNo.chkPos(3)) & _
         sqnumcm(DLGV_JobNo.DropMirror(3)) & _
         sqnumcm(DLGV_JobNo.DropLayerSide(3)) & _
-        sqnumcm(DLGV_JobNo.Item(4)) & _
+        sqnumcm(DLGV_JobNo.chkPos(4)) & _
         sqnumcm(DLGV_JobNo.DropMirror(4)) & _
         sqnumcm(DLGV_JobNo.DropLayerSide(4)) & _
-        sqnumcm(DLGV_JobNo.Item(5)) & _
+        sqnumcm(DLGV_JobNo.chkPos(5)) & _
         sqnumcm(DLGV_JobNo.DropMirror(5)) & _
         DLGV_JobNo.DropLayerSide(5) & ")"
 

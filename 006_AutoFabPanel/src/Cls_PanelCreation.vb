@@ -2,9 +2,9 @@ Option Strict Off
 Option Explicit On
 
 Imports System.Windows.Forms
-Imports WeldeNor.WeldeNor
-Imports WeldeNor.WeldeNor.GCB_PHYSLAYER_TYPE
-Imports WeldeNor.WeldeNor.GCB_PHYSLAYER_SIDE
+Imports WeldeNor
+Imports WeldeNor.GCB_PHYSLAYER_TYPE
+Imports WeldeNor.GCB_PHYSLAYER_SIDE
 Imports AutoFabPanel.CLS_Strings
 
 Public Class ClsLayerAct_Mask

@@ -135,7 +135,7 @@ Public Class FrmMain_BelbeRix
         Dim atdir As DirectoryInfo, i As Integer
         Me.Icon = My.Resources.GC_Logo
         ' default editing mode : Visual
-        GCBEditMode = GCB_EDIT_MODE_VISUALS
+        Gf.GCBEditMode = GCB_EDIT_MODE_VISUALS
         ' default DrawStyle : Outline
         GCBDrawStyle = GCB_DRAW_STYLE_WIREFRAME
         ' set dialog gcbunits to mm
@@ -158,7 +158,7 @@ Public Class FrmMain_BelbeRix
             Next i
         End If
         ' 日期
-        txtdate.Text = Format(Date.Today, "yyyy.MM.dd")
+        txtdate.Text = Strings.Format(Date.Today, "yyyy.MM.dd")
         ' 製作者
         lstuser.Items.Add("AB")
         lstuser.Items.Add("CD")

@@ -843,7 +843,7 @@ Public Class FrmSetJob
                     ' still gets the dialog values, but the margin update below is skipped.
                     .ExecuteNonQuery()
 
-                    With DLGV_JobInfo
+                    With New DLGV_JobInfo
                         ' Margins split the spare panel size evenly, and the right and top sides
                         ' take whatever is left after the left and bottom. For example, panel 20
                         ' wide and board 16 gives left 2 and right 2. The 0.0# term makes each

@@ -405,7 +405,7 @@ Public Class Frm_GetCustomRecord
 
             ssql = "確定要把 " & sfun & " 從" & lstrcname.Text & "裡移除 ?"
         End If
-        If MsgBox(ssql, MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Message") = MsgBoxResult.No Then Exit Sub
+        If MsgBox(ssql, MsgBoxStyle.Question Or MsgBoxStyle.YesNo, "Message") = MsgBoxResult.No Then Exit Sub
         Using cmd As New OleDbCommand
             cmd.Connection = dbcn
             ' The single positional parameter is used by whichever update below runs.

@@ -74,7 +74,7 @@ Public Class Frm_SetJobNo
             For Each ctl As Object In Controls
                 If ctl.GetType Is GetType(CheckBox) Then
                     If ctl.Name = "chkpos" & i Then
-                        CType(ctl, CheckBox).Checked = DLGV_JobNo.Position(i)
+                        CType(ctl, CheckBox).Checked = DLGV_JobNo.chkPos(i)
                         Exit For
                     End If
                 End If
@@ -237,11 +237,11 @@ Public Class Frm_SetJobNo
         dlgvalue.FontHeight = txtfontheight.Text
         dlgvalue.FontType = dropfonttype.SelectedIndex
 
-        dlgvalue.Position(1) = chkpos1.Checked
-        dlgvalue.Position(2) = chkpos2.Checked
-        dlgvalue.Position(3) = chkpos3.Checked
-        dlgvalue.Position(4) = chkpos4.Checked
-        dlgvalue.Position(5) = chkpos5.Checked
+        dlgvalue.chkPos(1) = chkpos1.Checked
+        dlgvalue.chkPos(2) = chkpos2.Checked
+        dlgvalue.chkPos(3) = chkpos3.Checked
+        dlgvalue.chkPos(4) = chkpos4.Checked
+        dlgvalue.chkPos(5) = chkpos5.Checked
 
         dlgvalue.DropMirror(1) = dropmirror1.SelectedIndex
         dlgvalue.DropMirror(2) = dropmirror2.SelectedIndex
@@ -342,19 +342,19 @@ Public Class Frm_SetJobNo
         DLGV_JobNo.FontHeight = txtfontheight.Text
         DLGV_JobNo.FontType = dropfonttype.SelectedIndex
 
-        DLGV_JobNo.Position(1) = chkpos1.Checked
+        DLGV_JobNo.chkPos(1) = chkpos1.Checked
         DLGV_JobNo.DropMirror(1) = dropmirror1.SelectedIndex
         DLGV_JobNo.DropLayerSide(1) = droplayerside1.SelectedIndex
-        DLGV_JobNo.Position(2) = chkpos2.Checked
+        DLGV_JobNo.chkPos(2) = chkpos2.Checked
         DLGV_JobNo.DropMirror(2) = dropmirror2.SelectedIndex
         DLGV_JobNo.DropLayerSide(2) = droplayerside2.SelectedIndex
-        DLGV_JobNo.Position(3) = chkpos3.Checked
+        DLGV_JobNo.chkPos(3) = chkpos3.Checked
         DLGV_JobNo.DropMirror(3) = dropmirror3.SelectedIndex
         DLGV_JobNo.DropLayerSide(3) = droplayerside3.SelectedIndex
-        DLGV_JobNo.Position(4) = chkpos4.Checked
+        DLGV_JobNo.chkPos(4) = chkpos4.Checked
         DLGV_JobNo.DropMirror(4) = dropmirror4.SelectedIndex
         DLGV_JobNo.DropLayerSide(4) = droplayerside4.SelectedIndex
-        DLGV_JobNo.Position(5) = chkpos5.Checked
+        DLGV_JobNo.chkPos(5) = chkpos5.Checked
         DLGV_JobNo.DropMirror(5) = dropmirror5.SelectedIndex
         DLGV_JobNo.DropLayerSide(5) = droplayerside5.SelectedIndex
 

@@ -46,7 +46,7 @@ Public Class Frm_SetPin_Mask
         ' stays open.
         Using tmpclass As New Cls_ScriptTools
             'check the aperture size
-            If tmpclass.CheckTextBox(txtapersize, MyValueType.Ddouble, , , DLGV_PinMask.size, Me.lblapersize.Text) <> MyValueType.Pass Then
+            If tmpclass.CheckTextBox(txtapersize, MyValueType.Ddouble, False, False, DLGV_PinMask.size, Me.lblapersize.Text) <> MyValueType.Pass Then
                 Exit Sub
             End If
         End Using

@@ -45,7 +45,7 @@ namespace HostStandIn
                 foreach (var command in commands)
                 {
                     uint id = (uint)command.Key;
-                    plugins.DropDownItems.Add(command.Value.Name, null, (s, e) => builder.ExecutePlugin(Module1.Getgeager(), id));
+                    plugins.DropDownItems.Add(string.IsNullOrEmpty(command.Value.Name) ? command.Value.GetType().Name : command.Value.Name, null, (s, e) => builder.ExecutePlugin(Module1.Getgeager(), id));
                 }
                 var file = new ToolStripMenuItem("File");
                 file.DropDownItems.Add("Save", null, (s, e) => Board.Current.Save(job));

@@ -141,7 +141,7 @@ namespace WeldeNor
         /// <summary>Puts the crosshair on the part (the job holds no pin positions, so any pin is the part's own place); 1 (OK) or 124 (no such part).</summary>
         static int gutl_gcb_jump_part(Board gcb, string refdes, int pin)
         {
-            Part p = gcb.Parts.Find(x => x.Ref == refdes);
+            HostStandIn.Part p = gcb.Parts.Find(x => x.Ref == refdes);
             if (p == null) return 124;
             gutl_gcb_jump_xy(gcb, p.X, p.Y);
             return 1;
@@ -161,8 +161,8 @@ namespace WeldeNor
         static string gutl_gcb_get_default_path(Board gcb, int type)
             => gcb?.FilePath != null ? Path.GetDirectoryName(Path.GetFullPath(gcb.FilePath)) : Environment.CurrentDirectory;
 
-        /// <summary>The stand-in holds no string resources: every id gives an empty text.</summary>
-        static string gutl_gcb_load_string(int id) => "";
+        /// <summary>The string resource id from the stand-in's table (Strings.cs); "" for an id it lacks.</summary>
+        static string gutl_gcb_load_string(int id) => HostStrings.TryGetValue(id, out string s) ? s : "";
 
         static (string App, string Product) gutl_gcb_product_info() => (Application.ProductName, Application.ProductName + " " + Application.ProductVersion);
 
@@ -186,22 +186,22 @@ namespace WeldeNor
 
         // ---- Marked data and the buffer (the rules are at the top of this file).
 
-        static bool IsMarked(object o) => o switch { Pad p => p.Marked, Trace t => t.Marked, Text t => t.Marked, Step s => s.Marked, Part p => p.Marked, _ => false };
+        static bool IsMarked(object o) => o switch { HostStandIn.Pad p => p.Marked, Trace t => t.Marked, Text t => t.Marked, Step s => s.Marked, HostStandIn.Part p => p.Marked, _ => false };
 
         static void SetMarked(object o, bool yes)
         {
             switch (o)
             {
-                case Pad p: p.Marked = yes; break;
+                case HostStandIn.Pad p: p.Marked = yes; break;
                 case Trace t: t.Marked = yes; break;
                 case Text t: t.Marked = yes; break;
                 case Step s: s.Marked = yes; break;
-                case Part p: p.Marked = yes; break;
+                case HostStandIn.Part p: p.Marked = yes; break;
             }
         }
 
         /// <summary>The list of the job that holds an item of layer l.</summary>
-        static IList ListOf(Board gcb, Layer l, object o) => o switch { Pad _ => l.Pads, Trace _ => l.Traces, Text _ => l.Texts, Step _ => l.Steps, _ => gcb.Parts };
+        static IList ListOf(Board gcb, Layer l, object o) => o switch { HostStandIn.Pad _ => l.Pads, Trace _ => l.Traces, Text _ => l.Texts, Step _ => l.Steps, _ => gcb.Parts };
 
         /// <summary>The features (pads, traces, texts, parts) of the layers, with their step entries when steps is true.</summary>
         static IEnumerable<(Layer L, object Item)> Items(Board gcb, IEnumerable<Layer> layers, bool steps)
@@ -220,9 +220,9 @@ namespace WeldeNor
         /// <summary>The item's extent (xMin, yMin, xMax, yMax); a point for all but a trace.</summary>
         static (double X1, double Y1, double X2, double Y2) Span(object o) => o switch
         {
-            Pad p => (p.X, p.Y, p.X, p.Y),
+            HostStandIn.Pad p => (p.X, p.Y, p.X, p.Y),
             Text t => (t.X, t.Y, t.X, t.Y),
-            Part p => (p.X, p.Y, p.X, p.Y),
+            HostStandIn.Part p => (p.X, p.Y, p.X, p.Y),
             Step s => (s.X, s.Y, s.X, s.Y),
             Trace t => (Math.Min(t.X1, t.X2), Math.Min(t.Y1, t.Y2), Math.Max(t.X1, t.X2), Math.Max(t.Y1, t.Y2)),
             _ => (0, 0, 0, 0)
@@ -249,9 +249,9 @@ namespace WeldeNor
         {
             switch (o)
             {
-                case Pad p: (p.X, p.Y) = f(p.X, p.Y); p.Rot = Deg(r(p.Rot)); p.Mirror ^= mirror; break;
+                case HostStandIn.Pad p: (p.X, p.Y) = f(p.X, p.Y); p.Rot = Deg(r(p.Rot)); p.Mirror ^= mirror; break;
                 case Text t: (t.X, t.Y) = f(t.X, t.Y); t.Rot = Deg(r(t.Rot)); t.Mirror ^= mirror; break;
-                case Part p: (p.X, p.Y) = f(p.X, p.Y); p.Rot = Deg(r(p.Rot)); break;
+                case HostStandIn.Part p: (p.X, p.Y) = f(p.X, p.Y); p.Rot = Deg(r(p.Rot)); break;
                 case Trace t:
                     (t.X1, t.Y1) = f(t.X1, t.Y1);
                     (t.X2, t.Y2) = f(t.X2, t.Y2);
@@ -352,7 +352,7 @@ namespace WeldeNor
                 foreach (Layer l in to ?? gcb.Layers.FindAll(x => x.Id == id))
                 {
                     object c = Clone(item);
-                    if (c is Part p) p.Layer = l.Id;
+                    if (c is HostStandIn.Part p) p.Layer = l.Id;
                     Move(c, (px, py) => (px + dx, py + dy), a => a, false);
                     SetMarked(c, true);
                     ListOf(gcb, l, c).Add(c);
@@ -377,11 +377,11 @@ namespace WeldeNor
             double pitch = a.Dim1 + spacing, r = a.Dim1 / 2;
             if (pitch <= 0) return 128;
             var boxes = Items(gcb, keep, false).Select(m => Span(m.Item)).ToList();
-            var vents = new List<Pad>();
+            var vents = new List<HostStandIn.Pad>();
             for (double x = gcb.BedXMin + edge + r; x <= gcb.BedXMax - edge - r; x += pitch)
                 for (double y = gcb.BedYMin + edge + r; y <= gcb.BedYMax - edge - r; y += pitch)
                     if (!boxes.Any(b => x >= b.X1 - margin - r && x <= b.X2 + margin + r && y >= b.Y1 - margin - r && y <= b.Y2 + margin + r))
-                        vents.Add(new Pad { X = x, Y = y, Aper = aper });
+                        vents.Add(new HostStandIn.Pad { X = x, Y = y, Aper = aper });
             l.Pads.AddRange(vents);
             gcb.Undo = () => l.Pads.RemoveAll(vents.Contains);
             return 1;
@@ -402,7 +402,26 @@ namespace WeldeNor
 
         static void gutl_gcb_set_main_frame_active() { }
 
-        static void gutl_gcb_show_float_dialog(string assemblyFile, string className, string title, string s, int n) { }
+        /// <summary>Shows form class className of assemblyFile (loaded from its path) as a floating window titled title, owned by the editor window.
+        /// A user control (such as 003's rout-tab control) gets a window of its size; the window is the extension dialog closeExtensionDlg closes.</summary>
+        static void gutl_gcb_show_float_dialog(string assemblyFile, string className, string title, string s, int n)
+        {
+            object o = System.Reflection.Assembly.LoadFrom(assemblyFile).CreateInstance(className);
+            if (o is Control c && !(o is Form))
+            {
+                var window = new Form { ClientSize = c.Size, FormBorderStyle = FormBorderStyle.FixedToolWindow, StartPosition = FormStartPosition.CenterScreen };
+                window.Controls.Add(c);
+                o = window;
+            }
+            if (o is Form form)
+            {
+                form.Text = title;
+                extensionDlg = form;
+                form.Show(Control.FromHandle(Editor.MainWindow));
+            }
+        }
+
+        static Form extensionDlg;
 
         static void gutl_gcb_teach_custom_aperture(string path) { }
 
@@ -418,12 +437,20 @@ namespace WeldeNor
 
         static void gutl_gcb_copy_graphical_wind_to_clipboard() { }
 
-        static void gutl_gcb_closeExtensionDlg(bool close) { }
+        static void gutl_gcb_closeExtensionDlg(bool close)
+        {
+            if (close && extensionDlg != null && !extensionDlg.IsDisposed) extensionDlg.Close();
+        }
 
         static void gutl_gcb_PutInterruptRequest(Board gcb, int request) { }
 
         static void gutl_gcb_RunInsertTab(Board gcb, int nPattern, double dPathGap, int nBites, double dBitGap, double dOffset,
-                                          double dBitsize, int bOneside, int nignoreCap, int nUnit) { }
+                                          double dBitsize, int bOneside, int nignoreCap, int nUnit)
+        {
+            // Cutting the tabs into the rout path is the editor's own work, not modelled: the
+            // host's log shows what it was given.
+            Console.WriteLine(FormattableString.Invariant($"Insert rout tab: pattern {nPattern}, path gap {dPathGap}, bites {nBites}, bite gap {dBitGap}, offset {dOffset}, bite size {dBitsize}, side {bOneside}, gap type {nignoreCap}, unit {nUnit}"));
+        }
     }
 }
 

@@ -230,6 +230,13 @@ partial class Module1
 
     internal static unsafe int get_Fixed(CGCDFMResult* r) => DfmError(r).Fixed ? 1 : 0;
 
+    internal static unsafe int get_LayerID(CGCDFMResult* r) => DfmError(r).Layer;
+
+    /// <summary>The error's place, in job units.</summary>
+    internal static unsafe double get_ErrX(CGCDFMResult* r) => DfmError(r).X;
+
+    internal static unsafe double get_ErrY(CGCDFMResult* r) => DfmError(r).Y;
+
     internal static unsafe void put_Fixed(CGCDFMResult* r, int b) => DfmError(r).Fixed = b != 0;
 
     internal static unsafe uint get_FeatureID1(CGCDFMResult* r) => (uint)DfmError(r).Feature1;
@@ -429,6 +436,10 @@ partial class Module1
     internal static unsafe avy* hhi(PlugInNetCompareErrorList* l) => (avy*)Handles.Of(NetList(l).Errs);
 
     internal static unsafe void foz(avy* to, avy* from) => Handles.Get<List<NetErr>>(to).AddRange(Handles.Get<List<NetErr>>(from));
+
+    /// <summary>A new handle on the list's nth error (from 0), so that each wrapper frees its own.</summary>
+    internal static unsafe PlugInNetCompareError* PlugInNetCompareErrorList_nthErr(PlugInNetCompareErrorList* l, int n)
+        => (PlugInNetCompareError*)Handles.Bind(@new(80), NetList(l).Errs[n]);
 
     internal static unsafe void hhh(PlugInNetCompareErrorList* l, int nth) => NetList(l).Errs.RemoveAt(nth - 1);
 

@@ -347,6 +347,9 @@ partial class Module1
 
     internal static unsafe string PadGetNthUserAttr(PadIterator* p, int nth, string name) => NthUserAttr(p, nth, name);
 
+    /// <summary>The string of the current item when it is a text; null for a pad.</summary>
+    internal static unsafe string PadGetText(PadIterator* p) => (Cur(p) as Text)?.Str;
+
     /// <summary>Deletes the current pad or text from its layer; the cursor steps back, so Next reaches the item after it.</summary>
     internal static unsafe void PadDelete(PadIterator* p)
     {
@@ -613,6 +616,26 @@ partial class Module1
 
     /// <summary>The part number is the name of the part's component (its BOM entry).</summary>
     internal static unsafe string PartGetPartNumber(PartIterator* p) => Comp(p).Name;
+
+    /// <summary>
+    /// Gives the current part the component called name (1); with create, a job without one gets a
+    /// copy of the part's component under that name; else 0.
+    /// </summary>
+    internal static unsafe int PartSetPartNumber(PartIterator* p, string name, int create)
+    {
+        Board b = It(p).Board;
+        int i = b.Components.FindIndex(c => c.Name == name);
+        if (i < 0)
+        {
+            if (create == 0 || string.IsNullOrEmpty(name)) return 0;
+            Component c = Pt(p).Comp >= 1 && Pt(p).Comp <= b.Components.Count ? CopyOf(Comp(p)) : new Component();
+            c.Name = name;
+            b.Components.Add(c);
+            i = b.Components.Count - 1;
+        }
+        Pt(p).Comp = i + 1;
+        return 1;
+    }
 
     internal static unsafe string PartGetPackageName(PartIterator* p) => Pkg(p).Name;
 

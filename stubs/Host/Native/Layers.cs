@@ -35,6 +35,12 @@ namespace HostStandIn
     {
         [XmlAttribute] public string Guid;
     }
+
+    public partial class Text
+    {
+        /// <summary>The text's font (GCB_FONT), 0 the host's normal one.</summary>
+        [XmlAttribute] public int Font;
+    }
 }
 
 partial class Module1
@@ -68,8 +74,8 @@ partial class Module1
     /// <summary>The layer's tool list, 0-based (-1 none).</summary>
     internal static unsafe int ToolListNum(CGCDataLayer* layer) => DataLayerOf(layer).ToolList - 1;
 
-    /// <summary>0 an aperture list, 1 a rack (hole/rout layers).</summary>
-    internal static unsafe int ToolListType(CGCDataLayer* layer) => DataLayerOf(layer).Kind == 1 ? 1 : 0;
+    /// <summary>0 an aperture list, 1 a rack (hole/rout layers), 3 the BOM of a CAD-XY (part) layer.</summary>
+    internal static unsafe int ToolListType(CGCDataLayer* layer) => DataLayerOf(layer).Kind == 1 ? 1 : LyrHasParts(layer) != 0 ? 3 : 0;
 
     // Features: "poly" are the drawn ones (traces, text), "area" the flashed ones (pads). Filter 16
     // counts only marked ones; the other two arguments select nothing here.
@@ -127,6 +133,12 @@ partial class Module1
     internal static unsafe int GetPadLyrClr(CGCDataLayer* layer) => DataLayerOf(layer).PadColor;
 
     internal static unsafe int GetLayerPolarity(CGCDataLayer* layer) => DataLayerOf(layer).Polarity;
+
+    internal static unsafe void SetTrLyrClr(CGCDataLayer* layer, int color) => DataLayerOf(layer).TraceColor = color;
+
+    internal static unsafe void SetPadLyrClr(CGCDataLayer* layer, int color) => DataLayerOf(layer).PadColor = color;
+
+    internal static unsafe void SetLayerPolarity(CGCDataLayer* layer, int polarity) => DataLayerOf(layer).Polarity = polarity;
 
     // Edit status: 0 hidden, 1 view, 2 edit.
     internal static unsafe int IsEditLayer(CGCDataLayer* layer) => DataLayerOf(layer).EditStatus == 2 ? 1 : 0;
@@ -435,10 +447,10 @@ partial class Module1
     }
 
     /// <summary>A text from x,y turned by rot degrees, its characters height high and height * widthRatio wide.</summary>
-    internal static unsafe int LayerCreateText(CGCDataLayer* layer, string text, double x, double y, double height, double rot, int mirror, double widthRatio)
+    internal static unsafe int LayerCreateText(CGCDataLayer* layer, string text, double x, double y, double height, double rot, int mirror, double widthRatio, int font = 0)
     {
         Layer l = DataLayerOf(layer);
-        l.Texts.Add(new Text { Str = text, X = x, Y = y, Height = height, Width = height * widthRatio, Rot = rot, Mirror = mirror != 0, Aper = l.TraceAper, Marked = true });
+        l.Texts.Add(new Text { Str = text, X = x, Y = y, Height = height, Width = height * widthRatio, Rot = rot, Mirror = mirror != 0, Aper = l.TraceAper, Marked = true, Font = font });
         return 1;
     }
 

@@ -33,7 +33,8 @@ public struct MenuHandleRecord { }
 public struct ModuleHandleRecord { }
 public struct NativeHandle { }
 public struct NativeTextNode { }
-public struct NativeWindow { }
+// Internal: a public global NativeWindow would hide System.Windows.Forms.NativeWindow from the plug-ins.
+internal struct NativeWindow { }
 public struct PaletteHandleRecord { }
 public struct PenHandleRecord { }
 public struct PipeHandleRecord { }

@@ -51,6 +51,10 @@ partial class Module1
         return (CGCComponent*)Handles.Of(num >= 1 && num <= l.Count ? l[num - 1] : null);
     }
 
+    internal static unsafe int DocPackageCount(CGC2000Doc* doc) => Doc(doc).Packages.Count;
+
+    internal static unsafe string PackageGetName(CGCPackage* pkg) => Handles.Get<Package>(pkg).Name;
+
     internal static unsafe CGCPackage* DocGetPackage(CGC2000Doc* doc, int num)
     {
         List<Package> l = Doc(doc).Packages;
