@@ -1,3 +1,4 @@
+using System.Collections.Generic;
 using WeldeNor;
 
 namespace WeldeNorHelper
@@ -16,8 +17,13 @@ namespace WeldeNorHelper
             gcPackages = new EPackageList();
         }
 
-        private void GetPackages()
+        /// <summary>The job's packages.</summary>
+        public List<EPackage> GetPackages()
         {
+            var packages = new List<EPackage>();
+            for (int i = 1; i <= gcPackages.Count; i++)
+                packages.Add(gcPackages[i]);
+            return packages;
         }
     }
 }

@@ -59,7 +59,8 @@ namespace WeldeNorHelper
                         var window = new WindowProgressBar(owner, InitialMessage, min, max)
                         {
                             WindowTitle = Title,
-                            AutoExecute = AutoExe
+                            AutoExecute = AutoExe,
+                            CompleteAction = CompleteAction
                             
                         };
 

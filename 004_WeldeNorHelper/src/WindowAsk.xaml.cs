@@ -13,6 +13,10 @@ namespace WeldeNorHelper
     {
         private bool yesno;
 
+        public WindowAsk() : this(null)
+        {
+        }
+
         /// <summary>
         /// A null or inactive owner leaves the window unowned.
         /// </summary>

@@ -24,12 +24,9 @@ namespace WeldeNorHelper
 
         private void LoadPackages()
         {
-            StringBuilder sb = new StringBuilder();
-            // Copies one header per line, so a single Name column gives "Name" plus a line break.
-            foreach (var column in this.dgPkgList.Columns)
-                sb.AppendLine(column.Header.ToString());
-            // Clipboard access can throw if another process holds the clipboard.
-            Clipboard.SetText(sb.ToString());
+            var packages = pkgLst.GetPackages();
+            this.dgPkgList.ItemsSource = packages;
+            this.lblStatus.Content = $"{packages.Count} packages";
         }
     }
 }

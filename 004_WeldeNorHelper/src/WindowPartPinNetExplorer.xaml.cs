@@ -1,6 +1,7 @@
 using WeldeNor;
 using System;
 using System.Collections.Generic;
+using System.Linq;
 using System.Windows;
 using System.Windows.Controls;
 using System.Windows.Documents;
@@ -70,6 +71,13 @@ namespace WeldeNorHelper
         public WindowPartPinNetExplorer()
         {
             InitializeComponent();
+            RefreshList();
+        }
+
+        private void lbPart_SelectionChanged(object sender, SelectionChangedEventArgs e)
+        {
+            string refdes = lbPart.SelectedItem as string;
+            cbPins.ItemsSource = PartPins.Where(pp => pp.PartRefDes == refdes).Select(pp => $"{pp.Pin} {pp.NetName}").ToList();
         }
 
 
@@ -126,14 +134,14 @@ namespace WeldeNorHelper
                     // with 0 pins the loop does not run.
                     for (int i = 1; i <= p.PackageNumPins; i++)
                     {
-                        new PartPin(p, boardside, i);
+                        PartPins.Add(new PartPin(p, boardside, i));
                         p.GetPartPinLocation(i);
 
                     }
                 }
 
             }
-
+            lbPart.ItemsSource = PartPins.Select(pp => pp.PartRefDes).Distinct().ToList();
         }
 
 

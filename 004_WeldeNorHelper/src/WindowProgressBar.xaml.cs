@@ -24,7 +24,7 @@ namespace WeldeNorHelper
             if (OwnBy == null)
             {
                 gcwinHelper = WPFUtility.SetWindowParentAsGC(this);
-                OurParent = this.Owner;
+                OurParent = this.Owner ?? this;
             }
             else
                 OurParent = OwnBy;

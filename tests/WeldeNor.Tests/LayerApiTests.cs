@@ -111,7 +111,7 @@ namespace WeldeNor.Tests
             var top = new ELayerGroup("1");
             top.CreateParts(new EDistance(5), new EDistance(6), 90, "U9", "LM358", "SO8", 2, "", GCB_PART_TYPE.IC);
             top.CreateParts(new EDistance(7), new EDistance(6), 0, "Q1", "BC847", "SOT23", 0, "", GCB_PART_TYPE.TRANSISTOR);
-            Part u9 = board.Parts[2], q1 = board.Parts[3];
+            HostStandIn.Part u9 = board.Parts[2], q1 = board.Parts[3];
             Assert.Equal((1, 1, 1, 5.0, 2), (u9.Layer, u9.Comp, u9.Package, u9.X, u9.FidGroup));
             Assert.Equal("BC847", board.Components[q1.Comp - 1].Name);
             Assert.Equal("SOT23", board.Packages[q1.Package - 1].Name);

@@ -49,7 +49,7 @@ namespace WeldeNorHelper.Command
 
             if (!string.IsNullOrEmpty(msg))
                 MessageBox.Show(msg);
-            else
+            else if (report.Length > 0)
             {
                 // Clipboard.SetText throws on null but accepts an empty string, and report is
                 // never null.

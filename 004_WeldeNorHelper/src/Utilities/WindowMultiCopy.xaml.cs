@@ -19,7 +19,7 @@ namespace WeldeNorHelper.Utilities
         string lgCopyPrompt = "Select Layer to Copy To";
         public WindowMultiCopy(Window parent)
         {
-            WPFUtility.SetWindowParentAsGC(parent);
+            WPFUtility.SetWindowParentAsGC(this);
             InitializeComponent();
         }
         

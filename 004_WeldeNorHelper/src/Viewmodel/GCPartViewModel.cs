@@ -54,6 +54,7 @@ namespace WeldeNorHelper.Viewmodel
       public void LoadParts(Func<Part, bool> filter)
       {
          sbError.Clear();
+         PartItems.Clear();
          extractParts(lgTopPart, filter);
          extractParts(lgBotPart, filter);
       }

@@ -1,0 +1,4 @@
+// The namespace the progress and property-grid windows import; nothing of it is used.
+namespace PluginLib
+{
+}
