@@ -69,8 +69,17 @@ namespace CopperBalance
                 
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor;
                 CopperBalance.CadXY.CadXYLib.Merge_settings_class _settting = _clib.GetMergeSetting();
-                _clib.do_lyr_compare_merge(_byFileName ,_settting.gc_lyr, _settting.cad_lyr, 
-                    _settting.dest_lyr, _settting.centroid_tolerance);
+                try
+                {
+                    _clib.do_lyr_compare_merge(_byFileName ,_settting.gc_lyr, _settting.cad_lyr, 
+                        _settting.dest_lyr, _settting.centroid_tolerance);
+                }
+                catch (OperationCanceledException)
+                {
+                    // quit_err has told the user why the merge stopped.
+                    System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default;
+                    return;
+                }
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default;
                 _clib.show_merge_errs("title");
             }
@@ -221,10 +230,12 @@ namespace CopperBalance
         public int DisplayExcelReaderForm(string sfilepath, out string sColumnWidthInfo)
         {
                 // convert excel bom/csv bom file to GC udb job
-                CopperBalance.BOMExcelReader.frBomExcelReader _form = new CopperBalance.BOMExcelReader.frBomExcelReader();
-                // The result code and the column width text both come from the reader form's
-                // DisplayDialog.
-                return _form.DisplayDialog(sfilepath, out sColumnWidthInfo);
+                // The reader is 002's BOM extractor (xlsBOMdll), the same job: its column widths
+                // come back as an int array and are handed on as one comma-separated text.
+                int[] _widths = new int[15];
+                int _ret = new xlsBOMdll.ExtractBOMfromXLS().fnCallDll(sfilepath, ref _widths);
+                sColumnWidthInfo = (_widths == null) ? "" : string.Join(",", _widths);
+                return _ret;
         }
 
         //property

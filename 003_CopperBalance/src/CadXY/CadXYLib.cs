@@ -317,9 +317,8 @@ namespace CopperBalance.CadXY
         private void quit_err(string err_str)
         {
             MessageBox.Show(err_str, app_name);
-            // This ends the whole process with exit code 0 right after the message box is closed.
-            // No caller code runs after it.
-            Environment.Exit(0);
+            // The compare/merge stops here; the host program goes on (CADXYM.Merge catches this).
+            throw new OperationCanceledException(err_str);
         }
 
 

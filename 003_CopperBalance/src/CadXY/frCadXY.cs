@@ -57,6 +57,53 @@ namespace CopperBalance.CadXY
         }
 
         /// <summary>
+        /// Fills the shared merge settings from the dialog (the "2" button of each pair picks the
+        /// placement data), saves them and closes with OK. A layer box that names no layer, or a
+        /// tolerance that is not a number, keeps the dialog open.
+        /// </summary>
+        private void btOK_Click(object sender, EventArgs e)
+        {
+            var set = xylib.GetMergeSetting();
+            EDatalayer cad = GetLayer(tbcadxy.Text);
+            EDatalayer gc = GetLayer(tbprod.Text);
+            if (cad == null || gc == null)
+            {
+                MessageBox.Show(this, "Pick a CAD-XY layer and a part layer.", _appname);
+                return;
+            }
+            if (!double.TryParse(tbTol.Text, out double tol) || tol < 0)
+            {
+                MessageBox.Show(this, lbTol.Text + ": " + tbTol.Text, _appname);
+                return;
+            }
+            set.cad_lyr = cad;
+            set.gc_lyr = gc;
+            // Only a merge writes parts; it gets a new layer, which is moved next to the part layer.
+            set.dest_lyr = xylib.bMerge ? Gf.RetrieveAnEmptyLayer() : null;
+            set.centroid_tolerance = tol;
+            set.is_use_gc_centroid = rbcent2.Checked;
+            set.is_use_gc_ref_des = rbrefd2.Checked;
+            set.is_use_gc_pn = rbpart2.Checked;
+            set.is_use_gc_fid = rbfid2.Checked;
+            set.is_use_gc_rot = rboren2.Checked;
+            set.is_use_gc_pkg = rbpack2.Checked;
+            SaveSettings();
+            DialogResult = DialogResult.OK;
+            Close();
+        }
+
+        /// <summary>
+        /// The layer a box names: its group text, optionally followed by the quoted layer name as
+        /// CheckLayers writes it; null when it names none.
+        /// </summary>
+        static EDatalayer GetLayer(string text)
+        {
+            int q = text.IndexOf(" \"");
+            string lg = (q >= 0 ? text.Substring(0, q) : text).Trim();
+            return lg.Length == 0 ? null : new ELayerGroup(lg)[1];
+        }
+
+        /// <summary>
         /// Order matters: SetTexts sets xylib.app_name and collapses the layout first. LoadSettings
         /// then checks the side button, which fires CheckedChanged and runs CheckLayers.
         /// Setdefaultlyr then runs it again for the final side.
@@ -218,7 +265,7 @@ namespace CopperBalance.CadXY
             set.cad_lyr = tbcadxy.Text; 
             // Saved as group text, a space and the quoted layer name, the same shape CheckLayers
             // writes into the text boxes.
-            string st = xylib.GetMergeSetting().gc_lyr.LayerGroupText +" \"" + xylib.GetMergeSetting().gc_lyr + "\"";
+            string st = xylib.GetMergeSetting().gc_lyr.LayerGroupText +" \"" + xylib.GetMergeSetting().gc_lyr.Name + "\"";
             set.gc_lyr = st;
             set.gc_centroid = rbcent2.Checked;
             set.gc_fid = rbfid2.Checked;

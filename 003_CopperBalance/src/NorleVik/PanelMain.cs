@@ -22,10 +22,11 @@ namespace CopperBalance.NorleVik
 
         private Control GetFocusedControl()
         {
-            Control focusedControl = null;
-            IntPtr focusedHandle = GetFocus();
-            if (focusedHandle != IntPtr.Zero)
-                focusedControl = Control.FromHandle(focusedHandle);
+            // The focused control is found by walking the active controls down from the form (the
+            // user32 GetFocus call is Windows only).
+            Control focusedControl = ActiveControl;
+            while (focusedControl is ContainerControl cc && cc.ActiveControl != null)
+                focusedControl = cc.ActiveControl;
             return focusedControl;
         }
 
@@ -402,64 +403,6 @@ namespace CopperBalance.NorleVik
         }
 
         #region Drawing
-
-        /// <summary>
-        /// Previews one sub-panel placement: a hatched border frame with one outlined rectangle per
-        /// board cell. The Graphics transform is restored at the end, so callers do not see the
-        /// change.
-        /// </summary>
-        private void DrawThisSubPanel(Graphics g, WeldeNor.DPoint pt, GCDBPanel thisPanel)
-        {
-            Matrix oldMx = g.Transform;
-            Pen markpen = new Pen(Color.Blue, 0.01f);
-            GCBPanelResult res = thisPanel._Result;
-            double dClr = res._dbSubPanel._dClr;
-            double cx = pt.dx;
-            double cy = pt.dy;
-            double bw = res._dbBoard._dW;
-            double bh = res._dbBoard._dH;
-            double dColX = res._dbSubPanel._dX;
-            double dRowY = res._dbSubPanel._dy;
-            Matrix m = new Matrix();
-            if (pt.direction == 90)
-                m.RotateAt(90, new PointF((float)cx / 2, (float)cy / 2));
-            // When rotated, the turn is about the cell centre first and then the cell is moved so
-            // that it is centred on the placement point.
-            m.Translate((float)pt.x - (float)cx / 2, (float)pt.y - (float)cy / 2, MatrixOrder.Append);
-            g.MultiplyTransform(m, MatrixOrder.Prepend);
-            HatchBrush br = new HatchBrush(HatchStyle.DiagonalCross,
-            Color.DarkSlateGray, Color.FromArgb(255, 128, 255, 255));
-            GraphicsPath gp = new GraphicsPath();
-            RectangleF rt = new RectangleF(0, 0, (float)cx, (float)cy);
-            gp.AddRectangle(rt);
-            RectangleF rt1 = new RectangleF(rt.Location, rt.Size);
-            rt1.Inflate((float)-res._dbSubPanel._dBX, (float)-res._dbSubPanel._dBY);
-            // Two nested rectangles in one path fill with the alternate rule, so only the border
-            // band between them is hatched.
-            gp.AddRectangle(rt1);
-            g.FillPath(br, gp);
-            g.DrawPath(markpen, gp);
-            float x = (float)res._dbSubPanel._dBX;
-            float y = (float)res._dbSubPanel._dBY;
-
-            for (int i = 1; i <= res._dbSubPanel._nRow; i++)
-            {
-                if (i != 1)
-                {
-                    y += (float)(bh + dRowY);
-                    x = (float)res._dbSubPanel._dBX;
-                }
-                for (int j = 1; j <= res._dbSubPanel._nCol; j++)
-                {
-                    if (j != 1)
-                    {
-                        x += (float)(bw + dColX);
-                    }
-                    g.DrawRectangle(markpen, x, y, (float)bw, (float)bh);
-                }
-            }
-            g.Transform = oldMx;
-        }
 
         private void DrawThisLShapePair(Graphics g, WeldeNor.DPoint pt, GCDBPanel thisPanel)
         {
@@ -865,6 +808,14 @@ namespace CopperBalance.NorleVik
         {
             UItoModel();
 
+            // Without a board outline layer (started without the job board dialog) there is
+            // nothing to nest.
+            if (_OutlineLayer == null)
+            {
+                toolStripStatusLabel.Text = "No board outline layer: start from the job to pick one.";
+                return;
+            }
+
             this.btImport.Enabled = false;
             this.btRun.Enabled = false;
 
@@ -901,6 +852,8 @@ namespace CopperBalance.NorleVik
                 _dbPanelModel.dbSetting._nRotations = 4;
             else
                 _dbPanelModel.dbSetting._nRotations = 2;
+            // The field shows the count run, so the saved settings and the import check use it.
+            numericUpDown1.Value = _dbPanelModel.dbSetting._nRotations;
 
             String fixdeg = _dbPanelModel.dbSetting._nRotations.ToString();
 
@@ -2189,7 +2142,9 @@ namespace CopperBalance.NorleVik
             {
                 Control ctrl = GetFocusedControl();
                 // GetFocusedControl returns null when the focused window is not a WinForms
-                // control, and ctrl.Parent is used without a check.
+                // control; the key then goes on as usual.
+                if (ctrl == null || ctrl.Parent == null)
+                    return base.ProcessKeyPreview(ref m);
                 Control nextControl = ctrl.Parent.GetNextControl(ctrl, true);
 
                 while (nextControl != null && !nextControl.TabStop)
