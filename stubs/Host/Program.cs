@@ -6,7 +6,7 @@
 //   Host.exe <job.xml> call <assembly> <class> <method> [arg ...]      PluginBuilder.InvokeMethod
 //   Host.exe <job.xml> callslow <assembly> <class> <method> [arg ...]  PluginBuilder.InvokeMethodSlow
 // <assembly> for call is relative to the folder of WeldeNor.dll (e.g. Extensions\CopperBalance.dll).
-// An argument is passed as an int, else a double, else a string; "_" passes null (an out argument)
+// An argument is passed as an int, else a double, else true/false as a bool, else a string; "_" passes null (an out argument)
 // and "a|b|c" an array (of ints when every item is one, else of strings).
 // After run and call it prints what the method returns and every argument (out values), then
 // saves the job file.
@@ -90,6 +90,7 @@ namespace HostStandIn
             }
             if (int.TryParse(s, NumberStyles.Integer, CultureInfo.InvariantCulture, out int i)) return i;
             if (double.TryParse(s, NumberStyles.Float, CultureInfo.InvariantCulture, out double d)) return d;
+            if (bool.TryParse(s, out bool b)) return b;
             return s;
         }
 
