@@ -8,8 +8,8 @@
 // <assembly> for call is relative to the folder of WeldeNor.dll (e.g. Extensions\CopperBalance.dll).
 // An argument is passed as an int, else a double, else true/false as a bool, else a string; "_" passes null (an out argument)
 // and "a|b|c" an array (of ints when every item is one, else of strings).
-// After run and call it prints what the method returns and every argument (out values), then
-// saves the job file.
+// After run and call it prints what the method returns and every argument (out values), runs on
+// while a window the plug-in opened is open, then saves the job file.
 using System;
 using System.Collections.Generic;
 using System.Globalization;
@@ -76,8 +76,22 @@ namespace HostStandIn
                 Console.Error.WriteLine("unknown command: " + string.Join(" ", args.Skip(1)));
                 return 2;
             }
+            RunWhileFormsOpen(window);
             Board.Current.Save(job);
             return 0;
+        }
+
+        /// <summary>A plug-in may leave a modeless window open: the editor runs on until it closes.</summary>
+        static void RunWhileFormsOpen(Form window)
+        {
+            bool Open() => Application.OpenForms.Cast<Form>().Any(f => f != window && f.Visible);
+            if (!Open()) return;
+            var context = new ApplicationContext();
+            var timer = new Timer { Interval = 200 };
+            timer.Tick += (s, e) => { if (!Open()) context.ExitThread(); };
+            timer.Start();
+            Application.Run(context);
+            timer.Dispose();
         }
 
         static object Parse(string s)

@@ -18,6 +18,17 @@ namespace WeldeNor.Tests
         }
 
         [Fact]
+        public void ChangingUnitsKeepsTheBoardsSize()
+        {
+            var board = TestJob.Load();
+            Globals.GCBUNITS = 1;
+            Assert.Equal(50.8, board.Layers[0].Pads[1].X, 9);
+            Assert.Equal(1.524, board.ALists[0].Apers[0].Dim1, 9);
+            Gf.JobUnit = GCB_UNITS.INCH;
+            Assert.Equal(2, board.Layers[0].Pads[1].X, 9);
+        }
+
+        [Fact]
         public void MarkedCountsFollowTheEditMode()
         {
             var board = TestJob.Load();   // marked: one pad, one part, one trace

@@ -40,6 +40,52 @@ namespace HostStandIn
         [XmlAttribute] public bool Marked;
     }
 
+    public partial class Board
+    {
+        /// <summary>
+        /// Changes the job's units. Lengths are kept in the job's units, so every stored length is
+        /// converted: the board keeps its size, only the numbers change.
+        /// </summary>
+        public void ChangeUnits(int units)
+        {
+            double f = Inches(Units) / Inches(units);
+            Units = units;
+            if (f == 1) return;
+            BedXMin *= f; BedYMin *= f; BedXMax *= f; BedYMax *= f;
+            EditXMin *= f; EditYMin *= f; EditXMax *= f; EditYMax *= f;
+            CursorX *= f; CursorY *= f; RelX *= f; RelY *= f; UserX *= f; UserY *= f; BufferX *= f; BufferY *= f;
+            foreach (Layer l in Layers)
+            {
+                l.OffX *= f; l.OffY *= f;
+                l.Pads.ForEach(p => Scale(p, f)); l.Traces.ForEach(t => Scale(t, f));
+                l.Texts.ForEach(t => Scale(t, f)); l.Steps.ForEach(st => Scale(st, f));
+            }
+            foreach (AList a in ALists)
+                foreach (Aper ap in a.Apers) { ap.Dim1 *= f; ap.Dim2 *= f; ap.Dim3 *= f; ap.Dim4 *= f; }
+            foreach (Rack r in Racks)
+                foreach (Drill d in r.Drills) d.Diam *= f;
+            Parts.ForEach(p => Scale(p, f));
+            foreach (Package p in Packages) { p.Height *= f; p.LeadPitch *= f; p.DrillDiam *= f; p.LeadHeight *= f; p.SizeX *= f; p.SizeY *= f; }
+            foreach (DfmErr e in DfmErrors) { e.X *= f; e.Y *= f; }
+            foreach (NetErr e in NetErrors) { e.X *= f; e.Y *= f; }
+            Buffer.ForEach(b => Scale(b.Item, f));
+        }
+
+        static double Inches(int units) => units == 1 ? 1 / 25.4 : units == 2 ? 0.001 : units == 3 ? 1 / 25400.0 : 1;
+
+        static void Scale(object o, double f)
+        {
+            switch (o)
+            {
+                case Pad p: p.X *= f; p.Y *= f; break;
+                case Trace t: t.X1 *= f; t.Y1 *= f; t.X2 *= f; t.Y2 *= f; t.Cx *= f; t.Cy *= f; break;
+                case Text t: t.X *= f; t.Y *= f; t.Height *= f; t.Width *= f; break;
+                case Step st: st.X *= f; st.Y *= f; st.Dx *= f; st.Dy *= f; break;
+                case Part p: p.X *= f; p.Y *= f; break;
+            }
+        }
+    }
+
     /// <summary>A rectangle handed to the host (PlugInRect, CGCRect): Module1.Rect(p) gives it back.</summary>
     public class Rect
     {
@@ -84,7 +130,7 @@ namespace WeldeNor
 
         static uint gutl_gcb_get_job_unit(Board gcb) => (uint)gcb.Units;
 
-        static void gutl_gcb_set_job_unit(Board gcb, uint units) => gcb.Units = (int)units;
+        static void gutl_gcb_set_job_unit(Board gcb, uint units) => gcb.ChangeUnits((int)units);
 
         /// <summary>Starts an empty job in place of the open one; returns 1 (OK).</summary>
         static int gutl_gcb_new_job(Board gcb, short saveOption)
@@ -465,7 +511,7 @@ partial class Module1
 
     internal static unsafe uint haf(CGC2000Doc* gcb) => (uint)Doc(gcb).Units;
 
-    internal static unsafe void hev(CGC2000Doc* gcb, uint units) => Doc(gcb).Units = (int)units;
+    internal static unsafe void hev(CGC2000Doc* gcb, uint units) => Doc(gcb).ChangeUnits((int)units);
 
     /// <summary>A line drawn in the document's view: nothing to model.</summary>
     internal static unsafe void DocDrawLine(CGC2000Doc* doc, System.ValueType p1, System.ValueType p2, Color c) { }
