@@ -38,10 +38,12 @@ Public Class CLSMain_BelbeRix
             Dlg.runmask = dlgMain.RunMask()
             Dlg.runsst = dlgMain.RunSilkTop()
             Dlg.runssb = dlgMain.RunSilkBot()
-            iplsg = dlgMain.GetPLNo_Signal()
-            iplmask = dlgMain.GetPLNo_Mask()
-            iplsst = dlgMain.GetPLNo_SilkTop()
-            iplssb = dlgMain.GetPLNo_SilkBot()
+            ' Only a ticked layer keeps its number; 0 never matches a layer, so an unticked one
+            ' is not drawn on.
+            iplsg = If(Dlg.runsg, dlgMain.GetPLNo_Signal(), 0)
+            iplmask = If(Dlg.runmask, dlgMain.GetPLNo_Mask(), 0)
+            iplsst = If(Dlg.runsst, dlgMain.GetPLNo_SilkTop(), 0)
+            iplssb = If(Dlg.runssb, dlgMain.GetPLNo_SilkBot(), 0)
             Dlg.LCornerDist = dlgMain.GetValue_LcornerDist()
             ' Every value has to be read from the form before this Dispose.
             dlgMain.Dispose()

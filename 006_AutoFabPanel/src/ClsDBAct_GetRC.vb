@@ -21,6 +21,7 @@ Public Class ClsDBAct_GetRC
         Call GetRecord_CuArea(dbcn, "scurrent_", "")
         Call GetRecord_Font2(dbcn, "scurrent_", "")
         Call GetRecord_LayerNo(dbcn, "scurrent_", "")
+        Call GetRecord_CutHole(dbcn, "scurrent_", "")
         Call GetRecord_Process(dbcn, "scurrent_", "")
         Call GetRecord_CheckLine(dbcn, "scurrent_", "")
         Call GetRecord_MaskColor(dbcn, "scurrent_", "")
@@ -676,7 +677,7 @@ Public Class ClsDBAct_GetRC
     End Sub
 
     ''' <summary>
-    ''' Not called from GetManualItemsRecord, so other callers must load it separately.
+    ''' Called from GetManualItemsRecord and, for a ticked cut hole, from Main.GetDatabaseRecord.
     ''' </summary>
     Public Sub GetRecord_CutHole(ByRef dbcn As OleDb.OleDbConnection, _
                               ByVal stable As String, ByVal scondition As String)

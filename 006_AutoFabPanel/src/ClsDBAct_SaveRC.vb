@@ -391,7 +391,7 @@ Public Class ClsDBAct_SaveRC
         sqnumcm(DLGV_InnHoleOut.Dist2Panel) & _
         sqnumcm(DLGV_InnHoleOut.size) & _
         sqnumcm(DLGV_InnHoleOut.eachcount) & _
-        DLGV_InnHoleOut.eachDist & ")"
+        sqnum(DLGV_InnHoleOut.eachDist) & ")"
 
         Using dbcm As New OleDbCommand(s, dbcn)
             Try
@@ -559,7 +559,7 @@ Public Class ClsDBAct_SaveRC
         sqnumcm(DLGV_PHS.bRunUpdDown) & _
         sqnumcm(DLGV_PHS.bRunLeftRight) & _
         sqnumcm(DLGV_PHS.HoleSize) & _
-        DLGV_PHS.Dist2Panel & ")"
+        sqnum(DLGV_PHS.Dist2Panel) & ")"
 
         Using dbcm As New OleDbCommand(s, dbcn)
             Try
@@ -642,7 +642,7 @@ Public Class ClsDBAct_SaveRC
         sqnumcm(DLGV_SameLoc.Unit) & _
         sqnumcm(DLGV_SameLoc.DonutSize) & _
         sqnumcm(DLGV_SameLoc.DonutThick) & _
-        DLGV_SameLoc.DonutDist & ")"
+        sqnum(DLGV_SameLoc.DonutDist) & ")"
 
         Using dbcm As New OleDbCommand(s, dbcn)
             Try
@@ -665,7 +665,7 @@ Public Class ClsDBAct_SaveRC
         sqnumcm(DLGV_IB.Unit) & _
         sqnumcm(DLGV_IB.Side) & _
         sqnumcm(DLGV_IB.Count) & _
-        DLGV_IB.Size & ")"
+        sqnum(DLGV_IB.Size) & ")"
 
         Using dbcm As New OleDbCommand(s, dbcn)
             Try
@@ -742,9 +742,8 @@ Public Class ClsDBAct_SaveRC
 
             End If
 
-            ' Whichever branch ran, stable holds "scurrent_m" from here on. So the insert in the
-            ' Select below always goes to the current manual table, never to the "xcustom_m"
-            ' table.
+            ' The current table is emptied whichever branch ran; the inserts below go to the
+            ' record's "xcustom_m" table (when saving to a record) and to the current one.
             stable = "scurrent_m"
             'Delete for Current Table
             dbcmdel.CommandText = "delete from " & stable & stbname
@@ -756,6 +755,7 @@ Public Class ClsDBAct_SaveRC
 
         End Using
 
+        For Each stable In If(IsCustomTable, {"xcustom_m", "scurrent_m"}, {"scurrent_m"})
         Select Case sitem
             Case Strings_ItemKind.LineWgap
                 Call SaveMRC_LineWidth(stable, stbname, srcname)
@@ -789,6 +789,7 @@ Public Class ClsDBAct_SaveRC
             Case Strings_ItemKind.CustomPad
                 Call SaveMRC_CustomPad(stable, stbname, srcname, ictpadno)
         End Select
+        Next
 
     End Sub
     ''' <summary>
@@ -814,7 +815,7 @@ Public Class ClsDBAct_SaveRC
         sqnumcm(DLGV_LwGap.ChkRing_out) & _
         sqnumcm(DLGV_LwGap.LW_out) & _
         sqnumcm(DLGV_LwGap.Gap_out) & _
-        DLGV_LwGap.ChkRing_out & ")"
+        sqnum(DLGV_LwGap.Ring_out) & ")"
         '===================================================================================8
         Using dbcm As New OleDbCommand(s, dbcn)
             Try
@@ -852,7 +853,7 @@ Public Class ClsDBAct_SaveRC
         sqnumcm(DLGV_Ratio.SilkX) & _
         sqnumcm(DLGV_Ratio.SilkY) & _
         sqnumcm(DLGV_Ratio.SaiX) & _
-        DLGV_Ratio.SaiY & ")"
+        sqnum(DLGV_Ratio.SaiY) & ")"
         '===================================================================================8
         Using dbcm As New OleDbCommand(s, dbcn)
             Try
@@ -874,7 +875,7 @@ Public Class ClsDBAct_SaveRC
       sqnumcm(DLGV_CuArea.LocRatioY) & _
       sqnumcm(DLGV_CuArea.CUnit) & _
       sqnumcm(DLGV_CuArea.TopValue) & _
-      DLGV_CuArea.BotValue & ")"
+      sqnum(DLGV_CuArea.BotValue) & ")"
         '===================================================================================8
         Using dbcm As New OleDbCommand(s, dbcn)
             Try

@@ -109,7 +109,10 @@ Public Class FrmMain_BelbeRix
             ElseIf pl.LayerType = GCB_PHYSLAYER_SOLDERMASK Then
                 iplmask = i
                 chkmask.Checked = IIf(GetPanelLayerInPL(pl) = 0, True, False)
-            ElseIf pl.LayerType = GCB_PHYSLAYER_SILKSCREEN Then
+            ' Silk as CLSMain_BelbeRix.CreatePanelItems reads these layers (GCB_PHYSLAYER_TYPE.SILK):
+            ' the host library's GCB_PHYSLAYER_SILKSCREEN is the plug-hole print kind of
+            ' Cls_PanelCreation's ClsLayerAct_Sai.
+            ElseIf pl.LayerType = GCB_PHYSLAYER_TYPE.SILK Then
                 ' Silkscreen layers with any Side other than 0 or 1 are skipped.
                 If pl.Side = 0 Then
                     iplsst = i

@@ -802,10 +802,10 @@ Public Class FrmSetJob
                         sqtcoma(UCase(txtoname.Text)) & _
                         CStr(_isignalcount) & "," & _
                         dropunit.SelectedIndex & "," & _
-                        txtpx.Text & "," & _
-                        txtpy.Text & "," & _
-                        txtbx.Text & "," & _
-                        txtby.Text & "," & _
+                        sqnumcm(CDbl(txtpx.Text)) & _
+                        sqnumcm(CDbl(txtpy.Text)) & _
+                        sqnumcm(CDbl(txtbx.Text)) & _
+                        sqnumcm(CDbl(txtby.Text)) & _
                         CStr(0) & "," & _
                         CStr(chkdrl.Checked) & "," & _
                         CStr(chkmap.Checked) & "," & _
@@ -826,10 +826,10 @@ Public Class FrmSetJob
                         "oname=" & sqtcoma(UCase(txtoname.Text)) & _
                         "layernum=" & CStr(_isignalcount) & "," & _
                         "iunit=" & CStr(dropunit.SelectedIndex) & "," & _
-                        "panelx=" & txtpx.Text & "," & _
-                        "panely=" & txtpy.Text & "," & _
-                        "bedx=" & txtbx.Text & "," & _
-                        "bedy=" & txtby.Text & "," & _
+                        "panelx=" & sqnumcm(CDbl(txtpx.Text)) & _
+                        "panely=" & sqnumcm(CDbl(txtpy.Text)) & _
+                        "bedx=" & sqnumcm(CDbl(txtbx.Text)) & _
+                        "bedy=" & sqnumcm(CDbl(txtby.Text)) & _
                         "rundrill=" & CStr(chkdrl.Checked) & "," & _
                         "runmap=" & CStr(chkmap.Checked) & "," & _
                         "runinn=" & CStr(chkinner.Checked) & "," & _
@@ -856,10 +856,10 @@ Public Class FrmSetJob
                     ' This update runs in both branches and looks the row up by job name, so it
                     ' relies on the insert or update above having left exactly that row in place.
                     .CommandText = "update actionvalue set " & _
-                    "plw=" & CStr(DLGV_JobInfo.pwleft.Value) & "," & _
-                    "pdw=" & CStr(DLGV_JobInfo.pwdown.Value) & "," & _
-                    "prw=" & CStr(DLGV_JobInfo.pwright.Value) & "," & _
-                    "puw=" & CStr(DLGV_JobInfo.pwup.Value) & _
+                    "plw=" & sqnumcm(DLGV_JobInfo.pwleft.Value) & _
+                    "pdw=" & sqnumcm(DLGV_JobInfo.pwdown.Value) & _
+                    "prw=" & sqnumcm(DLGV_JobInfo.pwright.Value) & _
+                    "puw=" & sqnum(DLGV_JobInfo.pwup.Value) & _
                     " where actionname=" & sqtncm(_scurgwkname)
                     .ExecuteNonQuery()
                 End With

@@ -1,8 +1,9 @@
 Imports System.Data.OleDb
 
 ''' <summary>
-''' Lists the pname values of the panelname table so the user can choose a record to copy. MDBFile
-''' is read only for the connection error message.
+''' Lists the pname values of the panelname table of MDBFile (another AutoPanel.mdb) so the user can
+''' choose a record to copy, and copies it (its panelname row and its xcustom_ rows) into the database
+''' of TargetConnection.
 ''' </summary>
 Public Class Frm_CopyOtherRC
     Private _smdb As String
@@ -23,7 +24,7 @@ Public Class Frm_CopyOtherRC
         Using cn As New OleDbConnection
             ' If the connection fails, the list stays empty and the message names the file given
             ' through MDBFile.
-            If MDL_CreateDBConnection(cn, "") = False Then
+            If MDL_CreateDBConnection(cn, "", _smdb) = False Then
                 If MDL_IsEngLang() Then
                     MsgBox("Error to connect database - " & _smdb, MsgBoxStyle.Exclamation, "Message")
                 Else
@@ -63,6 +64,11 @@ Public Class Frm_CopyOtherRC
         End If
         ' DialogResult is not set here, so the dialog stays open after the message.
         Try
+            ' A record of the same name is replaced, once the user agrees.
+            If ExistsInTarget(lstrc.Text) Then
+                If MsgBox(MDL_GetProgramString("msg_setitems_coverrc_confirm1") & lstrc.Text & vbLf & MDL_GetProgramString("msg_setitems_coverrc_confirm2"), MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Message") = MsgBoxResult.No Then Exit Sub
+            End If
+            CopyRecord(lstrc.Text)
             If MDL_IsEngLang() Then
                 MsgBox("Record [" & lstrc.Text & "] copied done ", MsgBoxStyle.OkOnly, "Message")
             Else
@@ -71,6 +77,64 @@ Public Class Frm_CopyOtherRC
         Catch ex As Exception
             MsgBox("Error Occurs during Copy a Record ! " & vbNewLine & "Message : " & ex.Message, MsgBoxStyle.Critical)
         End Try
+    End Sub
+
+    ''' <summary>The tables that hold a record, keyed by pname (as Frm_GetCustomRecord deletes them).</summary>
+    Private Shared ReadOnly RecordTables As String() = {"panelname", "xcustom_runitem", "xcustom_setbed", "xcustom_setpin", "xcustom_setinn",
+        "xcustom_settg", "xcustom_setmao", "xcustom_setcheckhole", "xcustom_setsameloc", "xcustom_setfont", "xcustom_setlc", "xcustom_setphs",
+        "xcustom_setib", "xcustom_mlinewidth", "xcustom_mratio", "xcustom_mcuarea", "xcustom_mtext2", "xcustom_mlayerno", "xcustom_mcuthole",
+        "xcustom_mprocess", "xcustom_mcheckline", "xcustom_mmaskcolor", "xcustom_msilkcolor", "xcustom_mcustompad1", "xcustom_mcustompad2",
+        "xcustom_mcustompad3", "xcustom_mcustompad4", "xcustom_mcustompad5"}
+
+    Private Function ExistsInTarget(ByVal sname As String) As Boolean
+        Using cmd As New OleDbCommand("select pname from panelname where pname=?", _tgdbcn)
+            cmd.Parameters.AddWithValue("pname", sname)
+            Using dr As IDataReader = cmd.ExecuteReader
+                Return dr.Read
+            End Using
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Copies the record's rows table by table, in one transaction on the target: its old rows there
+    ''' are deleted first. Both databases have the same tables in the same column order.
+    ''' </summary>
+    Private Sub CopyRecord(ByVal sname As String)
+        Using cn As New OleDbConnection
+            If MDL_CreateDBConnection(cn, Me.Text, _smdb) = False Then Exit Sub
+            Dim tran As OleDbTransaction = _tgdbcn.BeginTransaction
+            Try
+                For Each stable As String In RecordTables
+                    Using del As New OleDbCommand("delete from " & stable & " where pname=?", _tgdbcn)
+                        del.Transaction = tran
+                        del.Parameters.AddWithValue("pname", sname)
+                        del.ExecuteNonQuery()
+                    End Using
+                    Using cmd As New OleDbCommand("select * from " & stable & " where pname=?", cn)
+                        cmd.Parameters.AddWithValue("pname", sname)
+                        Using dr As OleDbDataReader = cmd.ExecuteReader
+                            While dr.Read
+                                Using ins As New OleDbCommand
+                                    ins.Connection = _tgdbcn
+                                    ins.Transaction = tran
+                                    Dim smarks As String = ""
+                                    For i As Integer = 0 To dr.FieldCount - 1
+                                        smarks &= If(i = 0, "?", ",?")
+                                        ins.Parameters.AddWithValue("p" & i, dr.GetValue(i))
+                                    Next
+                                    ins.CommandText = "insert into " & stable & " values(" & smarks & ")"
+                                    ins.ExecuteNonQuery()
+                                End Using
+                            End While
+                        End Using
+                    End Using
+                Next
+                tran.Commit()
+            Catch
+                tran.Rollback()
+                Throw
+            End Try
+        End Using
     End Sub
 
     Private Sub btncnl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btncnl.Click

@@ -218,6 +218,10 @@ Public Class Frm_GetCustomRecord
         cform.TargetConnection = dbcn
         cform.MDBFile = fsCheck.FullName
         cform.ShowDialog()
+        cform.Dispose()
+        ' The copied records are listed with the others.
+        scurRCname = ""
+        ListRecordName()
 
     End Sub
 

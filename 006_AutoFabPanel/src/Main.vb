@@ -33,6 +33,14 @@ Public Class ClsEntry
     Public Sub Run(ByVal iGcApp As IGCApp) Implements IGCPlugin.Run
         Dim ClsUpdateDb As New CLS_UpdateDb
 
+        ' The host keeps one instance per plug-in, so the per-run flags start afresh here as in
+        ' RunAutoPanel; otherwise an earlier "go" would skip the panel-items dialog of every later run.
+        isignal = 0
+        bautorunmode = False
+        buselastmode = False
+        bfirstrun = False
+        iDrlToolNum = 0
+
         GP.bIsEng = MdlMain.MDL_IsEngLang()
 
         _smdbfile = MdlMain.MDL_GetMDBFile()
@@ -73,8 +81,12 @@ Public Class ClsEntry
     Public Sub RunAutoPanel()
         Dim ClsUpdateDb As New CLS_UpdateDb
 
-        If CheckPermission() = False Then Exit Sub
         GP.bIsEng = MdlMain.MDL_IsEngLang()
+        ' The host refuses the feature: say so and stop before anything else runs.
+        If CheckPermission() = False Then
+            MsgBox(MDL_GetProgramString(CLS_Strings.msg_nopermission), MsgBoxStyle.Critical, MDL_GetProgramString(CLS_Strings.str_myname))
+            Exit Sub
+        End If
         ' This changes the culture of the calling thread for the rest of the run.
         If GP.bIsEng Then
             My.Application.ChangeCulture("en-US")
@@ -429,6 +441,7 @@ Jobnext:
         Dim LayerGroup As New ELayerGroup
 
         PanelCreate.RackToolNum = iDrlToolNum
+        PanelCreate.IsEngLang = _bENG
         PanelCreate.Act()
 
         SetManualAct.IsEngLang = _bENG
@@ -692,6 +705,10 @@ Jobnext:
 
         If DLGV_RunItem.LayerNo Then
             ClsDB_GetRC.GetRecord_LayerNo(dbcn, tablefix, whereclause)
+        End If
+
+        If DLGV_RunItem.CutHole Then
+            ClsDB_GetRC.GetRecord_CutHole(dbcn, tablefix, whereclause)
         End If
 
         If DLGV_RunItem.Process Then

@@ -3,6 +3,7 @@
 // PluginBuilder.GetPlugins2 and shows one menu item per command. Command line:
 //   Host.exe <job.xml>                                       the editor window with its plug-in menu
 //   Host.exe <job.xml> run <cmdid>                           runs one command
+//   Host.exe <job.xml> dialog <assembly> <class> [caption]   shows an extension dialog (Gf.ShowFloatDialog)
 //   Host.exe <job.xml> call <assembly> <class> <method> [arg ...]      PluginBuilder.InvokeMethod
 //   Host.exe <job.xml> callslow <assembly> <class> <method> [arg ...]  PluginBuilder.InvokeMethodSlow
 // <assembly> for call is relative to the folder of WeldeNor.dll (e.g. Extensions\CopperBalance.dll).
@@ -57,7 +58,12 @@ namespace HostStandIn
                 return 0;
             }
 
-            if (args[1] == "run" && args.Length == 3)
+            if (args[1] == "dialog" && args.Length >= 4)
+            {
+                // The editor's extension dialog (Gf.ShowFloatDialog), e.g. 003's rout-tab control.
+                Gf.ShowFloatDialog(Path.Combine(Path.GetDirectoryName(typeof(Gf).Assembly.Location), args[2]), args[3], args.Length > 4 ? args[4] : args[3], "", 0);
+            }
+            else if (args[1] == "run" && args.Length == 3)
             {
                 Console.WriteLine("returns: " + builder.ExecutePlugin(Module1.Getgeager(), uint.Parse(args[2])));
             }
