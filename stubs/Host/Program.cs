@@ -8,7 +8,8 @@
 //   Host.exe <job.xml> callslow <assembly> <class> <method> [arg ...]  PluginBuilder.InvokeMethodSlow
 // <assembly> for call is relative to the folder of WeldeNor.dll (e.g. Extensions\CopperBalance.dll).
 // An argument is passed as an int, else a double, else true/false as a bool, else a string; "_" passes null (an out argument)
-// and "a|b|c" an array (of ints when every item is one, else of strings).
+// and "a|b|c" an array (of ints when every item is one, else of strings); "[a|b|c]" an object array of
+// such arguments.
 // After run and call it prints what the method returns and every argument (out values), runs on
 // while a window the plug-in opened is open, then saves the job file.
 using System;
@@ -103,6 +104,8 @@ namespace HostStandIn
         static object Parse(string s)
         {
             if (s == "_") return null;
+            if (s.Length > 1 && s[0] == '[' && s[s.Length - 1] == ']')
+                return s.Substring(1, s.Length - 2).Split('|').Select(Parse).ToArray();
             if (s.Contains("|"))
             {
                 string[] items = s.Split('|');
