@@ -46,12 +46,20 @@ namespace WeldeNor
 
     public class EDistance : IDisposable
     {
+        /// <summary>
+        /// A host distance: the number is kept with the job units it was given in, and read back in
+        /// the units current at the time (006's CheckNumValueIsValid sets a bound in inches and
+        /// compares it in the active unit).
+        /// </summary>
         private double m_dValue;
+
+        private int m_nUnits;
 
         public EDistance(EDistance d)
         {
-            // A copy takes the same value; later changes to either one do not reach the other.
+            // A copy takes the same distance; later changes to either one do not reach the other.
             this.m_dValue = d.m_dValue;
+            this.m_nUnits = d.m_nUnits;
         }
 
         public EDistance()
@@ -61,7 +69,7 @@ namespace WeldeNor
 
         public EDistance(double d)
         {
-            this.m_dValue = d;
+            this.Value = d;
         }
 
         /// <summary>A plain number where a distance is taken (006 passes numbers to OffsetMarked, InsertBufferTo, ...).</summary>
@@ -71,15 +79,26 @@ namespace WeldeNor
         {
         }
 
-        public virtual double Value
+        public virtual unsafe double Value
         {
             get
             {
-                return this.m_dValue;
+                double result;
+                try
+                {
+                    result = global::Module1.GdistanceDValue(global::Module1.CreateGLObj(), this.m_dValue, this.m_nUnits);
+                }
+                finally
+                {
+                    // This keeps the wrapper reachable until the native call has returned.
+                    GC.KeepAlive(this);
+                }
+                return result;
             }
             set
             {
                 this.m_dValue = value;
+                this.m_nUnits = global::Module1.GdistanceUnits(global::Module1.CreateGLObj());
             }
         }
 

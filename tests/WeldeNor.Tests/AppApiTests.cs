@@ -80,12 +80,13 @@ namespace WeldeNor.Tests
         public void VentingKeepsClearOfTheKeepOutAndCanBeUndone()
         {
             var board = TestJob.Load();
-            Gf.SetBedSize(new EDistance(0), new EDistance(0), new EDistance(1), new EDistance(1));
-            var layer = new EDatalayer { LayerGroupText = "2" };   // aperture 10: round 0.06
-            // Pitch 0.06 + 0.04 gives a 10 x 10 grid; the layer 1 pad at (1,1) with margin 0.1 takes the corner dot.
-            Assert.Equal(PI_ERR.OK, Gf.DoVent(GCB_VENT_TYPE.DOT, layer, "1", 0.1, 0, 10, GCB_VENT_ANGLE.ZERO, 0.04));
-            Assert.Equal(1 + 99, board.Layer(2).Pads.Count);
-            Assert.DoesNotContain(board.Layer(2).Pads.Skip(1), p => p.X > 0.9 && p.Y > 0.9);
+            Gf.SetBedSize(new EDistance(-1), new EDistance(-1), new EDistance(5), new EDistance(4));
+            var layer = new EDatalayer { LayerGroupText = "P2.1" };   // aperture 10: round 0.06
+            // The keep-out is the board the outline U.1 spans (0,0 to 4,3), grown by the 0.1 margin.
+            Assert.Equal(PI_ERR.OK, Gf.DoVent(GCB_VENT_TYPE.DOT, layer, "U.1", 0.1, 0, 10, GCB_VENT_ANGLE.ZERO, 0.04));
+            var vents = board.Layer(2).Pads.Skip(1).ToList();
+            Assert.NotEmpty(vents);
+            Assert.All(vents, p => Assert.True(p.X < -0.1 || p.X > 4.1 || p.Y < -0.1 || p.Y > 3.1));
 
             Gf.UndoLastEdit();
             Assert.Single(board.Layer(2).Pads);

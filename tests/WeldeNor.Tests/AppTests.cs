@@ -21,7 +21,9 @@ namespace WeldeNor.Tests
         public void ChangingUnitsKeepsTheBoardsSize()
         {
             var board = TestJob.Load();
+            var bound = new EDistance(81);
             Globals.GCBUNITS = 1;
+            Assert.Equal(2057.4, bound.Value, 9);
             Assert.Equal(50.8, board.Layers[0].Pads[1].X, 9);
             Assert.Equal(1.524, board.ALists[0].Apers[0].Dim1, 9);
             Gf.JobUnit = GCB_UNITS.INCH;

@@ -71,7 +71,7 @@ namespace HostStandIn
             Buffer.ForEach(b => Scale(b.Item, f));
         }
 
-        static double Inches(int units) => units == 1 ? 1 / 25.4 : units == 2 ? 0.001 : units == 3 ? 1 / 25400.0 : 1;
+        internal static double Inches(int units) => units == 1 ? 1 / 25.4 : units == 2 ? 0.001 : units == 3 ? 1 / 25400.0 : 1;
 
         static void Scale(object o, double f)
         {
@@ -422,7 +422,9 @@ namespace WeldeNor
             if (keep == null) return 86;
             double pitch = a.Dim1 + spacing, r = a.Dim1 / 2;
             if (pitch <= 0) return 128;
-            var boxes = Items(gcb, keep, false).Select(m => Span(m.Item)).ToList();
+            // The keep-out is the area the keep-out group's data spans (e.g. the board inside its outline).
+            var spans = Items(gcb, keep, false).Select(m => Span(m.Item)).ToList();
+            var boxes = spans.Count == 0 ? spans : new[] { (X1: spans.Min(b => b.X1), Y1: spans.Min(b => b.Y1), X2: spans.Max(b => b.X2), Y2: spans.Max(b => b.Y2)) }.ToList();
             var vents = new List<HostStandIn.Pad>();
             for (double x = gcb.BedXMin + edge + r; x <= gcb.BedXMax - edge - r; x += pitch)
                 for (double y = gcb.BedYMin + edge + r; y <= gcb.BedYMax - edge - r; y += pitch)
@@ -512,6 +514,19 @@ partial class Module1
     internal static unsafe uint haf(CGC2000Doc* gcb) => (uint)Doc(gcb).Units;
 
     internal static unsafe void hev(CGC2000Doc* gcb, uint units) => Doc(gcb).ChangeUnits((int)units);
+
+    /// <summary>The editor's global object that distances are read through (the open job).</summary>
+    internal static unsafe void* CreateGLObj() => Handles.Of(Board.Current);
+
+    /// <summary>The job units a distance set now is given in.</summary>
+    internal static unsafe int GdistanceUnits(void* gl) => Doc(gl)?.Units ?? 0;
+
+    /// <summary>A distance given in units, read in the job's current units.</summary>
+    internal static unsafe double GdistanceDValue(void* gl, double value, int units)
+    {
+        Board b = Doc(gl);
+        return b == null || b.Units == units ? value : value * Board.Inches(units) / Board.Inches(b.Units);
+    }
 
     /// <summary>A line drawn in the document's view: nothing to model.</summary>
     internal static unsafe void DocDrawLine(CGC2000Doc* doc, System.ValueType p1, System.ValueType p2, Color c) { }
