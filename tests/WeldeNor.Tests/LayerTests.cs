@@ -48,7 +48,8 @@ namespace WeldeNor.Tests
             EDatalayer fresh = Layer("U.1");
             Assert.True(fresh.IsEmpty);
             Assert.False(fresh.HasData);
-            Assert.Null(fresh.CreatePadList());
+            Assert.False(fresh.CreatePadList().Next());
+            Assert.Null(fresh.CreatePartList());
 
             EDatalayer top = Layer("1"), bottom = Layer("2");
             Assert.False(top.IsEmpty);

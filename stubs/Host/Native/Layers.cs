@@ -96,7 +96,8 @@ partial class Module1
 
     internal static unsafe int AnyFeaturesOnThisLayer(CGCDataLayer* layer) => IsThereAnyData(layer, 0, 3, 0);
 
-    internal static unsafe int NoFeaturesOnThisLayer(CGCDataLayer* layer) => 1 - IsThereAnyData(layer, 0, 3, 0);
+    /// <summary>1 for a part layer: parts lie on it and no features; an empty layer is a feature layer.</summary>
+    internal static unsafe int NoFeaturesOnThisLayer(CGCDataLayer* layer) => IsThereAnyData(layer, 0, 3, 0) == 0 && LyrHasParts(layer) != 0 ? 1 : 0;
 
     /// <summary>The layer's flashed features (the holes of a drill layer).</summary>
     internal static unsafe void* GetHolesTop(CGCDataLayer* layer) => Handles.Of(DataLayerOf(layer).Pads);
