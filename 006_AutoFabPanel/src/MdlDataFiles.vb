@@ -5,7 +5,8 @@ Imports System.Data.OleDb
 ''' Stands in for the set-up that put the plug-in's data beside the job work folder
 ''' (MDL_GetCurPath): AutoFabPanel\DBB\autopanel.mdb, made here from the schema and the "default"
 ''' record shipped in this assembly (DBB\autopanel.sql, run through the OleDb stand-in), and the
-''' text files the dialogs read in AutoFabPanel\txt. Only what is absent is made.
+''' text files the dialogs read in AutoFabPanel\txt, and the custom-shape folders the shape dialogs
+''' list. Only what is absent is made.
 ''' </summary>
 Module MdlDataFiles
 
@@ -23,6 +24,11 @@ Module MdlDataFiles
         For Each sname As String In New String() {"color", "顏色"}
             If Not File.Exists(stxt & sname & ".txt") Then File.WriteAllLines(stxt & sname & ".txt", New String() {"GREEN", "BLACK", "BLUE", "RED", "WHITE", "YELLOW"})
         Next
+
+        ' The folders the rivet and check-line dialogs list, in the custom-shape tree the lookup falls
+        ' back to (no autofabpanel\customshape: 板框程式工具\特殊形狀); the shapes in them are the user's own.
+        Directory.CreateDirectory(MDL_GetMaoShapeFolder())
+        Directory.CreateDirectory(MDL_GetCheckLineShapeFolder())
 
         Dim sdb As String = sparent & "AutoFabPanel\DBB\autopanel.mdb"
         If File.Exists(sdb) Then Exit Sub

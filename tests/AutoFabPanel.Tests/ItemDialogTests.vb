@@ -149,6 +149,44 @@ Public Class ItemDialogTests
         Assert.Equal(2, CInt(cut.Side))
     End Sub
 
+    ''' <summary>
+    ''' The rivet-shape and check-line dialogs list their custom-shape folders: on the default record,
+    ''' with the data files as 006 makes them, each opens on its empty folder without an error.
+    ''' </summary>
+    <Fact>
+    Public Sub ShapeDialogs_OpenOnTheDefaultRecord_WithTheirShapeFoldersMade()
+        TestJob.Load()
+        TestJob.FreshDb()
+        Call New ClsDBAct_SaveRC().Dispose()
+        Dim cn As Object = TestJob.OpenDb()
+        Try
+            Call New ClsDBAct_GetRC().GetRecord_SetMao(cn, "xcustom_", " where pname='default'")
+            Call New ClsDBAct_GetRC().GetRecord_CheckLine(cn, "xcustom_", " where pname='default'")
+        Finally
+            cn.Close()
+        End Try
+        Dim errors As New List(Of String), lists As New List(Of String)
+        Dim onError As Threading.ThreadExceptionEventHandler = Sub(s, e) errors.Add(e.Exception.Message)
+        AddHandler Application.ThreadException, onError
+        Try
+            For Each shown In {Tuple.Create(Of Form, String)(New Frm_SetMao_GetShape(), "lstshape"), Tuple.Create(Of Form, String)(New Frm_SetCheckLine(), "lstname")}
+                Using dialog As Form = shown.Item1
+                    Ui.Run(Sub() dialog.ShowDialog(),
+                           Ui.On(dialog.GetType().Name, Sub(f)
+                                                            lists.Add(f.Name & ":" & f.Get(Of ListBox)(shown.Item2).Items.Count)
+                                                            f.Close()
+                                                        End Sub),
+                           Ui.OnMessage(AddressOf errors.Add))
+                End Using
+            Next
+        Finally
+            RemoveHandler Application.ThreadException, onError
+        End Try
+
+        Assert.Empty(errors)
+        Assert.Equal({"Frm_SetMao_GetShape:0", "Frm_SetCheckLine:0"}, lists)
+    End Sub
+
     ''' <summary>Each settings dialog builds from its layout: captions, and the combo items its code reads by index.</summary>
     <Fact>
     Public Sub SettingsDialogs_BuildFromTheirLayouts()
