@@ -8,7 +8,7 @@ dotnet build Enterprise.sln -nologo -v q || { echo "0 passed, 1 failed"; exit 1;
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 passed=0 failed=0
 for dll in tests/*/bin/Debug/net48/*.Tests.dll; do
-  out=$(xvfb-run -a mono "$runner" "$dll" -noshadow -parallel none 2>&1)
+  out=$(timeout 900 xvfb-run -a mono "$runner" "$dll" -noshadow -parallel none 2>&1)
   echo "$out" | grep -vE '^\s*$'
   sum=$(echo "$out" | grep -E 'Total: [0-9]+' | tail -1)
   if [ -z "$sum" ]; then failed=$((failed + 1)); continue; fi

@@ -173,6 +173,7 @@ Public Class ClsEntry
 ' option has no handler. Cancelling the main dialog leaves saction empty, so nothing below runs.
 Showmain:
         saction = ""
+        MainDlg.DialogResult = Windows.Forms.DialogResult.None ' as .NET's ShowDialog does; Mono keeps the last OK, so closing the re-shown dialog returned OK and showed it again forever
 
         If MainDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
             saction = MainDlg.getaction

@@ -164,6 +164,33 @@ Public Class PanelWizardTests
     End Sub
 
     <Fact>
+    Public Sub SavedRecord_BackOrCancelInSetJob_ShowsTheMainDialogAgain_WhichThenCloses()
+        LoadOutlineJob()
+        TestJob.FreshDb()
+        Dim pick As Ui.UiStep = Ui.On("Frm_GetCustomRecord", Sub(f)
+                                                                 f.Get(Of ListBox)("lstrcname").SelectedItem = "default"
+                                                                 f.Get(Of Button)("Button1").PerformClick()
+                                                             End Sub)
+        Dim closed As Boolean = False, shownAgain As Boolean = False
+        ' Back, then the main dialog again; the job dialog closed (cancel), then the main dialog closed.
+        ' Shown once more after that, it is ended with Cancel so the test fails instead of hanging.
+        Ui.Run(Sub() Call New ClsEntry().Run(Nothing),
+               Main("optrecord"), pick, Ui.On("FrmSetJob", Sub(f) f.Get(Of Button)("btnback").PerformClick()),
+               Main("optrecord"), pick, Ui.On("FrmSetJob", Sub(f) f.Close()),
+               Ui.On("FrmMain", Sub(f)
+                                    closed = True
+                                    f.Close()
+                                End Sub),
+               Ui.On("FrmMain", Sub(f)
+                                    shownAgain = True
+                                    f.DialogResult = DialogResult.Cancel
+                                End Sub))
+        Assert.True(closed)
+        Assert.False(shownAgain)
+        Assert.Empty(Panel())
+    End Sub
+
+    <Fact>
     Public Sub SameAsLast_Go_RerunsTheLastPanel_AndALaterDefaultRunShowsTheItemsAgain()
         LoadOutlineJob()
         TestJob.FreshDb()
