@@ -455,16 +455,7 @@ partial class Module1
     {
         Iter it = It(p);
         Trace t = Tr(p);
-        var pts = new List<(double X, double Y)> { (t.X1, t.Y1), (t.X2, t.Y2) };
-        if (t.Arc)
-        {
-            // An arc also reaches the points of its circle at 0, 90, 180 and 270 degrees that it sweeps over.
-            double r = Math.Sqrt((t.X1 - t.Cx) * (t.X1 - t.Cx) + (t.Y1 - t.Cy) * (t.Y1 - t.Cy));
-            double a1 = Math.Atan2(t.Y1 - t.Cy, t.X1 - t.Cx) * 180 / Math.PI;
-            for (int k = 0; k < 360; k += 90)
-                if (((t.Cw ? a1 - k : k - a1) % 360 + 360) % 360 <= ArcSweep(t))
-                    pts.Add((t.Cx + r * Math.Cos(k * Math.PI / 180), t.Cy + r * Math.Sin(k * Math.PI / 180)));
-        }
+        var pts = TracePoints(t);
         double g = ToolSize(it.Board, it.Layer, t.Aper).W / 2;
         PutRect(ext, new Rect { XMin = pts.Min(q => q.X) - g, YMin = pts.Min(q => q.Y) - g, XMax = pts.Max(q => q.X) + g, YMax = pts.Max(q => q.Y) + g });
     }

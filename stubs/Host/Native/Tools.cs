@@ -13,7 +13,7 @@ partial class Module1
     /// <summary>The job's internal integer length form ("UInt form"): millionths of an inch.</summary>
     const double UIntPerInch = 1e6;
 
-    static double JobUnitInches(Board b) => b.Units == 1 ? 1 / 25.4 : b.Units == 2 ? 0.001 : b.Units == 3 ? 1 / 25400.0 : 1;
+    static double JobUnitInches(Board b) => Board.Inches(b.Units);
 
     static uint ToUIntForm(double d) => (uint)Math.Round(d * JobUnitInches(Board.Current) * UIntPerInch);
 
