@@ -1153,11 +1153,12 @@ ErrorHandler:
         nRangeCount = 0
         ReDim m_arrRowRanges(0)
 
-        ' The list ends with a comma, so empty entries are skipped
+        ' The list ends with a comma, so empty entries are skipped; an entry still being typed
+        ' ("$3:$") has no row number yet and is not valid
         For Each strEntry In Split(txtRowRanges.Text, ",")
             strEntry = Trim(strEntry)
             If Len(strEntry) > 0 Then
-                If Not IsRowRangeValid(strEntry) Then
+                If Not (strEntry Like "$#*:$#*" AndAlso IsRowRangeValid(strEntry)) Then
                     bAreValid = False
                     If bShowMsg Then
                         MsgBox("Invalid data row range: " & strEntry & vbLf & "Please enter the row ranges as $first:$last, each followed by a comma.")

@@ -234,4 +234,24 @@ Public Class ExtractBOMTests
         Assert.Equal("PartNumber     RefDes  ", lines(0))
     End Sub
 
+    <Fact>
+    Public Sub RowRange_TypedCharacterByCharacter_WritesThoseRows()
+        Dim file As String = Sample("bom.csv")
+        Dim widths(14) As Integer
+        Dim result As Short = CallDll(file, widths,
+            OnBom(Sub(f)
+                      f.Get(Of TextBox)("txtColumnRefDeg").Text = "A"
+                      f.Get(Of TextBox)("txtColumnPartNum").Text = "B"
+                      For Each c As Char In "$3:$4,"
+                          f.Get(Of TextBox)("txtRowRanges").AppendText(c)
+                      Next
+                      Assert.Equal("A3:A4,", f.Get(Of Label)("lblRangeRefDes").Text)
+                      f.Press("cmdOK")
+                  End Sub))
+
+        Assert.Equal(1S, result)
+        Assert.Equal({"RES-10K-0603   R2  ", "CAP-100N-0402  C1  "},
+                     IO.File.ReadAllLines(TextBom("bom")).Where(Function(l) l.Length > 0).ToArray())
+    End Sub
+
 End Class
