@@ -61,7 +61,7 @@ namespace CopperBalance.Tests
         }
 
         /// <summary>The traces of the job's layer named name, as (x1, y1, x2, y2).</summary>
-        static List<double[]> Traces(string name)
+        internal static List<double[]> Traces(string name)
         {
             EDatalayer lyr = new ELayerGroup("ALL").GetLayers().Single(l => l.Name == name);
             var list = new List<double[]>();
@@ -72,7 +72,7 @@ namespace CopperBalance.Tests
         }
 
         /// <summary>Bounding boxes of consecutive groups of n traces.</summary>
-        static List<double[]> Boxes(List<double[]> traces, int n)
+        internal static List<double[]> Boxes(List<double[]> traces, int n)
         {
             var boxes = new List<double[]>();
             for (int i = 0; i + n <= traces.Count; i += n)

@@ -1113,9 +1113,9 @@ namespace CopperBalance.NorleVik
         /// </summary>
         private void Process(XmlNode node, int level, Matrix nm)
         {
-            // Margin shift in mm: board clearance minus half the nesting spacing. Example:
-            // clearance 5 mm and spacing 2 mm give 5 - 1 = 4 mm on both axes.
-            double mw = WeldeNor.Gf.ConvertUnits(_dbPanelModel.dbBorad._dClr, _CUnit, WeldeNor.GCB_UNITS.GCB_MM) - 0.5 * WeldeNor.Gf.ConvertUnits(_dbPanelModel.dbSetting._dClr, _CUnit, WeldeNor.GCB_UNITS.GCB_MM);
+            // Margin shift in job units, the placements' unit: board clearance minus half the nesting
+            // spacing. Example: clearance 5 mm and spacing 2 mm give 5 - 1 = 4 mm on both axes.
+            double mw = WeldeNor.Gf.ConvertUnits(_dbPanelModel.dbBorad._dClr, _CUnit, _JobU) - 0.5 * WeldeNor.Gf.ConvertUnits(_dbPanelModel.dbSetting._dClr, _CUnit, _JobU);
 
             Matrix m = new Matrix();
             m = nm.Clone();
@@ -1198,8 +1198,8 @@ namespace CopperBalance.NorleVik
             GetPanelDim(pl, ref dPX, ref dPY, ref dPBX, ref dPBY);
             _CUnit = nCurUnit;
 
-            GetJobV(bd._dW);
-            GetJobV(bd._dH);
+            double xsdim = GetJobV(bd._dW);
+            double ysdim = GetJobV(bd._dH);
 
             // should we apply this origin shift?
             if (ckApplyOutlineLayer.Enabled && ckApplyOutlineLayer.Checked)
@@ -1244,8 +1244,8 @@ namespace CopperBalance.NorleVik
             Process(node, 0, nm); 
 
             // Outline layer
-            lyr.CreateBox(new WeldeNor.EDistance(0), new WeldeNor.EDistance(0), new WeldeNor.EDistance(_dbPanelModel.dbBorad._dW), 
-                         new WeldeNor.EDistance(_dbPanelModel.dbBorad._dH), WeldeNor.GCB_DIRECTION.GCB_CW, WeldeNor.GCB_BOX_TYPE.GCB_STANDARD, new WeldeNor.EDistance(0));
+            lyr.CreateBox(new WeldeNor.EDistance(0), new WeldeNor.EDistance(0), new WeldeNor.EDistance(xsdim), 
+                         new WeldeNor.EDistance(ysdim), WeldeNor.GCB_DIRECTION.GCB_CW, WeldeNor.GCB_BOX_TYPE.GCB_STANDARD, new WeldeNor.EDistance(0));
 
             int k = 0;
             progressBar1.Minimum = 0;
