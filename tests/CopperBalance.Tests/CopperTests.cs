@@ -109,7 +109,7 @@ namespace CopperBalance.Tests
         /// Opens the rout-tab control in the host's extension dialog, runs act on it, then presses
         /// Cancel (which closes the dialog); returns what the host wrote to its log.
         /// </summary>
-        static string RoutTab(Action<Form> act)
+        internal static string RoutTab(Action<Form> act)
         {
             var log = new StringWriter();
             TextWriter stdout = Console.Out;
@@ -132,7 +132,7 @@ namespace CopperBalance.Tests
         static double Percent(string row) => double.Parse(row.Split(' ')[1], CultureInfo.InvariantCulture);
 
         /// <summary>The control of that name inside the dialog (the rout-tab control's own controls).</summary>
-        static T Find<T>(Control form, string name) where T : Control
+        internal static T Find<T>(Control form, string name) where T : Control
         {
             return (T)form.Controls.Find(name, true).Single();
         }

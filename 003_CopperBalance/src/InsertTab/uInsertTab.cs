@@ -391,7 +391,16 @@ namespace CopperBalance.InsertTab
             }
             else if (_nBiteside == 1)
             {
-                rbLeft.Checked = false;
+                rbRight.Checked = true;
+            }
+
+            if (_nGapEdge_Center == 0)
+            {
+                rdEdge.Checked = true;
+            }
+            else
+            {
+                rdCenter.Checked = true;
             }
 
             // Runs after the pattern is restored so field enabling matches it.
