@@ -454,7 +454,9 @@ namespace CopperBalance.Panelizer
             // When rotated, the turn is about the cell centre first and then the cell is moved so
             // that it is centred on the placement point.
             m.Translate((float)pt.x - (float)cx / 2, (float)pt.y - (float)cy / 2, MatrixOrder.Append);
-            g.MultiplyTransform(m, MatrixOrder.Prepend);
+            // The cell's matrix goes before the view's, set as a whole (libgdiplus mishandles MultiplyTransform).
+            m.Multiply(oldMx, MatrixOrder.Append);
+            g.Transform = m;
             HatchBrush br = new HatchBrush(HatchStyle.DiagonalCross,
             Color.DarkSlateGray, Color.FromArgb(255, 128, 255, 255));
             GraphicsPath gp = new GraphicsPath();
