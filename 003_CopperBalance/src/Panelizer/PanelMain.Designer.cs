@@ -84,6 +84,7 @@ namespace CopperBalance.Panelizer
             // 
             // lbUnit
             // 
+            this.lbUnit.AutoSize = true;
             this.lbUnit.Location = new System.Drawing.Point(10, 22);
             this.lbUnit.Size = new System.Drawing.Size(110, 13);
             this.lbUnit.Text = "Unit:";
@@ -106,6 +107,7 @@ namespace CopperBalance.Panelizer
             // 
             // lbRows
             // 
+            this.lbRows.AutoSize = true;
             this.lbRows.Location = new System.Drawing.Point(10, 22);
             this.lbRows.Size = new System.Drawing.Size(110, 13);
             this.lbRows.Text = "Rows:";
@@ -121,6 +123,7 @@ namespace CopperBalance.Panelizer
             // 
             // lbCols
             // 
+            this.lbCols.AutoSize = true;
             this.lbCols.Location = new System.Drawing.Point(10, 48);
             this.lbCols.Size = new System.Drawing.Size(110, 13);
             this.lbCols.Text = "Columns:";
@@ -136,6 +139,7 @@ namespace CopperBalance.Panelizer
             // 
             // lbBoardW
             // 
+            this.lbBoardW.AutoSize = true;
             this.lbBoardW.Location = new System.Drawing.Point(10, 50);
             this.lbBoardW.Size = new System.Drawing.Size(115, 13);
             this.lbBoardW.Text = "Width:";
@@ -151,6 +155,7 @@ namespace CopperBalance.Panelizer
             // 
             // lbBoardH
             // 
+            this.lbBoardH.AutoSize = true;
             this.lbBoardH.Location = new System.Drawing.Point(10, 76);
             this.lbBoardH.Size = new System.Drawing.Size(115, 13);
             this.lbBoardH.Text = "Height:";
@@ -166,6 +171,7 @@ namespace CopperBalance.Panelizer
             // 
             // lbColSpace
             // 
+            this.lbColSpace.AutoSize = true;
             this.lbColSpace.Location = new System.Drawing.Point(10, 76);
             this.lbColSpace.Size = new System.Drawing.Size(115, 13);
             this.lbColSpace.Text = "Column spacing:";
@@ -181,6 +187,7 @@ namespace CopperBalance.Panelizer
             // 
             // lbRowSpace
             // 
+            this.lbRowSpace.AutoSize = true;
             this.lbRowSpace.Location = new System.Drawing.Point(10, 102);
             this.lbRowSpace.Size = new System.Drawing.Size(115, 13);
             this.lbRowSpace.Text = "Row spacing:";
@@ -196,6 +203,7 @@ namespace CopperBalance.Panelizer
             // 
             // lbSubBorderX
             // 
+            this.lbSubBorderX.AutoSize = true;
             this.lbSubBorderX.Location = new System.Drawing.Point(10, 128);
             this.lbSubBorderX.Size = new System.Drawing.Size(115, 13);
             this.lbSubBorderX.Text = "Border X:";
@@ -211,6 +219,7 @@ namespace CopperBalance.Panelizer
             // 
             // lbSubBorderY
             // 
+            this.lbSubBorderY.AutoSize = true;
             this.lbSubBorderY.Location = new System.Drawing.Point(10, 154);
             this.lbSubBorderY.Size = new System.Drawing.Size(115, 13);
             this.lbSubBorderY.Text = "Border Y:";
@@ -226,6 +235,7 @@ namespace CopperBalance.Panelizer
             // 
             // lbSubClr
             // 
+            this.lbSubClr.AutoSize = true;
             this.lbSubClr.Location = new System.Drawing.Point(10, 180);
             this.lbSubClr.Size = new System.Drawing.Size(115, 13);
             this.lbSubClr.Text = "Clearance between:";
