@@ -95,9 +95,9 @@ namespace WeldeNor.Tests
         public void RetrieveAnEmptyLayerTakesTheFirstFreeSlot()
         {
             var board = TestJob.Load();   // layers 1..4
-            Assert.Equal("0", Gf.RetrieveAnEmptyLayer().LayerID.ToString());
-            board.Layers.Add(new HostStandIn.Layer { Id = 0 });
             Assert.Equal("5", Gf.RetrieveAnEmptyLayer().LayerID.ToString());
+            board.Layers.Add(new HostStandIn.Layer { Id = 5 });
+            Assert.Equal("6", Gf.RetrieveAnEmptyLayer().LayerID.ToString());
         }
 
         [Fact]

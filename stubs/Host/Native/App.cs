@@ -139,10 +139,11 @@ namespace WeldeNor
             return 1;
         }
 
-        /// <summary>The layer in slot n (null when the slot holds none).</summary>
-        static Layer gutl_gcb_get_gfx_layer(Board gcb, uint n) => gcb.Layer((int)n);
+        /// <summary>Slot n of the layer list and the layer in it (null when the slot holds none).</summary>
+        static (uint Slot, Layer Layer) gutl_gcb_get_gfx_layer(Board gcb, uint n) => (n, gcb.Layer((int)n));
 
-        static int gutl_gcb_layer_list_lyr_in_use(Layer layer) => layer != null ? 1 : 0;
+        /// <summary>Slot 0 holds no layer (ids run 1..1536, Layers.cs), so it is never free.</summary>
+        static int gutl_gcb_layer_list_lyr_in_use((uint Slot, Layer Layer) s) => s.Slot == 0 || s.Layer != null ? 1 : 0;
 
         /// <summary>0 when d is a usable distance (a finite number).</summary>
         static int gutl_gcb_valid_dist_arg(Board gcb, double d) => double.IsNaN(d) || double.IsInfinity(d) ? 1 : 0;
