@@ -34,5 +34,14 @@ namespace CopperBalance.Tests
             Assert.Equal(new[] { "R1", "U1", "U2" }, b.Parts.Where(p => p.Layer == 6).Select(p => p.Ref).OrderBy(r => r));
             Assert.DoesNotContain(b.Layers, l => l.Id == 0);
         }
+
+        [Fact]
+        public void PartMergedOntoABottomLayerIsOnTheBottomSide()
+        {
+            Board b = Merge(true);
+            Part u5 = b.Parts.Single(p => p.Layer == 6);
+            Assert.Equal(2, b.Layer(6).Phys);
+            Assert.Equal(1, u5.Side);
+        }
     }
 }

@@ -163,8 +163,16 @@ namespace HostStandIn
     {
         [XmlAttribute] public string Ref = "";
         [XmlAttribute] public double X, Y, Rot;
-        [XmlAttribute] public int Side, Layer, Package, Comp;
+        [XmlAttribute] public int Layer, Package, Comp;
         [XmlAttribute] public bool Marked;
+        int side;
+
+        /// <summary>0 top, 1 bottom: the side of the physical layer its layer lies on; on another layer, the side it was given.</summary>
+        [XmlAttribute] public int Side
+        {
+            get => Board.Current?.Layer(Layer) is HostStandIn.Layer l && l.Kind == 0 && Board.Current.Phys(l.Phys) is PhysLayer p ? (p.Side == 1 ? 1 : 0) : side;
+            set => side = value;
+        }
     }
 
     public partial class Component
