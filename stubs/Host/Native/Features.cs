@@ -35,6 +35,8 @@ namespace HostStandIn
     {
         [XmlAttribute] public int Net, FidGroup;
         [XmlAttribute] public uint Feeder;
+        /// <summary>The part's own type (GCB_PART_TYPE); -1: its component's.</summary>
+        [XmlAttribute] public int Type = -1;
     }
 
     public partial class Package
@@ -560,9 +562,9 @@ partial class Module1
 
     internal static unsafe void gpv(PartIterator* p, uint feeder) => Pt(p).Feeder = feeder;
 
-    internal static unsafe int gqp(PartIterator* p) => Comp(p).Type;
+    internal static unsafe int gqp(PartIterator* p) => Pt(p).Type >= 0 ? Pt(p).Type : Comp(p).Type;
 
-    internal static unsafe void gqo(PartIterator* p, short type) => Comp(p).Type = type;
+    internal static unsafe void gqo(PartIterator* p, short type) => Pt(p).Type = type;
 
     internal static unsafe int gqn(PartIterator* p) => Comp(p).Polarized ? 1 : 0;
 

@@ -86,13 +86,15 @@ partial class Module1
 
     internal static unsafe int GetNumberOfPoly(CGCDataLayer* layer, int filter, int unused1, int unused2) => NumPoly(DataLayerOf(layer), filter);
 
-    internal static unsafe int GetNumberOfArea(CGCDataLayer* layer, int filter, int unused1, int unused2) => NumArea(DataLayerOf(layer), filter);
+    /// <summary>The layer's pads and the parts on it.</summary>
+    internal static unsafe int GetNumberOfArea(CGCDataLayer* layer, int filter, int unused1, int unused2)
+        => NumArea(DataLayerOf(layer), filter) + Board.Current.Parts.Count(p => p.Layer == DataLayerOf(layer).Id && (filter != 16 || p.Marked));
 
     internal static unsafe int IsThereAnyData(CGCDataLayer* layer, int filter, int unused1, int unused2)
         => NumPoly(DataLayerOf(layer), filter) + NumArea(DataLayerOf(layer), filter) > 0 ? 1 : 0;
 
-    /// <summary>1 when the layer holds any feature, 0 when its feature list is empty.</summary>
-    internal static unsafe int EmptyEtList(CGCDataLayer* layer) => IsThereAnyData(layer, 0, 3, 0);
+    /// <summary>1 when the layer holds any feature or part, 0 when its list is empty.</summary>
+    internal static unsafe int EmptyEtList(CGCDataLayer* layer) => IsThereAnyData(layer, 0, 3, 0) != 0 || LyrHasParts(layer) != 0 ? 1 : 0;
 
     internal static unsafe int AnyFeaturesOnThisLayer(CGCDataLayer* layer) => IsThereAnyData(layer, 0, 3, 0);
 
@@ -389,9 +391,10 @@ partial class Module1
         return 1;
     }
 
-    /// <summary>Takes the layer and its data out of the job; its slot is free again.</summary>
+    /// <summary>Takes the layer and its data (its parts too) out of the job; its slot is free again.</summary>
     internal static unsafe int UnloadLayer(CGCDataLayer* layer)
     {
+        Board.Current.Parts.RemoveAll(p => p.Layer == DataLayerOf(layer).Id);
         Board.Current.Layers.Remove(DataLayerOf(layer));
         return 1;
     }
@@ -562,7 +565,7 @@ partial class Module1
         if (!b.Components.Exists(c => c.Name == partNum)) b.Components.Add(new Component { Name = partNum, Type = type, Package = pkg });
         int comp = b.Components.FindIndex(c => c.Name == partNum) + 1;
         foreach (Layer l in LayerGroup(b, text, out _))
-            b.Parts.Add(new Part { Ref = refDes, X = x, Y = y, Rot = rot, Layer = l.Id, Side = PhysAt(b, l.Phys)?.Side == 1 ? 1 : 0, Package = pkg, Comp = comp, FidGroup = fidGroup, Marked = true });
+            b.Parts.Add(new Part { Ref = refDes, X = x, Y = y, Rot = rot, Layer = l.Id, Side = PhysAt(b, l.Phys)?.Side == 1 ? 1 : 0, Package = pkg, Comp = comp, Type = type, FidGroup = fidGroup, Marked = true });
         return 1;
     }
 
@@ -594,12 +597,13 @@ partial class Module1
         return 1;
     }
 
-    /// <summary>Deletes physical layer n with its data layers.</summary>
+    /// <summary>Deletes physical layer n with its data layers and their parts.</summary>
     internal static unsafe int PhysLayerDelete(CGC2000Doc* doc, int n)
     {
         Board b = Doc(doc);
         PhysLayer p = PhysAt(b, n);
         if (p == null) return 187;
+        b.Parts.RemoveAll(x => b.Layer(x.Layer) is Layer l && l.Kind == 0 && l.Phys == n);
         b.Layers.RemoveAll(l => l.Kind == 0 && l.Phys == n);
         ChangePhysLayers(b, () => b.PhysLayers.Remove(p));
         return 1;
