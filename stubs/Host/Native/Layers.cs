@@ -11,8 +11,11 @@
 //   P2  P2.1     the data layers of physical layer 2 / its 1st one
 //   U.* U.3 U.3-4   unassigned layers by position (all, the 3rd, the 3rd to 4th)
 //   H.* H.3 H.3-4   hole/rout layers by position
+//   signal  silkscreen  soldermask   the data layers of the physical layers of that type (any case),
+//      with a side first ("Top signal", "Bottom soldermask", "Inner signal") those of that side only
+//   drills          the hole/rout layers
 //   anything else   the layers with that name
-// e.g. "all", "U.*", "P3,U.1". The layers come in job order, each once. A text is valid when every
+// e.g. "all", "U.*", "P3,U.1", "Top silkscreen". The layers come in job order, each once. A text is valid when every
 // token has one of these forms and a name token names a layer of the job.
 using System;
 using System.Collections.Generic;
@@ -310,6 +313,7 @@ partial class Module1
     static readonly Regex IdToken = new Regex(@"^(\d+)(?:-(\d+))?$");
     static readonly Regex PhysToken = new Regex(@"^P(\d+)(?:\.(\d+))?$");
     static readonly Regex AreaToken = new Regex(@"^([UH])\.(?:\*|(\d+)(?:-(\d+))?)$");
+    static readonly Regex KindToken = new Regex(@"^(?:(?:(top|bottom|inner)\s+)?(signal|silkscreen|soldermask)|drills)$", RegexOptions.IgnoreCase);
 
     /// <summary>The layers a group text selects, in job order; valid tells whether every token was understood.</summary>
     static List<Layer> LayerGroup(Board b, string text, out bool valid)
@@ -341,6 +345,13 @@ partial class Module1
                 int hi = m.Groups[3].Success ? int.Parse(m.Groups[3].Value) : m.Groups[2].Success ? lo : area.Count;
                 valid &= !m.Groups[2].Success || (lo >= 1 && lo <= hi);
                 sel.UnionWith(area.Where((l, i) => i + 1 >= lo && i + 1 <= hi));
+            }
+            else if ((m = KindToken.Match(tok)).Success)
+            {
+                // physical layer types 2, 3, 4 and sides 0, 1, 2 (GCB_PHYSLAYER_TYPE, GCB_PHYSLAYER_SIDE)
+                int type = Array.IndexOf(new[] { "signal", "silkscreen", "soldermask" }, m.Groups[2].Value.ToLower()) + 2;
+                int side = Array.IndexOf(new[] { "top", "bottom", "inner" }, m.Groups[1].Value.ToLower());
+                sel.UnionWith(m.Groups[2].Success ? b.Layers.Where(l => l.Kind == 0 && PhysAt(b, l.Phys) is PhysLayer p && p.Type == type && (side < 0 || p.Side == side)) : LayerArea(b, 1, 0));
             }
             else
             {
