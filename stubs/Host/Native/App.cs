@@ -44,44 +44,50 @@ namespace HostStandIn
     {
         /// <summary>
         /// Changes the job's units. Lengths are kept in the job's units, so every stored length is
-        /// converted: the board keeps its size, only the numbers change.
+        /// converted: the board keeps its size, only the numbers change. A converted length is rounded
+        /// to the stand-in's resolution, 0.1 nm (a grid that holds 1e-6 inch, 1e-7 mm, 1e-3 mil and
+        /// 1e-4 micron steps alike), so lengths come back exactly when the units are changed back.
         /// </summary>
         public void ChangeUnits(int units)
         {
-            double f = Inches(Units) / Inches(units);
+            double from = Angstroms(Units), to = Angstroms(units);
             Units = units;
-            if (f == 1) return;
-            BedXMin *= f; BedYMin *= f; BedXMax *= f; BedYMax *= f;
-            EditXMin *= f; EditYMin *= f; EditXMax *= f; EditYMax *= f;
-            CursorX *= f; CursorY *= f; RelX *= f; RelY *= f; UserX *= f; UserY *= f; BufferX *= f; BufferY *= f;
+            if (from == to) return;
+            double f(double v) => Math.Round(v * from) / to;
+            (BedXMin, BedYMin, BedXMax, BedYMax) = (f(BedXMin), f(BedYMin), f(BedXMax), f(BedYMax));
+            (EditXMin, EditYMin, EditXMax, EditYMax) = (f(EditXMin), f(EditYMin), f(EditXMax), f(EditYMax));
+            (CursorX, CursorY, RelX, RelY, UserX, UserY, BufferX, BufferY) = (f(CursorX), f(CursorY), f(RelX), f(RelY), f(UserX), f(UserY), f(BufferX), f(BufferY));
             foreach (Layer l in Layers)
             {
-                l.OffX *= f; l.OffY *= f;
+                (l.OffX, l.OffY) = (f(l.OffX), f(l.OffY));
                 l.Pads.ForEach(p => Scale(p, f)); l.Traces.ForEach(t => Scale(t, f));
                 l.Texts.ForEach(t => Scale(t, f)); l.Steps.ForEach(st => Scale(st, f));
             }
             foreach (AList a in ALists)
-                foreach (Aper ap in a.Apers) { ap.Dim1 *= f; ap.Dim2 *= f; ap.Dim3 *= f; ap.Dim4 *= f; }
+                foreach (Aper ap in a.Apers) (ap.Dim1, ap.Dim2, ap.Dim3, ap.Dim4) = (f(ap.Dim1), f(ap.Dim2), f(ap.Dim3), f(ap.Dim4));
             foreach (Rack r in Racks)
-                foreach (Drill d in r.Drills) d.Diam *= f;
+                foreach (Drill d in r.Drills) d.Diam = f(d.Diam);
             Parts.ForEach(p => Scale(p, f));
-            foreach (Package p in Packages) { p.Height *= f; p.LeadPitch *= f; p.DrillDiam *= f; p.LeadHeight *= f; p.SizeX *= f; p.SizeY *= f; }
-            foreach (DfmErr e in DfmErrors) { e.X *= f; e.Y *= f; }
-            foreach (NetErr e in NetErrors) { e.X *= f; e.Y *= f; }
+            foreach (Package p in Packages) (p.Height, p.LeadPitch, p.DrillDiam, p.LeadHeight, p.SizeX, p.SizeY) = (f(p.Height), f(p.LeadPitch), f(p.DrillDiam), f(p.LeadHeight), f(p.SizeX), f(p.SizeY));
+            foreach (DfmErr e in DfmErrors) (e.X, e.Y) = (f(e.X), f(e.Y));
+            foreach (NetErr e in NetErrors) (e.X, e.Y) = (f(e.X), f(e.Y));
             Buffer.ForEach(b => Scale(b.Item, f));
         }
 
+        /// <summary>Tenths of a nanometre in one unit (0 inch, 1 mm, 2 mil, 3 micron).</summary>
+        static double Angstroms(int units) => units == 1 ? 1e7 : units == 2 ? 254e3 : units == 3 ? 1e4 : 254e6;
+
         internal static double Inches(int units) => units == 1 ? 1 / 25.4 : units == 2 ? 0.001 : units == 3 ? 1 / 25400.0 : 1;
 
-        static void Scale(object o, double f)
+        static void Scale(object o, Func<double, double> f)
         {
             switch (o)
             {
-                case Pad p: p.X *= f; p.Y *= f; break;
-                case Trace t: t.X1 *= f; t.Y1 *= f; t.X2 *= f; t.Y2 *= f; t.Cx *= f; t.Cy *= f; break;
-                case Text t: t.X *= f; t.Y *= f; t.Height *= f; t.Width *= f; break;
-                case Step st: st.X *= f; st.Y *= f; st.Dx *= f; st.Dy *= f; break;
-                case Part p: p.X *= f; p.Y *= f; break;
+                case Pad p: (p.X, p.Y) = (f(p.X), f(p.Y)); break;
+                case Trace t: (t.X1, t.Y1, t.X2, t.Y2, t.Cx, t.Cy) = (f(t.X1), f(t.Y1), f(t.X2), f(t.Y2), f(t.Cx), f(t.Cy)); break;
+                case Text t: (t.X, t.Y, t.Height, t.Width) = (f(t.X), f(t.Y), f(t.Height), f(t.Width)); break;
+                case Step st: (st.X, st.Y, st.Dx, st.Dy) = (f(st.X), f(st.Y), f(st.Dx), f(st.Dy)); break;
+                case Part p: (p.X, p.Y) = (f(p.X), f(p.Y)); break;
             }
         }
     }
