@@ -70,6 +70,7 @@ namespace HostStandIn
             Parts.ForEach(p => Scale(p, f));
             foreach (Package p in Packages) (p.Height, p.LeadPitch, p.DrillDiam, p.LeadHeight, p.SizeX, p.SizeY) = (f(p.Height), f(p.LeadPitch), f(p.DrillDiam), f(p.LeadHeight), f(p.SizeX), f(p.SizeY));
             foreach (DfmErr e in DfmErrors) (e.X, e.Y) = (f(e.X), f(e.Y));
+            DfmParams.ForEach(d => d.Values = d.Values.Select(f).ToArray());
             foreach (NetErr e in NetErrors) (e.X, e.Y) = (f(e.X), f(e.Y));
             Buffer.ForEach(b => Scale(b.Item, f));
         }

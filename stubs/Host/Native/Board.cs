@@ -23,6 +23,8 @@
 //     (editor: Job CursorToGrid= EditXMin= EditYMin= EditXMax= EditYMax= (edit window, all 0 = none) CursorX= CursorY= (crosshair) RelX= RelY= (relative origin) UserX= UserY= (user origin); Layer Marked=)
 //     <DfmErr Check= Type= Severity= Layer= X= Y= Feature1= Feature2= Magnitude= Fixed= Selected= />
 //     <NetErr Type= Net1= Net2= Layer1= Layer2= X= Y= Marked= />
+//     <DfmParam Check="GCB_DFM_CHECK" Values="o1 i1 o2 i2 o3 i3" />   the editor's DFM parameters of a check (job units):
+//       1st, 2nd and 3rd parameter, each for outer then inner layers; a DFM checker starts with them (other checks: 0)
 //     (features: Pad RefNet= NetEnd= TestPoint= Covered=; Text Attr=; Trace ToolComp=; Part Net= FidGroup= Feeder= Type= (GCB_PART_TYPE, the part's own; none: its component's); Package Alias= SizeX= SizeY= (body, for part extents); Step X= Y= (offset of this copy of the layer) Cond=GCB_STEP_AND_REPEAT_CONDITION Marked=; in Attr boolean attribute n is ".Bn=1", the res-val one ".RESVAL=n")
 //     (checks: DfmErr Check=GCB_DFM_CHECK Type=PI_DFM_ERR Feature1/2= feature number on the layer from 1, pads then traces; NetErr Type=0 open|1 short|2 missing|3 extra Net1= reference Net2= signal Layer2= signal layer Matching=)
 //   </Job>

@@ -1,11 +1,24 @@
 // Stand-in for the host editor's native side: the DFM checker, DFM error lists and net-compare error lists.
 using System;
 using System.Collections.Generic;
+using System.Linq;
 using System.Xml.Serialization;
 using HostStandIn;
 
 namespace HostStandIn
 {
+    public partial class Board
+    {
+        [XmlElement("DfmParam")] public List<DfmParam> DfmParams = new List<DfmParam>();
+    }
+
+    /// <summary>The editor's DFM parameters of one check, in job units: 1st, 2nd and 3rd, each outer-layer then inner-layer value.</summary>
+    public class DfmParam
+    {
+        [XmlAttribute] public int Check;
+        [XmlAttribute] public double[] Values = new double[6];
+    }
+
     public partial class DfmErr
     {
         public DfmErr Copy() => (DfmErr)MemberwiseClone();
@@ -79,8 +92,9 @@ partial class Module1
 
     static unsafe DfmChecker Checker(GCBDFMChecker* c) => Handles.Get<DfmChecker>(c);
 
+    /// <summary>A checker on the job, with the editor's DFM parameters the job holds.</summary>
     internal static unsafe GCBDFMChecker* new_DFMChecker(GCBDFMChecker* p, CGC2000Doc* doc)
-        => (GCBDFMChecker*)Handles.Bind(p, new DfmChecker { Doc = Doc(doc) });
+        => (GCBDFMChecker*)Handles.Bind(p, new DfmChecker { Doc = Doc(doc), Params = Doc(doc).DfmParams.ToDictionary(d => (uint)d.Check, d => (double[])d.Values.Clone()) });
 
     internal static unsafe double get_MaxViaSize(GCBDFMChecker* c) => Checker(c).MaxViaSize;
 
