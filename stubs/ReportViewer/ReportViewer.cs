@@ -68,6 +68,13 @@ namespace Microsoft.Reporting.WinForms
         public ReportViewer()
         {
             grid.DefaultCellStyle.WrapMode = DataGridViewTriState.True;
+            // Mono's grid ignores AutoSizeRowsMode.AllCells: each row is made as high as its tallest cell's lines.
+            grid.DataBindingComplete += (s, e) =>
+            {
+                foreach (DataGridViewRow r in grid.Rows)
+                    r.Height = Math.Max(r.Height, r.Cells.Cast<DataGridViewCell>().Max(c => TextRenderer.MeasureText(Convert.ToString(c.Value), grid.Font,
+                        new System.Drawing.Size(c.OwningColumn.Width - 6, 0), TextFormatFlags.WordBreak).Height) + 6);
+            };
             Controls.Add(grid);
             Controls.Add(header);
         }
