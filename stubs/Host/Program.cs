@@ -7,9 +7,9 @@
 //   Host.exe <job.xml> call <assembly> <class> <method> [arg ...]      PluginBuilder.InvokeMethod
 //   Host.exe <job.xml> callslow <assembly> <class> <method> [arg ...]  PluginBuilder.InvokeMethodSlow
 // <assembly> for call is relative to the folder of WeldeNor.dll (e.g. Extensions\CopperBalance.dll).
-// An argument is passed as an int, else a double, else true/false as a bool, else a string; "_" passes null (an out argument)
-// and "a|b|c" an array (of ints when every item is one, else of strings); "[a|b|c]" an object array of
-// such arguments.
+// An argument is passed as an int, else a double, else true/false as a bool, else a string; "s:text" passes text as a
+// string whatever it looks like (s:1.0); "_" passes null (an out argument) and "a|b|c" an array (of ints when every item
+// is one, else of strings, s: taken off); "[a|b|c]" an object array of such arguments. A null value prints as null.
 // After run and call it prints what the method returns and every argument (out values), runs on
 // while a window the plug-in opened is open, then saves the job file.
 using System;
@@ -109,8 +109,9 @@ namespace HostStandIn
             if (s.Contains("|"))
             {
                 string[] items = s.Split('|');
-                return items.All(i => int.TryParse(i, out _)) ? (object)items.Select(int.Parse).ToArray() : items;
+                return items.All(i => int.TryParse(i, out _)) ? (object)items.Select(int.Parse).ToArray() : items.Select(i => i.StartsWith("s:") ? i.Substring(2) : i).ToArray();
             }
+            if (s.StartsWith("s:")) return s.Substring(2);
             if (int.TryParse(s, NumberStyles.Integer, CultureInfo.InvariantCulture, out int i)) return i;
             if (double.TryParse(s, NumberStyles.Float, CultureInfo.InvariantCulture, out double d)) return d;
             if (bool.TryParse(s, out bool b)) return b;
@@ -121,7 +122,7 @@ namespace HostStandIn
         {
             if (value is System.Collections.IEnumerable list && !(value is string))
                 return "[" + string.Join(", ", list.Cast<object>().Select(Show)) + "]";
-            return Convert.ToString(value, CultureInfo.InvariantCulture) ?? "null";
+            return value == null ? "null" : Convert.ToString(value, CultureInfo.InvariantCulture);
         }
     }
 }
