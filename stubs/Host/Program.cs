@@ -6,6 +6,8 @@
 //   Host.exe <job.xml> dialog <assembly> <class> [caption]   shows an extension dialog (Gf.ShowFloatDialog)
 //   Host.exe <job.xml> call <assembly> <class> <method> [arg ...]      PluginBuilder.InvokeMethod
 //   Host.exe <job.xml> callslow <assembly> <class> <method> [arg ...]  PluginBuilder.InvokeMethodSlow
+//   Host.exe <job.xml> <command> + <command> + ...           several of the commands above, run in order in this
+//                                                            one process (call keeps one object per class between calls)
 // <assembly> for call is relative to the folder of WeldeNor.dll (e.g. Extensions\CopperBalance.dll).
 // An argument is passed as an int, else a double, else true/false as a bool, else a string; "s:text" passes text as a
 // string whatever it looks like (s:1.0); "_" passes null (an out argument) and "a|b|c" an array (of ints when every item
@@ -29,7 +31,7 @@ namespace HostStandIn
         {
             if (args.Length == 0)
             {
-                Console.Error.WriteLine("usage: Host.exe <job.xml> [run <cmdid> | call|callslow <assembly> <class> <method> [arg ...]]");
+                Console.Error.WriteLine("usage: Host.exe <job.xml> [run <cmdid> | call|callslow <assembly> <class> <method> [arg ...]] [+ <command> ...]");
                 return 2;
             }
             string job = Path.GetFullPath(args[0]);
@@ -59,31 +61,35 @@ namespace HostStandIn
                 return 0;
             }
 
-            if (args[1] == "dialog" && args.Length >= 4)
+            foreach (string[] call in Calls(args))
             {
-                // The editor's extension dialog (Gf.ShowFloatDialog), e.g. 003's rout-tab control.
-                Gf.ShowFloatDialog(Path.Combine(Path.GetDirectoryName(typeof(Gf).Assembly.Location), args[2]), args[3], args.Length > 4 ? args[4] : args[3], "", 0);
+                args = call;
+                if (args[1] == "dialog" && args.Length >= 4)
+                {
+                    // The editor's extension dialog (Gf.ShowFloatDialog), e.g. 003's rout-tab control.
+                    Gf.ShowFloatDialog(Path.Combine(Path.GetDirectoryName(typeof(Gf).Assembly.Location), args[2]), args[3], args.Length > 4 ? args[4] : args[3], "", 0);
+                }
+                else if (args[1] == "run" && args.Length == 3)
+                {
+                    Console.WriteLine("returns: " + builder.ExecutePlugin(Module1.Getgeager(), uint.Parse(args[2])));
+                }
+                else if ((args[1] == "call" || args[1] == "callslow") && args.Length >= 5)
+                {
+                    object[] values = args.Skip(5).Select(Parse).ToArray();
+                    object result = args[1] == "call"
+                        ? PluginBuilder.InvokeMethod(args[2], args[3], args[4], values)
+                        : PluginBuilder.InvokeMethodSlow(args[2], args[3], args[4], values);
+                    Console.WriteLine("returns: " + Show(result));
+                    for (int i = 0; i < values.Length; i++)
+                        Console.WriteLine("arg " + i + ": " + Show(values[i]));
+                }
+                else
+                {
+                    Console.Error.WriteLine("unknown command: " + string.Join(" ", args.Skip(1)));
+                    return 2;
+                }
+                RunWhileFormsOpen(window);
             }
-            else if (args[1] == "run" && args.Length == 3)
-            {
-                Console.WriteLine("returns: " + builder.ExecutePlugin(Module1.Getgeager(), uint.Parse(args[2])));
-            }
-            else if ((args[1] == "call" || args[1] == "callslow") && args.Length >= 5)
-            {
-                object[] values = args.Skip(5).Select(Parse).ToArray();
-                object result = args[1] == "call"
-                    ? PluginBuilder.InvokeMethod(args[2], args[3], args[4], values)
-                    : PluginBuilder.InvokeMethodSlow(args[2], args[3], args[4], values);
-                Console.WriteLine("returns: " + Show(result));
-                for (int i = 0; i < values.Length; i++)
-                    Console.WriteLine("arg " + i + ": " + Show(values[i]));
-            }
-            else
-            {
-                Console.Error.WriteLine("unknown command: " + string.Join(" ", args.Skip(1)));
-                return 2;
-            }
-            RunWhileFormsOpen(window);
             Board.Current.Save(job);
             return 0;
         }
@@ -99,6 +105,15 @@ namespace HostStandIn
             timer.Start();
             Application.Run(context);
             timer.Dispose();
+        }
+
+        /// <summary>The commands of the command line: what follows the job, split at each "+", each with the job in front.</summary>
+        static IEnumerable<string[]> Calls(string[] args)
+        {
+            var call = new List<string> { args[0] };
+            foreach (string a in args.Skip(1).Append("+"))
+                if (a != "+") call.Add(a);
+                else { yield return call.ToArray(); call = new List<string> { args[0] }; }
         }
 
         static object Parse(string s)
