@@ -34,6 +34,9 @@ namespace HostStandIn
                 Console.Error.WriteLine("usage: Host.exe <job.xml> [run <cmdid> | call|callslow <assembly> <class> <method> [arg ...]] [+ <command> ...]");
                 return 2;
             }
+            // The editor's platform always has the user's application-data folders (003 writes there); a fresh account may not.
+            foreach (var folder in new[] { Environment.SpecialFolder.ApplicationData, Environment.SpecialFolder.LocalApplicationData })
+                Directory.CreateDirectory(Environment.GetFolderPath(folder));
             string job = Path.GetFullPath(args[0]);
             if (File.Exists(job)) Board.Load(job); else Board.Current = new Board { FilePath = job };
 
