@@ -11,8 +11,11 @@
 //   P2  P2.1     the data layers of physical layer 2 / its 1st one
 //   U.* U.3 U.3-4   unassigned layers by position (all, the 3rd, the 3rd to 4th)
 //   H.* H.3 H.3-4   hole/rout layers by position
+//   signal  silkscreen  soldermask   the data layers of the physical layers of that type (any case),
+//      with a side first ("Top signal", "Bottom soldermask", "Inner signal") those of that side only
+//   drills          the hole/rout layers
 //   anything else   the layers with that name
-// e.g. "all", "U.*", "P3,U.1". The layers come in job order, each once. A text is valid when every
+// e.g. "all", "U.*", "P3,U.1", "Top silkscreen". The layers come in job order, each once. A text is valid when every
 // token has one of these forms and a name token names a layer of the job.
 using System;
 using System.Collections.Generic;
@@ -86,13 +89,15 @@ partial class Module1
 
     internal static unsafe int GetNumberOfPoly(CGCDataLayer* layer, int filter, int unused1, int unused2) => NumPoly(DataLayerOf(layer), filter);
 
-    internal static unsafe int GetNumberOfArea(CGCDataLayer* layer, int filter, int unused1, int unused2) => NumArea(DataLayerOf(layer), filter);
+    /// <summary>The layer's pads and the parts on it.</summary>
+    internal static unsafe int GetNumberOfArea(CGCDataLayer* layer, int filter, int unused1, int unused2)
+        => NumArea(DataLayerOf(layer), filter) + Board.Current.Parts.Count(p => p.Layer == DataLayerOf(layer).Id && (filter != 16 || p.Marked));
 
     internal static unsafe int IsThereAnyData(CGCDataLayer* layer, int filter, int unused1, int unused2)
         => NumPoly(DataLayerOf(layer), filter) + NumArea(DataLayerOf(layer), filter) > 0 ? 1 : 0;
 
-    /// <summary>1 when the layer holds any feature, 0 when its feature list is empty.</summary>
-    internal static unsafe int EmptyEtList(CGCDataLayer* layer) => IsThereAnyData(layer, 0, 3, 0);
+    /// <summary>1 when the layer holds any feature or part, 0 when its list is empty.</summary>
+    internal static unsafe int EmptyEtList(CGCDataLayer* layer) => IsThereAnyData(layer, 0, 3, 0) != 0 || LyrHasParts(layer) != 0 ? 1 : 0;
 
     internal static unsafe int AnyFeaturesOnThisLayer(CGCDataLayer* layer) => IsThereAnyData(layer, 0, 3, 0);
 
@@ -308,6 +313,7 @@ partial class Module1
     static readonly Regex IdToken = new Regex(@"^(\d+)(?:-(\d+))?$");
     static readonly Regex PhysToken = new Regex(@"^P(\d+)(?:\.(\d+))?$");
     static readonly Regex AreaToken = new Regex(@"^([UH])\.(?:\*|(\d+)(?:-(\d+))?)$");
+    static readonly Regex KindToken = new Regex(@"^(?:(?:(top|bottom|inner)\s+)?(signal|silkscreen|soldermask)|drills)$", RegexOptions.IgnoreCase);
 
     /// <summary>The layers a group text selects, in job order; valid tells whether every token was understood.</summary>
     static List<Layer> LayerGroup(Board b, string text, out bool valid)
@@ -339,6 +345,13 @@ partial class Module1
                 int hi = m.Groups[3].Success ? int.Parse(m.Groups[3].Value) : m.Groups[2].Success ? lo : area.Count;
                 valid &= !m.Groups[2].Success || (lo >= 1 && lo <= hi);
                 sel.UnionWith(area.Where((l, i) => i + 1 >= lo && i + 1 <= hi));
+            }
+            else if ((m = KindToken.Match(tok)).Success)
+            {
+                // physical layer types 2, 3, 4 and sides 0, 1, 2 (GCB_PHYSLAYER_TYPE, GCB_PHYSLAYER_SIDE)
+                int type = Array.IndexOf(new[] { "signal", "silkscreen", "soldermask" }, m.Groups[2].Value.ToLower()) + 2;
+                int side = Array.IndexOf(new[] { "top", "bottom", "inner" }, m.Groups[1].Value.ToLower());
+                sel.UnionWith(m.Groups[2].Success ? b.Layers.Where(l => l.Kind == 0 && PhysAt(b, l.Phys) is PhysLayer p && p.Type == type && (side < 0 || p.Side == side)) : LayerArea(b, 1, 0));
             }
             else
             {
@@ -389,9 +402,10 @@ partial class Module1
         return 1;
     }
 
-    /// <summary>Takes the layer and its data out of the job; its slot is free again.</summary>
+    /// <summary>Takes the layer and its data (its parts too) out of the job; its slot is free again.</summary>
     internal static unsafe int UnloadLayer(CGCDataLayer* layer)
     {
+        Board.Current.Parts.RemoveAll(p => p.Layer == DataLayerOf(layer).Id);
         Board.Current.Layers.Remove(DataLayerOf(layer));
         return 1;
     }
@@ -562,7 +576,7 @@ partial class Module1
         if (!b.Components.Exists(c => c.Name == partNum)) b.Components.Add(new Component { Name = partNum, Type = type, Package = pkg });
         int comp = b.Components.FindIndex(c => c.Name == partNum) + 1;
         foreach (Layer l in LayerGroup(b, text, out _))
-            b.Parts.Add(new Part { Ref = refDes, X = x, Y = y, Rot = rot, Layer = l.Id, Side = PhysAt(b, l.Phys)?.Side == 1 ? 1 : 0, Package = pkg, Comp = comp, FidGroup = fidGroup, Marked = true });
+            b.Parts.Add(new Part { Ref = refDes, X = x, Y = y, Rot = rot, Layer = l.Id, Side = PhysAt(b, l.Phys)?.Side == 1 ? 1 : 0, Package = pkg, Comp = comp, Type = type, FidGroup = fidGroup, Marked = true });
         return 1;
     }
 
@@ -594,12 +608,13 @@ partial class Module1
         return 1;
     }
 
-    /// <summary>Deletes physical layer n with its data layers.</summary>
+    /// <summary>Deletes physical layer n with its data layers and their parts.</summary>
     internal static unsafe int PhysLayerDelete(CGC2000Doc* doc, int n)
     {
         Board b = Doc(doc);
         PhysLayer p = PhysAt(b, n);
         if (p == null) return 187;
+        b.Parts.RemoveAll(x => b.Layer(x.Layer) is Layer l && l.Kind == 0 && l.Phys == n);
         b.Layers.RemoveAll(l => l.Kind == 0 && l.Phys == n);
         ChangePhysLayers(b, () => b.PhysLayers.Remove(p));
         return 1;
