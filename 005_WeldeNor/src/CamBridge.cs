@@ -678,11 +678,11 @@ namespace WeldeNor
         }
 
         /// <summary>
-        /// The unit dialog of the editor: the stand-in shows none and keeps nUnit.
+        /// The unit dialog of the editor, nUnit chosen: the unit chosen on OK, nUnit on Cancel.
         /// </summary>
         public static int ChooseUnits(int nUnit, ref string sMsg)
         {
-            return nUnit;
+            return gutl_gcb_choose_units(nUnit);
         }
         #endregion
 

@@ -126,12 +126,18 @@ namespace WeldeNor
 		}
 
 		/// <summary>
-		/// The host's layer-pick dialog. The stand-in shows none: the group is left as it is and the
-		/// answer is OK (true) when a job is open, as if the user had kept the layers offered.
+		/// The host's layer-pick dialog titled sTitle, the group's layers ticked: OK sets the group to
+		/// the ticked layers and returns true; Cancel returns false and leaves the group.
 		/// </summary>
-		public virtual bool SetFromUserLayerPickDialog(string sTitle)
+		public virtual unsafe bool SetFromUserLayerPickDialog(string sTitle)
 		{
-			return this.invalidate();
+			if (!this.invalidate())
+				return false;
+			string slg = Module1.LayerPickDialog(Module1.Getgeager(), sTitle, this.m_slg);
+			if (slg == null)
+				return false;
+			this.m_slg = slg;
+			return true;
 		}
 
 		/// <summary>Sets every layer of the group to eStatus: EDIT, VIEW, or hidden for anything else.</summary>

@@ -14,13 +14,13 @@ namespace WeldeNorHelper.Tests
         {
             TestJob.Load();
             string status = null;
-            TestJob.Drive<FormHelperMenu>(() => new HelperPlugin().Run(null), form =>
+            TestJob.PickOk(() => TestJob.Drive<FormHelperMenu>(() => new HelperPlugin().Run(null), form =>
             {
                 var list = TestJob.Control<ListBox>(form, "lbItems");
                 list.SelectedItem = list.Items.Cast<HelperMenuItem>().Single(i => i.Header == "Reverse Pad Selection");
                 TestJob.Control<Button>(form, "btnRun").PerformClick();
                 status = TestJob.Control<Label>(form, "lblStatus").Text;
-            });
+            }));
             Assert.Equal("Done: Reverse Pad Selection", status);
             Assert.Equal(new[] { true, false, true }, TestJob.Layer(1).Pads.Select(p => p.Marked));
             Assert.True(TestJob.Layer(4).Pads[0].Marked);           // hidden layer: not in the editable group
@@ -47,7 +47,7 @@ namespace WeldeNorHelper.Tests
         public void RemovePadAttributesClearsOnlyTheMarkedPads()
         {
             TestJob.Load();
-            new RemovePadAttributesCommand().Execute(null);
+            TestJob.PickOk(() => new RemovePadAttributesCommand().Execute(null));
             Assert.Equal(new[] { "COMMENT=R1, R2", "", "" }, TestJob.Layer(1).Pads.Select(p => p.Attr));
         }
 
@@ -60,7 +60,7 @@ namespace WeldeNorHelper.Tests
             HostStandIn.Board.Current.EditMode = 3;                  // layer marks count in layer edit mode
             TestJob.Layer(1).Marked = true;
             Assert.True(cmd.CanExecute(null));
-            cmd.Execute(null);
+            TestJob.PickOk(() => cmd.Execute(null));
             Assert.False(TestJob.Layer(1).Pads.Any(p => p.Marked) || TestJob.Layer(1).Traces.Any(t => t.Marked));
             Assert.True(TestJob.Layer(4).Pads[0].Marked);
         }

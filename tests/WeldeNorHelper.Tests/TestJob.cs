@@ -58,6 +58,23 @@ namespace WeldeNorHelper.Tests
 
         public static Layer Layer(int id) => Board.Current.Layer(id);
 
+        /// <summary>Runs start, answering each host layer-pick dialog it opens with OK on the layers offered.</summary>
+        public static void PickOk(Action start)
+        {
+            Form done = null;
+            var timer = new Timer { Interval = 100 };
+            timer.Tick += (s, e) =>
+            {
+                Form pick = Application.OpenForms.Cast<Form>().LastOrDefault(f => f.Visible && f.Controls.Find("lbLayers", true).Any());
+                if (pick == null || pick == done) return;
+                done = pick;
+                pick.BeginInvoke((Action)(() => ((Button)pick.Controls.Find("btOK", true)[0]).PerformClick()));
+            };
+            timer.Start();
+            try { start(); }
+            finally { timer.Stop(); timer.Dispose(); }
+        }
+
         /// <summary>
         /// Runs start (which shows a modal form) with a WinForms timer that does step on the UI
         /// thread once a form of type T is open, then closes every open form; a deadline closes them

@@ -42,14 +42,14 @@ namespace CopperBalance.CadXY
 
         private void btcadxylyr_Click(object sender, EventArgs e)
         {
-            lgxy.SetFromUserLayerPickDialog("Pick a CAD-XY Layer");
-            tbcadxy.Text = lgxy.Text;
+            if (lgxy.SetFromUserLayerPickDialog("Pick a CAD-XY Layer"))
+                tbcadxy.Text = lgxy.Text;
         }
 
         private void btprodlyr_Click(object sender, EventArgs e)
         {
-            lgpro.SetFromUserLayerPickDialog("Pick a Part Layer");
-            tbprod.Text = lgpro.Text;
+            if (lgpro.SetFromUserLayerPickDialog("Pick a Part Layer"))
+                tbprod.Text = lgpro.Text;
         }
 
         private void btCancel_Click(object sender, EventArgs e)
