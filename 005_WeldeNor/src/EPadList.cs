@@ -478,6 +478,36 @@ namespace WeldeNor
         }
 
         /// <summary>
+        /// The gap between the current pad's shape and the current pad of pl (0 when they meet or
+        /// overlap), as the host measures shapes.
+        /// </summary>
+        public virtual unsafe double GetShapeGap(EPadList pl)
+        {
+            double gap = double.MaxValue;
+            if (invalidate() && pl.m_pR != null)
+            {
+                gap = Module1.PadShapeGap(m_pR, pl.m_pR);
+            }
+            GC.KeepAlive(this);
+            return gap;
+        }
+
+        /// <summary>
+        /// The gap between the current pad's shape and the current trace of tl, its segment or arc
+        /// swept by its width (0 when they meet or overlap).
+        /// </summary>
+        public virtual unsafe double GetShapeGap(ETraceList tl)
+        {
+            double gap = double.MaxValue;
+            if (invalidate() && tl.Iterator != null)
+            {
+                gap = Module1.PadShapeGap(m_pR, tl.Iterator);
+            }
+            GC.KeepAlive(this);
+            return gap;
+        }
+
+        /// <summary>
         /// Sets user attribute sName of the current pad to sValue, adding it when the pad has none
         /// of that name.
         /// </summary>

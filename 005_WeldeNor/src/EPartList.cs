@@ -246,6 +246,23 @@ namespace WeldeNor
             }
         }
 
+        /// <summary>
+        /// Where pin nPin (from 1) of the part is: its package's pin offset, mirrored on the bottom
+        /// side and turned with the part.
+        /// </summary>
+        public virtual unsafe DPoint GetPinLocation(int nPin)
+        {
+            DPoint pt = new DPoint();
+            if (invalidate())
+            {
+                double* xy = stackalloc double[2];
+                Module1.PartGetPinXY(m_pR, nPin, xy);
+                pt = new DPoint(xy[0], xy[1]);
+            }
+            GC.KeepAlive(this);
+            return pt;
+        }
+
         public virtual unsafe double PackageHeight
         {
             get

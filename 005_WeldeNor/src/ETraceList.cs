@@ -12,6 +12,9 @@ namespace WeldeNor
         /// </summary>
         private unsafe LineIterator* m_pR;
 
+        /// <summary>The native iterator, for the pad list's shape measures.</summary>
+        internal unsafe LineIterator* Iterator => m_pR;
+
         /// <summary>
         /// Native copy of the search rectangle, set only by the rectangle constructor when the
         /// rectangle is valid; every other constructor leaves it null.

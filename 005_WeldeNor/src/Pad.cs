@@ -89,25 +89,19 @@ namespace WeldeNor
         }
 
         /// <summary>
-        /// The pads and traces of the layers of lg whose extents touch this pad's extents grown by
-        /// dTolerance (only marked ones when bMarkedOnly), as their extents. The stand-in compares
-        /// extents, not exact shapes.
+        /// The pads and traces of the layers of lg whose shapes come within dTolerance of this pad's
+        /// shape (only marked ones when bMarkedOnly), as their extents: a trace is its segment or arc
+        /// swept by its width.
         /// </summary>
         public List<ERect> GetPadCoveredByThisTouching(ELayerGroup lg, double dTolerance, bool bMarkedOnly)
         {
-            ERect me = GetPadExtents();
             var found = new List<ERect>();
             foreach (EDatalayer l in lg.GetLayerGroupEnumerator())
             {
-                found.AddRange(l.GetPads(bMarkedOnly).Select(p => p.GetPadExtents()).Where(r => Touch(me, r, dTolerance)));
-                found.AddRange(l.GetTraces(bMarkedOnly).Select(t => t.GetTraceExtents()).Where(r => Touch(me, r, dTolerance)));
+                found.AddRange(l.GetPads(bMarkedOnly).Where(p => m_pl.GetShapeGap(p.m_pl) <= dTolerance).Select(p => p.GetPadExtents()));
+                found.AddRange(l.GetTraces(bMarkedOnly).Where(t => m_pl.GetShapeGap(t.m_tl) <= dTolerance).Select(t => t.GetTraceExtents()));
             }
             return found;
-        }
-
-        private static bool Touch(ERect a, ERect b, double tol)
-        {
-            return a.xMin - tol <= b.xMax && b.xMin <= a.xMax + tol && a.yMin - tol <= b.yMax && b.yMin <= a.yMax + tol;
         }
     }
 
@@ -156,7 +150,7 @@ namespace WeldeNor
     /// <summary>One trace (line or arc) of a layer: a trace list held at that trace.</summary>
     public class TraceLine
     {
-        private readonly ETraceList m_tl;
+        internal readonly ETraceList m_tl;
 
         internal TraceLine(ETraceList at)
         {
@@ -237,10 +231,10 @@ namespace WeldeNor
             IsMarked = true;
         }
 
-        /// <summary>Where pin nPin is. The stand-in keeps no pin geometry: every pin is at the part's point.</summary>
+        /// <summary>Where pin nPin (from 1) is, as the host places it from the part's package.</summary>
         public DPoint GetPartPinLocation(int nPin)
         {
-            return new DPoint(X, Y);
+            return m_pl.GetPinLocation(nPin);
         }
     }
 

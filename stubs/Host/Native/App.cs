@@ -66,6 +66,7 @@ namespace HostStandIn
                 foreach (Drill d in r.Drills) d.Diam *= f;
             Parts.ForEach(p => Scale(p, f));
             foreach (Package p in Packages) { p.Height *= f; p.LeadPitch *= f; p.DrillDiam *= f; p.LeadHeight *= f; p.SizeX *= f; p.SizeY *= f; }
+            foreach (Package p in Packages) p.Pins.ForEach(q => { q.X *= f; q.Y *= f; });
             foreach (DfmErr e in DfmErrors) { e.X *= f; e.Y *= f; }
             foreach (NetErr e in NetErrors) { e.X *= f; e.Y *= f; }
             Buffer.ForEach(b => Scale(b.Item, f));
@@ -184,12 +185,13 @@ namespace WeldeNor
             gcb.UserY = xy.Y;
         }
 
-        /// <summary>Puts the crosshair on the part (the job holds no pin positions, so any pin is the part's own place); 1 (OK) or 124 (no such part).</summary>
+        /// <summary>Puts the crosshair on pin pin of the part (0: on the part's point); 1 (OK) or 124 (no such part).</summary>
         static int gutl_gcb_jump_part(Board gcb, string refdes, int pin)
         {
             HostStandIn.Part p = gcb.Parts.Find(x => x.Ref == refdes);
             if (p == null) return 124;
-            gutl_gcb_jump_xy(gcb, p.X, p.Y);
+            var (x, y) = global::Module1.PinXY(gcb, p, pin);
+            gutl_gcb_jump_xy(gcb, x, y);
             return 1;
         }
 

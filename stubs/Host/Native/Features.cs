@@ -6,6 +6,9 @@
 // step-and-repeat iterator the layer's Step entries. Its cursor starts before the first item.
 // Attributes (Pad.Attr, Trace.Attr, Text.Attr) are "name=value;name=value"; boolean attribute n is
 // kept as ".Bn=1" and the res-val attribute as ".RESVAL=n", every other name is a user attribute.
+// Package pins (job file): <Package ...><Pin X= Y= /> ...</Package>, pin 1 first, each pin's offset
+// from the part's point for the part unturned on the top side. A part on the bottom side (Side 1)
+// mirrors the offsets (x negated), then every part turns them counter-clockwise by its Rot.
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -41,6 +44,13 @@ namespace HostStandIn
     {
         [XmlAttribute] public string Alias = "";
         [XmlAttribute] public double SizeX, SizeY;
+        [XmlElement("Pin")] public List<Pin> Pins = new List<Pin>();
+    }
+
+    /// <summary>A package pin's offset from the part's point.</summary>
+    public class Pin
+    {
+        [XmlAttribute] public double X, Y;
     }
 
     public partial class Step
@@ -375,6 +385,92 @@ partial class Module1
         }
     }
 
+    /// <summary>
+    /// The item's shape as a line through points (closed: the polygon they bound) grown by r: a round
+    /// pad (drill, round, draw, octagon, donut...) its point grown by half its size; a square,
+    /// rectangle or custom pad its turned corners; an oblong pad its long axis grown by half its
+    /// short side; a text the box it runs in; a trace its segment (an arc: chords along its sweep)
+    /// grown by half its tool's width.
+    /// </summary>
+    static List<(double X, double Y)> Shape(Board b, Layer l, object o, out double r, out bool closed)
+    {
+        r = 0;
+        closed = true;
+        if (o is Trace t)
+        {
+            closed = false;
+            r = ToolSize(b, l, t.Aper).W / 2;
+            if (!t.Arc) return new List<(double X, double Y)> { (t.X1, t.Y1), (t.X2, t.Y2) };
+            double rad = Math.Sqrt((t.X1 - t.Cx) * (t.X1 - t.Cx) + (t.Y1 - t.Cy) * (t.Y1 - t.Cy));
+            double a1 = Math.Atan2(t.Y1 - t.Cy, t.X1 - t.Cx), sweep = ArcSweep(t) * Math.PI / 180 * (t.Cw ? -1 : 1);
+            return Enumerable.Range(0, 65).Select(i => (t.Cx + rad * Math.Cos(a1 + sweep * i / 64), t.Cy + rad * Math.Sin(a1 + sweep * i / 64))).ToList();
+        }
+        double x, y, rot, x0, y0, x1, y1;
+        if (o is Text tx)
+            (x, y, rot, x0, y0, x1, y1) = (tx.X, tx.Y, tx.Rot, 0, 0, tx.Str.Length * tx.Width, tx.Height);
+        else
+        {
+            Pad p = (Pad)o;
+            var (w, h) = ToolSize(b, l, p.Aper);
+            int type = l.Kind == 1 ? 1 : b.AList(l.ToolList)?.Apers.Find(a => a.Num == p.Aper)?.Type ?? 1;
+            (x, y, rot, x0, y0, x1, y1) = (p.X, p.Y, p.Rot, -w / 2, -h / 2, w / 2, h / 2);
+            if (type == 5)
+            {
+                r = Math.Min(w, h) / 2;
+                closed = false;
+                double half = Math.Abs(w - h) / 2, ang = (p.Rot + (w >= h ? 0 : 90)) * Math.PI / 180;
+                return new List<(double X, double Y)> { (p.X - half * Math.Cos(ang), p.Y - half * Math.Sin(ang)), (p.X + half * Math.Cos(ang), p.Y + half * Math.Sin(ang)) };
+            }
+            else if (type != 3 && type != 4 && type != 9)
+            {
+                r = w / 2;
+                return new List<(double X, double Y)> { (p.X, p.Y) };
+            }
+        }
+        double c = Math.Cos(rot * Math.PI / 180), s = Math.Sin(rot * Math.PI / 180);
+        double[] xs = { x0, x1, x1, x0 }, ys = { y0, y0, y1, y1 };
+        return xs.Select((u, i) => (x + u * c - ys[i] * s, y + u * s + ys[i] * c)).ToList();
+    }
+
+    static double SegDist((double X, double Y) p, (double X, double Y) a, (double X, double Y) b)
+    {
+        double dx = b.X - a.X, dy = b.Y - a.Y, l = dx * dx + dy * dy;
+        double f = l == 0 ? 0 : Math.Max(0, Math.Min(1, ((p.X - a.X) * dx + (p.Y - a.Y) * dy) / l));
+        return Math.Sqrt(Math.Pow(a.X + f * dx - p.X, 2) + Math.Pow(a.Y + f * dy - p.Y, 2));
+    }
+
+    static double Cross((double X, double Y) o, (double X, double Y) a, (double X, double Y) b) => (a.X - o.X) * (b.Y - o.Y) - (a.Y - o.Y) * (b.X - o.X);
+
+    /// <summary>The edges of a shape's line (a closed one back to its first point; a point is one edge of no length).</summary>
+    static IEnumerable<((double X, double Y) A, (double X, double Y) B)> Edges(List<(double X, double Y)> pts, bool closed)
+        => pts.Count == 1 ? new[] { (pts[0], pts[0]) } : pts.Take(closed ? pts.Count : pts.Count - 1).Select((q, i) => (q, pts[(i + 1) % pts.Count]));
+
+    /// <summary>Whether point q lies in the convex polygon pts.</summary>
+    static bool Inside((double X, double Y) q, List<(double X, double Y)> pts)
+    {
+        var sides = Edges(pts, true).Select(e => Math.Sign(Cross(e.A, e.B, q))).Where(v => v != 0).Distinct().Count();
+        return sides <= 1;
+    }
+
+    /// <summary>The gap between two items' shapes (0 when they meet or overlap).</summary>
+    static double Gap(Board b, Layer la, object a, Layer lb, object o)
+    {
+        var pa = Shape(b, la, a, out double ra, out bool ca);
+        var pb = Shape(b, lb, o, out double rb, out bool cb);
+        if ((ca && pa.Count > 2 && Inside(pb[0], pa)) || (cb && pb.Count > 2 && Inside(pa[0], pb))) return 0;
+        double d = double.MaxValue;
+        foreach (var e in Edges(pa, ca))
+            foreach (var f in Edges(pb, cb))
+            {
+                bool cross = Math.Sign(Cross(e.A, e.B, f.A)) * Math.Sign(Cross(e.A, e.B, f.B)) < 0 && Math.Sign(Cross(f.A, f.B, e.A)) * Math.Sign(Cross(f.A, f.B, e.B)) < 0;
+                d = Math.Min(d, cross ? 0 : new[] { SegDist(e.A, f.A, f.B), SegDist(e.B, f.A, f.B), SegDist(f.A, e.A, e.B), SegDist(f.B, e.A, e.B) }.Min());
+            }
+        return Math.Max(0, d - ra - rb);
+    }
+
+    /// <summary>The gap between the current pad's (or text's) shape and the current item of other, a pad or line iterator.</summary>
+    internal static unsafe double PadShapeGap(PadIterator* p, void* other) => Gap(It(p).Board, It(p).Layer, Cur(p), It(other).Layer, Cur(other));
+
     // Line iterator: the layer's traces.
     static unsafe LineIterator* NewLineIter(LineIterator* p, CGC2000Doc* doc, int lyr, Rect r, bool bMarked)
     {
@@ -639,6 +735,21 @@ partial class Module1
         Package k = Pkg(p);
         PutRect(ext, Turned(t.X, t.Y, t.Rot, -k.SizeX / 2, -k.SizeY / 2, k.SizeX / 2, k.SizeY / 2));
     }
+
+    /// <summary>Where pin (from 1) of the part is (see the top of this file); the part's point for a pin its package does not give.</summary>
+    internal static (double X, double Y) PinXY(Board b, Part t, int pin)
+    {
+        Package k = t.Package >= 1 && t.Package <= b.Packages.Count ? b.Packages[t.Package - 1] : null;
+        if (k == null || pin < 1 || pin > k.Pins.Count) return (t.X, t.Y);
+        double dx = t.Side == 1 ? -k.Pins[pin - 1].X : k.Pins[pin - 1].X, dy = k.Pins[pin - 1].Y;
+        double c = Math.Cos(t.Rot * Math.PI / 180), s = Math.Sin(t.Rot * Math.PI / 180);
+        if (t.Rot % 90 == 0) (c, s) = (Math.Round(c), Math.Round(s));
+        return (t.X + dx * c - dy * s, t.Y + dx * s + dy * c);
+    }
+
+    /// <summary>Writes x, y of pin (from 1) of the current part to xy.</summary>
+    internal static unsafe void PartGetPinXY(PartIterator* p, int pin, double* xy)
+        => (xy[0], xy[1]) = PinXY(It(p).Board, Pt(p), pin);
 
     // Step-and-repeat iterator: the layer's Step entries, each a copy of its data at offset X,Y.
     internal static unsafe StepRepeatIterator* eyh(StepRepeatIterator* p, CGC2000Doc* doc, int lyr)
