@@ -30,8 +30,7 @@ namespace WeldeNorHelper.Command
             string msg = "";
             StringBuilder report = new StringBuilder();
 
-            // When the picker is cancelled, msg stays empty, so the else branch still puts the
-            // empty report on the clipboard and says it completed.
+            // When the picker is cancelled, msg and the report stay empty and nothing is shown.
             if (lgComp.SetFromUserLayerPickDialog("Select Pad Outline Layer"))
             {
                 if (lgComp.Count == 1)

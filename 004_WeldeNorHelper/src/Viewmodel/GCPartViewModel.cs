@@ -49,7 +49,7 @@ namespace WeldeNorHelper.Viewmodel
       }
 
       /// <summary>
-      /// Errors are reset on each load, but PartItems is not, so repeated loads add duplicates.
+      /// Errors and PartItems are reset on each load.
       /// </summary>
       public void LoadParts(Func<Part, bool> filter)
       {

@@ -492,7 +492,26 @@ namespace WeldeNor
             if (close && extensionDlg != null && !extensionDlg.IsDisposed) extensionDlg.Close();
         }
 
-        static void gutl_gcb_PutInterruptRequest(Board gcb, int request) { }
+        /// <summary>
+        /// Request 1, the attribute clean-up: drops from every pad, trace and text of the job the
+        /// attributes it does not use: those without a value, boolean ones not set, and a name given
+        /// again after its first entry (which is the one read).
+        /// </summary>
+        static void gutl_gcb_PutInterruptRequest(Board gcb, int request)
+        {
+            if (request != 1) return;
+            foreach (Layer l in gcb.Layers)
+            {
+                l.Pads.ForEach(p => p.Attr = UsedAttributes(p.Attr));
+                l.Traces.ForEach(t => t.Attr = UsedAttributes(t.Attr));
+                l.Texts.ForEach(t => t.Attr = UsedAttributes(t.Attr));
+            }
+        }
+
+        static string UsedAttributes(string attr)
+            => string.Join(";", attr.Split(';').Select(e => e.Split(new[] { '=' }, 2))
+                .Where(a => a.Length == 2 && a[1] != "" && (!a[0].StartsWith(".B") || a[1] == "1"))
+                .GroupBy(a => a[0]).Select(g => g.Key + "=" + g.First()[1]));
 
         static void gutl_gcb_RunInsertTab(Board gcb, int nPattern, double dPathGap, int nBites, double dBitGap, double dOffset,
                                           double dBitsize, int bOneside, int nignoreCap, int nUnit)
