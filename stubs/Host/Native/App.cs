@@ -386,7 +386,8 @@ namespace WeldeNor
 
         /// <summary>
         /// Inserts the buffer on the layers it came from (lg null) or on every layer of group lg,
-        /// shifted by (x, y) when relative is nonzero, else with its reference point put at (x, y).
+        /// shifted by (x, y) when relative is nonzero, else with its reference point put at (x, y);
+        /// a feature keeps its aperture, brought into the target layer's list (Module1.CarryAper).
         /// 1 (OK), 65 (buffer empty) or 86 (bad group).
         /// </summary>
         static int gutl_gcb_insert_buffer(Board gcb, string lg, double x, double y, int relative)
@@ -401,6 +402,10 @@ namespace WeldeNor
                 {
                     object c = Clone(item);
                     if (c is HostStandIn.Part p) p.Layer = l.Id;
+                    Layer from = gcb.Layer(id);
+                    if (from != null && c is HostStandIn.Pad pd) pd.Aper = global::Module1.CarryAper(gcb, from, l, pd.Aper);
+                    if (from != null && c is Trace tr) tr.Aper = global::Module1.CarryAper(gcb, from, l, tr.Aper);
+                    if (from != null && c is Text tx) tx.Aper = global::Module1.CarryAper(gcb, from, l, tx.Aper);
                     Move(c, (px, py) => (px + dx, py + dy), a => a, false);
                     SetMarked(c, true);
                     ListOf(gcb, l, c).Add(c);
@@ -473,7 +478,9 @@ namespace WeldeNor
 
         static Form extensionDlg;
 
-        static void gutl_gcb_teach_custom_aperture(string path) { }
+        /// <summary>Teaches the marked pads, traces and texts as the custom aperture written to path (Module1.TeachCap).</summary>
+        static void gutl_gcb_teach_custom_aperture(string path)
+            => global::Module1.TeachCap(Board.Current, MarkedData(Board.Current).Where(m => m.Item is HostStandIn.Pad || m.Item is Trace || m.Item is Text).ToList(), path);
 
         static void gutl_gcb_redisplay_dropcodes(Board gcb) { }
 

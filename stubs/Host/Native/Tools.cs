@@ -227,6 +227,63 @@ partial class Module1
         using (var s = File.Create(path)) CapSerializer.Serialize(s, cap);
     }
 
+    /// <summary>
+    /// Teaches the items (pads, traces, texts of their layers) as a custom aperture written to path:
+    /// about the centre of their extents, each trace LINEWEIGHT (V1 its width), MOVE (V1,V2 its start)
+    /// and DRAW (V1,V2 its end) or, for an arc, ARC_CW / ARC_CCW (V1,V2 its end, V3,V4 its centre);
+    /// a round pad ROUND (V1,V2 its centre, V3 its size); any other pad, and a text (the stand-in
+    /// draws no characters), RECT (V1..V4 the corners of its box). Dim1 / Dim2 are the extents' width
+    /// and height. Nothing to teach: no file.
+    /// </summary>
+    internal static void TeachCap(Board b, List<(Layer L, object Item)> items, string path)
+    {
+        if (items.Count == 0) return;
+        var only = items.GroupBy(m => m.L).Select(g => new Layer { Kind = g.Key.Kind, ToolList = g.Key.ToolList, Pads = g.Select(m => m.Item).OfType<Pad>().ToList(),
+            Traces = g.Select(m => m.Item).OfType<Trace>().ToList(), Texts = g.Select(m => m.Item).OfType<Text>().ToList() }).ToList();
+        Rect r = Extents(b, only, false);
+        double cx = (r.XMin + r.XMax) / 2, cy = (r.YMin + r.YMax) / 2;
+        var cap = new Aper { Type = 9, Dim1 = r.XMax - r.XMin, Dim2 = r.YMax - r.YMin };
+        void Add(int type, double v1, double v2, double v3 = 0, double v4 = 0) => cap.Prims.Add(new Prim { Type = type, V1 = v1, V2 = v2, V3 = v3, V4 = v4 });
+        void Box(Rect q) => Add(4, q.XMin - cx, q.YMin - cy, q.XMax - cx, q.YMax - cy);
+        foreach (Layer l in only)
+        {
+            foreach (Trace t in l.Traces)
+            {
+                Add(1, ToolSize(b, l, t.Aper).W, 0);
+                Add(2, t.X1 - cx, t.Y1 - cy);
+                if (t.Arc) Add(t.Cw ? 6 : 7, t.X2 - cx, t.Y2 - cy, t.Cx - cx, t.Cy - cy);
+                else Add(3, t.X2 - cx, t.Y2 - cy);
+            }
+            foreach (Pad p in l.Pads)
+            {
+                var (w, h) = ToolSize(b, l, p.Aper);
+                int type = l.Kind == 1 ? 1 : b.AList(l.ToolList)?.Apers.Find(a => a.Num == p.Aper)?.Type ?? 1;
+                if (type == 3 || type == 4 || type == 5 || type == 9) Box(Turned(p.X, p.Y, p.Rot, -w / 2, -h / 2, w / 2, h / 2));
+                else Add(5, p.X - cx, p.Y - cy, w);
+            }
+            foreach (Text t in l.Texts)
+                Box(Turned(t.X, t.Y, t.Rot, t.Mirror ? -t.Str.Length * t.Width : 0, 0, t.Mirror ? 0 : t.Str.Length * t.Width, t.Height));
+        }
+        SaveCap(path, cap);
+    }
+
+    /// <summary>
+    /// The number in to's aperture list of the aperture num of from's list: an aperture alike in
+    /// type, size and custom shape, else a copy added under num (or, when num is taken, the next free number).
+    /// </summary>
+    internal static int CarryAper(Board b, Layer from, Layer to, int num)
+    {
+        Aper a = b.AList(from.ToolList)?.Apers.Find(x => x.Num == num);
+        AList list = b.AList(to.ToolList);
+        if (a == null || list == null || from.Kind == 1 || to.Kind == 1 || from.ToolList == to.ToolList) return num;
+        Aper same = list.Apers.Find(x => x.Type == a.Type && x.Dim1 == a.Dim1 && x.Dim2 == a.Dim2 && x.Dim3 == a.Dim3 && x.Dim4 == a.Dim4 && x.Custom == a.Custom);
+        if (same != null) return same.Num;
+        Aper c = CopyOf(a);
+        if (list.Apers.Exists(x => x.Num == num)) c.Num = list.Apers.Max(x => x.Num) + 1;
+        list.Apers.Add(c);
+        return c.Num;
+    }
+
     // Drills.
     internal static unsafe uint DrillGetFeed(CGCDrill* drill) => ToUIntForm(Handles.Get<Drill>(drill).Feed);
 
