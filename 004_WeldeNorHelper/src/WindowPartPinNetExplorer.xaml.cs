@@ -37,6 +37,9 @@ namespace WeldeNorHelper
 
         public string PartRefDes = ""; // Info String Showed 
 
+        /// <summary>Where the pin is, as the host places it.</summary>
+        public DPoint Location = new DPoint();
+
 
         /// <summary>
         /// Pin and net default to 0; p must not be null, since its RefDes is read at once.
@@ -68,6 +71,9 @@ namespace WeldeNorHelper
 
         private List<PartPin> PartPins = new List<PartPin>();
 
+        /// <summary>The pins cbPins lists, in its order.</summary>
+        private List<PartPin> shownPins = new List<PartPin>();
+
         public WindowPartPinNetExplorer()
         {
             InitializeComponent();
@@ -77,7 +83,58 @@ namespace WeldeNorHelper
         private void lbPart_SelectionChanged(object sender, SelectionChangedEventArgs e)
         {
             string refdes = lbPart.SelectedItem as string;
-            cbPins.ItemsSource = PartPins.Where(pp => pp.PartRefDes == refdes).Select(pp => $"{pp.Pin} {pp.NetName}").ToList();
+            shownPins = PartPins.Where(pp => pp.PartRefDes == refdes).ToList();
+            cbPins.ItemsSource = shownPins.Select(pp => $"{pp.Pin} {pp.NetName}").ToList();
+        }
+
+        /// <summary>
+        /// The chosen pin's net: the other part pins on it (Net Pins), and its signal pads that are
+        /// no pin and lie in an opening of the solder mask of their side (Vias).
+        /// </summary>
+        private void cbPins_SelectionChanged(object sender, SelectionChangedEventArgs e)
+        {
+            PartPin pin = SelectedPin();
+            if (pin == null || pin.PinNet <= 0)
+            {
+                cbNetPins.ItemsSource = null;
+                cbOMVia.ItemsSource = null;
+                return;
+            }
+            cbNetPins.ItemsSource = PartPins.Where(pp => pp.PinNet == pin.PinNet && pp != pin).Select(pp => $"{pp.PartRefDes}.{pp.Pin}").ToList();
+            ELayerGroup signal = pin.Side == BoardSide.Bottom ? lgSignalBot : lgSignalTop;
+            ELayerGroup mask = pin.Side == BoardSide.Bottom ? lgSolderMaskBot : lgSolderMaskTop;
+            cbOMVia.ItemsSource = GCExtensions.GetLayerGroupEnumerator(signal).SelectMany(l => GCExtensions.GetPads(l))
+                .Where(p => p.NetNum == pin.PinNet && !PartPins.Any(pp => Contains(p, pp.Location)) && PadAt(mask, p.X, p.Y) != null)
+                .Select(p => $"{p.X:0.####}, {p.Y:0.####}").ToList();
+        }
+
+        /// <summary>Marks the chosen pin's net on the signal layers of its side and shows it.</summary>
+        private void btnTrack_Click(object sender, RoutedEventArgs e)
+        {
+            PartPin pin = SelectedPin();
+            if (pin == null || pin.PinNet <= 0)
+                return;
+            ELayerGroup signal = pin.Side == BoardSide.Bottom ? lgSignalBot : lgSignalTop;
+            if (signal.SelectNetName(pin.NetName, true, false))
+                signal.ZoomSelectedPads(null);
+            Gf.RedisplayAllWindows();
+        }
+
+        private PartPin SelectedPin()
+        {
+            return cbPins.SelectedIndex >= 0 && cbPins.SelectedIndex < shownPins.Count ? shownPins[cbPins.SelectedIndex] : null;
+        }
+
+        private static bool Contains(Pad p, DPoint pt)
+        {
+            ERect r = p.GetPadExtents();
+            return pt.x >= r.xMin && pt.x <= r.xMax && pt.y >= r.yMin && pt.y <= r.yMax;
+        }
+
+        /// <summary>The first pad of the group's layers whose extents hold the point; null when none.</summary>
+        private static Pad PadAt(ELayerGroup lg, double x, double y)
+        {
+            return GCExtensions.GetLayerGroupEnumerator(lg).SelectMany(l => GCExtensions.GetPads(l)).FirstOrDefault(p => Contains(p, new DPoint(x, y)));
         }
 
 
@@ -134,8 +191,10 @@ namespace WeldeNorHelper
                     // with 0 pins the loop does not run.
                     for (int i = 1; i <= p.PackageNumPins; i++)
                     {
-                        PartPins.Add(new PartPin(p, boardside, i));
-                        p.GetPartPinLocation(i);
+                        // The pin's net is the net of the signal pad at the pin's place.
+                        DPoint at = p.GetPartPinLocation(i);
+                        Pad pad = PadAt(boardside == BoardSide.Bottom ? lgSignalBot : lgSignalTop, at.x, at.y);
+                        PartPins.Add(new PartPin(p, boardside, i, pad != null ? pad.NetNum : 0) { Location = at });
 
                     }
                 }
