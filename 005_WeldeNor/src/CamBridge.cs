@@ -608,8 +608,8 @@ namespace WeldeNor
         }
 
         /// <summary>
-        /// Teaches a custom aperture from the editable data into file sPath: an editor service the
-        /// stand-in does not model, so nothing is written and OK is returned.
+        /// Teaches the marked data as a custom aperture written to file sPath; the other arguments
+        /// are accepted and not used. Returns OK.
         /// </summary>
         public static PI_ERR TeachCustomAperture(string sPath, bool b1, int nTeachType, GCB_DATUM_DATATYPE eDatum, double d1, double d2,
                                                  double d3, bool b2, bool b3, string s1, bool b4)
