@@ -69,6 +69,7 @@ namespace HostStandIn
                 foreach (Drill d in r.Drills) d.Diam = f(d.Diam);
             Parts.ForEach(p => Scale(p, f));
             foreach (Package p in Packages) (p.Height, p.LeadPitch, p.DrillDiam, p.LeadHeight, p.SizeX, p.SizeY) = (f(p.Height), f(p.LeadPitch), f(p.DrillDiam), f(p.LeadHeight), f(p.SizeX), f(p.SizeY));
+            foreach (Package p in Packages) p.Pins.ForEach(q => (q.X, q.Y) = (f(q.X), f(q.Y)));
             foreach (DfmErr e in DfmErrors) (e.X, e.Y) = (f(e.X), f(e.Y));
             DfmParams.ForEach(d => d.Values = d.Values.Select(f).ToArray());
             foreach (NetErr e in NetErrors) (e.X, e.Y) = (f(e.X), f(e.Y));
@@ -192,12 +193,13 @@ namespace WeldeNor
             gcb.UserY = xy.Y;
         }
 
-        /// <summary>Puts the crosshair on the part (the job holds no pin positions, so any pin is the part's own place); 1 (OK) or 124 (no such part).</summary>
+        /// <summary>Puts the crosshair on pin pin of the part (0: on the part's point); 1 (OK) or 124 (no such part).</summary>
         static int gutl_gcb_jump_part(Board gcb, string refdes, int pin)
         {
             HostStandIn.Part p = gcb.Parts.Find(x => x.Ref == refdes);
             if (p == null) return 124;
-            gutl_gcb_jump_xy(gcb, p.X, p.Y);
+            var (x, y) = global::Module1.PinXY(gcb, p, pin);
+            gutl_gcb_jump_xy(gcb, x, y);
             return 1;
         }
 
@@ -392,7 +394,8 @@ namespace WeldeNor
 
         /// <summary>
         /// Inserts the buffer on the layers it came from (lg null) or on every layer of group lg,
-        /// shifted by (x, y) when relative is nonzero, else with its reference point put at (x, y).
+        /// shifted by (x, y) when relative is nonzero, else with its reference point put at (x, y);
+        /// a feature keeps its aperture, brought into the target layer's list (Module1.CarryAper).
         /// 1 (OK), 65 (buffer empty) or 86 (bad group).
         /// </summary>
         static int gutl_gcb_insert_buffer(Board gcb, string lg, double x, double y, int relative)
@@ -407,6 +410,10 @@ namespace WeldeNor
                 {
                     object c = Clone(item);
                     if (c is HostStandIn.Part p) p.Layer = l.Id;
+                    Layer from = gcb.Layer(id);
+                    if (from != null && c is HostStandIn.Pad pd) pd.Aper = global::Module1.CarryAper(gcb, from, l, pd.Aper);
+                    if (from != null && c is Trace tr) tr.Aper = global::Module1.CarryAper(gcb, from, l, tr.Aper);
+                    if (from != null && c is Text tx) tx.Aper = global::Module1.CarryAper(gcb, from, l, tx.Aper);
                     Move(c, (px, py) => (px + dx, py + dy), a => a, false);
                     SetMarked(c, true);
                     ListOf(gcb, l, c).Add(c);
@@ -479,7 +486,9 @@ namespace WeldeNor
 
         static Form extensionDlg;
 
-        static void gutl_gcb_teach_custom_aperture(string path) { }
+        /// <summary>Teaches the marked pads, traces and texts as the custom aperture written to path (Module1.TeachCap).</summary>
+        static void gutl_gcb_teach_custom_aperture(string path)
+            => global::Module1.TeachCap(Board.Current, MarkedData(Board.Current).Where(m => m.Item is HostStandIn.Pad || m.Item is Trace || m.Item is Text).ToList(), path);
 
         static void gutl_gcb_redisplay_dropcodes(Board gcb) { }
 
@@ -498,7 +507,26 @@ namespace WeldeNor
             if (close && extensionDlg != null && !extensionDlg.IsDisposed) extensionDlg.Close();
         }
 
-        static void gutl_gcb_PutInterruptRequest(Board gcb, int request) { }
+        /// <summary>
+        /// Request 1, the attribute clean-up: drops from every pad, trace and text of the job the
+        /// attributes it does not use: those without a value, boolean ones not set, and a name given
+        /// again after its first entry (which is the one read).
+        /// </summary>
+        static void gutl_gcb_PutInterruptRequest(Board gcb, int request)
+        {
+            if (request != 1) return;
+            foreach (Layer l in gcb.Layers)
+            {
+                l.Pads.ForEach(p => p.Attr = UsedAttributes(p.Attr));
+                l.Traces.ForEach(t => t.Attr = UsedAttributes(t.Attr));
+                l.Texts.ForEach(t => t.Attr = UsedAttributes(t.Attr));
+            }
+        }
+
+        static string UsedAttributes(string attr)
+            => string.Join(";", attr.Split(';').Select(e => e.Split(new[] { '=' }, 2))
+                .Where(a => a.Length == 2 && a[1] != "" && (!a[0].StartsWith(".B") || a[1] == "1"))
+                .GroupBy(a => a[0]).Select(g => g.Key + "=" + g.First()[1]));
 
         static void gutl_gcb_RunInsertTab(Board gcb, int nPattern, double dPathGap, int nBites, double dBitGap, double dOffset,
                                           double dBitsize, int bOneside, int nignoreCap, int nUnit)
