@@ -25,9 +25,10 @@ Module MdlDataFiles
             If Not File.Exists(stxt & sname & ".txt") Then File.WriteAllLines(stxt & sname & ".txt", New String() {"GREEN", "BLACK", "BLUE", "RED", "WHITE", "YELLOW"})
         Next
 
-        ' The folders the rivet and check-line dialogs list, in the custom-shape tree the lookup falls
+        ' The folders the rivet, target and check-line dialogs list, in the custom-shape tree the lookup falls
         ' back to (no autofabpanel\customshape: 板框程式工具\特殊形狀); the shapes in them are the user's own.
         Directory.CreateDirectory(MDL_GetMaoShapeFolder())
+        Directory.CreateDirectory(MDL_GetTGShapeFolder())
         Directory.CreateDirectory(MDL_GetCheckLineShapeFolder())
 
         Dim sdb As String = sparent & "AutoFabPanel\DBB\autopanel.mdb"
