@@ -1073,11 +1073,11 @@ create table view_setpin (
 
 -- The "default" record (Default in the main dialog reads xcustom_* where pname='default'); lengths in inch (unit 0).
 insert into panelname values('default');
-insert into xcustom_runitem values('default',-1,-1,0,-1,0,0,0,-1,-1,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0);
-insert into xcustom_setbed values('default',-1,-1,-1,-1,0,0,0.1,0.05,0.05,0.1,0,0,0,0,0,-1,0,0.1,0.05,0,0,0.1,0.05,0,0,0,0,0,0,0,0);
+insert into xcustom_runitem values('default',-1,-1,0,0,0,0,0,-1,-1,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0);
+insert into xcustom_setbed values('default',-1,-1,-1,-1,0,0,0.1,0.05,0.05,0.1,0,0,0,0,0,-1,0,0.1,0.05,0,0,0.1,0.05,0,0,1,1,1,1,0,0);
 insert into xcustom_setpin values('default',0,2,-1,0,0.2,1,0.125,0,0,0,0,0,0.15,0,0,0,0,0,0,0,0,0.15,0,0,0,0,0,0,0,0,0,0.15,0,0,0.15,0);
 insert into xcustom_setinn values('default',0,0,0,2,2,1,1,0.2,0.125,1,0.2,0,0,0,2,2,1,1,0.2,0.125,1,0.2);
-insert into xcustom_settg values('default',-1,0,0.125,0.15,0,0,-1,-1,-1,-1,'','','','',0);
+insert into xcustom_settg values('default',0,0,0.125,0.15,0,0,0,0,0,0,'','','','',0);
 insert into xcustom_setmao values('default',0,0,2,2,0.125,0.2,0.2,0,'');
 insert into xcustom_setfont values('default',-1,0,-1,'-',-1,'',0,-1,0,'',0,0,0.08,0,-1,0,0,0,0,0,0,0,0,0,0,0,0,0,0);
 insert into xcustom_setphs values('default',0,0,0,0.125,0.15);
