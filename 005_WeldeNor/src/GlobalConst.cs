@@ -790,7 +790,8 @@ namespace WeldeNor
     /// <summary>Units as Globals.GCBUNITS takes them (Frm_SetCheckLine.vb, CLSMain_BelbeRix.vb, FrmEditPanel.vb).</summary>
     public enum GCB_UNIT : int { GCBDU_MILLS = GCB_UNITS.MIL }
 
-    public enum GCB_GLOBAL_DISTANCE_UNITS : int { MILS = GCB_UNITS.MIL }
+    /// <summary>Numbered as ClsAct_CreateLC.Unit ('1:mil 2:mm'), whose setter hands it to GCBUNITS as it is: 1 is mm there, the unit FrmMain_BelbeRix measures the panel in.</summary>
+    public enum GCB_GLOBAL_DISTANCE_UNITS : int { MILS = 1 }
 
     public enum EUnits : int
     {
