@@ -229,6 +229,7 @@ Public Class Frm_SetJobNo
         dlgvalue.TxtOname = txtoname.Text
         dlgvalue.chkDate = chkdate.Checked
         dlgvalue.TxtDate = txtdate.Text
+        dlgvalue.DateFormat = DLGV_JobNo.DateFormat
         dlgvalue.chkLayerNo = chklayername.Checked
         dlgvalue.chkOther = chkother.Checked
         dlgvalue.TxtOther = txtother.Text
