@@ -210,8 +210,9 @@ Public Class Frm_SetCheckBreakHole
     End Function
 
     Private Sub Frm_SetCheckBreakHole_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-     
-
+        If iplview > 0 Then
+            MDL_RemoveViewPL(iplview)
+        End If
     End Sub
 
     Private Sub Frm_SetCheckBreakHole_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
