@@ -33,7 +33,6 @@ Public Class CLS_Strings
 
     Public Shared msg_SelectOneRC As String = "msg_rcname_selectrcname"
     Public Shared msg_notfounddrllayer As String = "msg_notfounddrllayer"
-    Public Shared msg_nopermission As String = "msg_nopermission"
 
     Public Shared str_redraw As String = "str_redraw"
     Public Shared str_RunThisItem As String = "str_runthisitem"

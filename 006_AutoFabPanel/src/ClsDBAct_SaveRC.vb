@@ -756,39 +756,39 @@ Public Class ClsDBAct_SaveRC
         End Using
 
         For Each stable In If(IsCustomTable, {"xcustom_m", "scurrent_m"}, {"scurrent_m"})
-        Select Case sitem
-            Case Strings_ItemKind.LineWgap
-                Call SaveMRC_LineWidth(stable, stbname, srcname)
+            Select Case sitem
+                Case Strings_ItemKind.LineWgap
+                    Call SaveMRC_LineWidth(stable, stbname, srcname)
 
-            Case Strings_ItemKind.LayerRatio
-                Call SaveMRC_Ratio(stable, stbname, srcname)
+                Case Strings_ItemKind.LayerRatio
+                    Call SaveMRC_Ratio(stable, stbname, srcname)
 
-            Case Strings_ItemKind.CuArea
-                Call SaveMRC_Cuarea(stable, stbname, srcname)
+                Case Strings_ItemKind.CuArea
+                    Call SaveMRC_Cuarea(stable, stbname, srcname)
 
-            Case Strings_ItemKind.Font2
-                Call SaveMRC_Font2(stable, stbname, srcname)
+                Case Strings_ItemKind.Font2
+                    Call SaveMRC_Font2(stable, stbname, srcname)
 
-            Case Strings_ItemKind.LayerNo
-                Call SaveMRC_LayerNo(stable, stbname, srcname)
+                Case Strings_ItemKind.LayerNo
+                    Call SaveMRC_LayerNo(stable, stbname, srcname)
 
-            Case Strings_ItemKind.CutHole
-                Call SaveMRC_CutHole(stable, stbname, srcname)
+                Case Strings_ItemKind.CutHole
+                    Call SaveMRC_CutHole(stable, stbname, srcname)
 
-            Case Strings_ItemKind.Process
-                Call SaveMRC_Process(stable, stbname, srcname)
+                Case Strings_ItemKind.Process
+                    Call SaveMRC_Process(stable, stbname, srcname)
 
-            Case Strings_ItemKind.CheckLine
-                Call SaveMRC_CheckLine(stable, stbname, srcname)
+                Case Strings_ItemKind.CheckLine
+                    Call SaveMRC_CheckLine(stable, stbname, srcname)
 
-            Case Strings_ItemKind.MaskColor
-                Call SaveMRC_MaskColor(stable, stbname, srcname)
+                Case Strings_ItemKind.MaskColor
+                    Call SaveMRC_MaskColor(stable, stbname, srcname)
 
-            Case Strings_ItemKind.SilkColor
-                Call SaveMRC_SilkColor(stable, stbname, srcname)
-            Case Strings_ItemKind.CustomPad
-                Call SaveMRC_CustomPad(stable, stbname, srcname, ictpadno)
-        End Select
+                Case Strings_ItemKind.SilkColor
+                    Call SaveMRC_SilkColor(stable, stbname, srcname)
+                Case Strings_ItemKind.CustomPad
+                    Call SaveMRC_CustomPad(stable, stbname, srcname, ictpadno)
+            End Select
         Next
 
     End Sub

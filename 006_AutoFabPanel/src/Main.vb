@@ -81,12 +81,8 @@ Public Class ClsEntry
     Public Sub RunAutoPanel()
         Dim ClsUpdateDb As New CLS_UpdateDb
 
+        If CheckPermission() = False Then Exit Sub
         GP.bIsEng = MdlMain.MDL_IsEngLang()
-        ' The host refuses the feature: say so and stop before anything else runs.
-        If CheckPermission() = False Then
-            MsgBox(MDL_GetProgramString(CLS_Strings.msg_nopermission), MsgBoxStyle.Critical, MDL_GetProgramString(CLS_Strings.str_myname))
-            Exit Sub
-        End If
         ' This changes the culture of the calling thread for the rest of the run.
         If GP.bIsEng Then
             My.Application.ChangeCulture("en-US")
@@ -173,7 +169,8 @@ Public Class ClsEntry
 ' option has no handler. Cancelling the main dialog leaves saction empty, so nothing below runs.
 Showmain:
         saction = ""
-        MainDlg.DialogResult = Windows.Forms.DialogResult.None ' as .NET's ShowDialog does; Mono keeps the last OK, so closing the re-shown dialog returned OK and showed it again forever
+        ' Cleared as .NET's ShowDialog does; Mono keeps the last result.
+        MainDlg.DialogResult = Windows.Forms.DialogResult.None
 
         If MainDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
             saction = MainDlg.getaction

@@ -110,7 +110,7 @@ Public Class QuickMarksTests
                                     f.Close()
                                 End Sub))
 
-        Assert.Equal({"Auto Fab Panel is not licensed on this system!"}, messages)
+        Assert.Empty(messages)
         Assert.False(shown)
         ' Stopped before the database was looked for.
         Assert.False(File.Exists(TestJob.DbFile))
