@@ -6,6 +6,9 @@ cd "$(dirname "$0")"
 export MONO_IOMAP=all
 dotnet build Enterprise.sln -nologo -v q || { echo "0 passed, 1 failed"; exit 1; }
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
+# The tests run in a home of their own: Mono's file dialog opens in the folder it last showed (~/.mono), which
+# may no longer exist, and the plug-ins' saved settings live there too.
+export HOME=$(mktemp -d); mkdir -p "$HOME/.config" "$HOME/.local/share"; trap 'rm -rf "$HOME"' EXIT
 passed=0 failed=0
 for dll in tests/*/bin/Debug/net48/*.Tests.dll; do
   out=$(timeout 900 xvfb-run -a mono "$runner" "$dll" -noshadow -parallel none 2>&1)
