@@ -171,17 +171,7 @@ Public Class ClsAct_CreateJobNo
         Next
 
         If dlgvalue.chkOname = True Then sTitName = dlgvalue.TxtOname
-        ' The date in the chosen format, as Frm_SetJobNo.SetTxtDateFormat shows it.
-        If dlgvalue.chkDate = True Then
-            Select Case dlgvalue.DateFormat
-                Case 0
-                    sDate = DateTime.Today.ToString("dd/MM/yyyy")
-                Case 1
-                    sDate = DateTime.Today.ToString("yyyy/MM/dd")
-                Case 2
-                    sDate = DatePart(DateInterval.WeekOfYear, DateTime.Today, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1).ToString & DateTime.Today.ToString("yy")
-            End Select
-        End If
+        If dlgvalue.chkDate = True Then sDate = Frm_SetJobNo.DateText(dlgvalue.DateFormat)
         If dlgvalue.chkOther = True Then sOtherName = dlgvalue.TxtOther
 
         ' A layer code is built for each position. DropLayerSide 0 names the layer's own side and

@@ -257,28 +257,33 @@ Public Class Frm_SetJobNo
         dlgvalue.DropLayerSide(5) = droplayerside5.SelectedIndex
     End Sub
 
-    ''' <summary>
-    ''' Format 2 gives the week number followed by the two-digit year. Weeks start on Sunday and
-    ''' count from Jan 1. For example, week 5 of 2024 gives "524" and week 12 gives "1224", so the
-    ''' length varies. Any index other than 0..2 leaves txtdate unchanged.
-    ''' </summary>
     Private Sub SetTxtDateFormat()
+        txtdate.Text = If(DateText(DLGV_JobNo.DateFormat), txtdate.Text)
+    End Sub
+
+    ''' <summary>
+    ''' Today's date in the job-number date format nformat, as shown here and put on the panel
+    ''' (ClsAct_CreateJobNo). Format 2 gives the week number followed by the two-digit year. Weeks start on Sunday and
+    ''' count from Jan 1. For example, week 5 of 2024 gives "524" and week 12 gives "1224", so the
+    ''' length varies. Any index other than 0..2 gives Nothing, and txtdate stays unchanged.
+    ''' </summary>
+    Friend Shared Function DateText(ByVal nformat As Integer) As String
         Dim ismallyear As String
         Dim sweekororder As String
 
-        Select Case DLGV_JobNo.DateFormat
+        Select Case nformat
             Case Is = 0
                 ' "/" in a .NET custom format is replaced by the current culture's date separator.
-                txtdate.Text = DateTime.Today.ToString("dd/MM/yyyy")
+                DateText = DateTime.Today.ToString("dd/MM/yyyy")
             Case Is = 1
-                txtdate.Text = DateTime.Today.ToString("yyyy/MM/dd")
+                DateText = DateTime.Today.ToString("yyyy/MM/dd")
 
             Case Is = 2
                 ismallyear = DateTime.Today.ToString("yy")
                 sweekororder = DatePart(DateInterval.WeekOfYear, DateTime.Today, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1).ToString
-                txtdate.Text = sweekororder & ismallyear
+                DateText = sweekororder & ismallyear
         End Select
-    End Sub
+    End Function
     '-----------------
     'Frm Events
     '-----------------
