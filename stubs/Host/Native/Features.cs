@@ -277,11 +277,20 @@ partial class Module1
     /// <summary>The bounds of the box x0..x1, y0..y1 (about an item's point) turned by rot degrees and placed at x,y.</summary>
     static Rect Turned(double x, double y, double rot, double x0, double y0, double x1, double y1)
     {
+        List<(double X, double Y)> pts = Corners(x, y, rot, x0, y0, x1, y1);
+        return new Rect { XMin = pts.Min(q => q.X), YMin = pts.Min(q => q.Y), XMax = pts.Max(q => q.X), YMax = pts.Max(q => q.Y) };
+    }
+
+    /// <summary>The corners of the box x0..x1, y0..y1 (about an item's point) turned by rot degrees and placed at x,y.</summary>
+    static List<(double X, double Y)> Corners(double x, double y, double rot, double x0, double y0, double x1, double y1)
+    {
         double c = Math.Cos(rot * Math.PI / 180), s = Math.Sin(rot * Math.PI / 180);
         double[] xs = { x0, x1, x1, x0 }, ys = { y0, y0, y1, y1 };
-        List<double> px = xs.Select((u, i) => x + u * c - ys[i] * s).ToList(), py = xs.Select((u, i) => y + u * s + ys[i] * c).ToList();
-        return new Rect { XMin = px.Min(), YMin = py.Min(), XMax = px.Max(), YMax = py.Max() };
+        return xs.Select((u, i) => (x + u * c - ys[i] * s, y + u * s + ys[i] * c)).ToList();
     }
+
+    /// <summary>The type (GCB_APER_TYPE) of the pad's aperture; a drill, or a tool the list lacks, is round.</summary>
+    static int AperType(Board b, Layer l, Pad p) => l.Kind == 1 ? 1 : b.AList(l.ToolList)?.Apers.Find(a => a.Num == p.Aper)?.Type ?? 1;
 
     /// <summary>Writes xMin, yMin, xMax, yMax to ext.</summary>
     static unsafe void PutRect(double* ext, Rect r)
@@ -414,7 +423,7 @@ partial class Module1
         {
             Pad p = (Pad)o;
             var (w, h) = ToolSize(b, l, p.Aper);
-            int type = l.Kind == 1 ? 1 : b.AList(l.ToolList)?.Apers.Find(a => a.Num == p.Aper)?.Type ?? 1;
+            int type = AperType(b, l, p);
             (x, y, rot, x0, y0, x1, y1) = (p.X, p.Y, p.Rot, -w / 2, -h / 2, w / 2, h / 2);
             if (type == 5)
             {
@@ -429,9 +438,7 @@ partial class Module1
                 return new List<(double X, double Y)> { (p.X, p.Y) };
             }
         }
-        double c = Math.Cos(rot * Math.PI / 180), s = Math.Sin(rot * Math.PI / 180);
-        double[] xs = { x0, x1, x1, x0 }, ys = { y0, y0, y1, y1 };
-        return xs.Select((u, i) => (x + u * c - ys[i] * s, y + u * s + ys[i] * c)).ToList();
+        return Corners(x, y, rot, x0, y0, x1, y1);
     }
 
     static double SegDist((double X, double Y) p, (double X, double Y) a, (double X, double Y) b)

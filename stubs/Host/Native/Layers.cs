@@ -533,7 +533,7 @@ partial class Module1
             foreach (Pad p in l.Pads.Where(x => !marked || x.Marked))
             {
                 var (w, h) = ToolSize(b, l, p.Aper);
-                bool round = l.Kind == 1 || (b.AList(l.ToolList)?.Apers.Find(x => x.Num == p.Aper)?.Type ?? 0) <= 1;
+                bool round = AperType(b, l, p) <= 1;
                 area += round ? Math.PI * w * h / 4 : w * h;
             }
             foreach (Trace t in l.Traces.Where(x => !marked || x.Marked))

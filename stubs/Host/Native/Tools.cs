@@ -257,7 +257,7 @@ partial class Module1
             foreach (Pad p in l.Pads)
             {
                 var (w, h) = ToolSize(b, l, p.Aper);
-                int type = l.Kind == 1 ? 1 : b.AList(l.ToolList)?.Apers.Find(a => a.Num == p.Aper)?.Type ?? 1;
+                int type = AperType(b, l, p);
                 if (type == 3 || type == 4 || type == 5 || type == 9) Box(Turned(p.X, p.Y, p.Rot, -w / 2, -h / 2, w / 2, h / 2));
                 else Add(5, p.X - cx, p.Y - cy, w);
             }
