@@ -334,9 +334,7 @@ namespace WeldeNor
         /// <summary>Turns the marked data counter-clockwise by deg degrees about (cx, cy) (quarter turns exactly).</summary>
         static int gutl_gcb_rotate_marked(Board gcb, double cx, double cy, double deg)
         {
-            double c = Math.Cos(deg * Math.PI / 180), s = Math.Sin(deg * Math.PI / 180);
-            if (deg % 90 == 0) (c, s) = (Math.Round(c), Math.Round(s));
-            return gutl_gcb_move_marked(gcb, (x, y) => (cx + (x - cx) * c - (y - cy) * s, cy + (x - cx) * s + (y - cy) * c), a => a + deg, false);
+            return gutl_gcb_move_marked(gcb, (x, y) => { var (tx, ty) = global::Module1.Turn(x - cx, y - cy, deg); return (cx + tx, cy + ty); }, a => a + deg, false);
         }
 
         /// <summary>Mirrors the marked data across the vertical line x = at (axis 0) or the horizontal line y = at (axis 1).</summary>

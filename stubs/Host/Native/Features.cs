@@ -750,10 +750,16 @@ partial class Module1
     {
         Package k = t.Package >= 1 && t.Package <= b.Packages.Count ? b.Packages[t.Package - 1] : null;
         if (k == null || pin < 1 || pin > k.Pins.Count) return (t.X, t.Y);
-        double dx = t.Side == 1 ? -k.Pins[pin - 1].X : k.Pins[pin - 1].X, dy = k.Pins[pin - 1].Y;
-        double c = Math.Cos(t.Rot * Math.PI / 180), s = Math.Sin(t.Rot * Math.PI / 180);
-        if (t.Rot % 90 == 0) (c, s) = (Math.Round(c), Math.Round(s));
-        return (t.X + dx * c - dy * s, t.Y + dx * s + dy * c);
+        var (dx, dy) = Turn(t.Side == 1 ? -k.Pins[pin - 1].X : k.Pins[pin - 1].X, k.Pins[pin - 1].Y, t.Rot);
+        return (t.X + dx, t.Y + dy);
+    }
+
+    /// <summary>x, y turned counter-clockwise by deg degrees about the origin (quarter turns exactly).</summary>
+    internal static (double X, double Y) Turn(double x, double y, double deg)
+    {
+        double c = Math.Cos(deg * Math.PI / 180), s = Math.Sin(deg * Math.PI / 180);
+        if (deg % 90 == 0) (c, s) = (Math.Round(c), Math.Round(s));
+        return (x * c - y * s, x * s + y * c);
     }
 
     /// <summary>Writes x, y of pin (from 1) of the current part to xy.</summary>
