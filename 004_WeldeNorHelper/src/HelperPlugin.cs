@@ -82,7 +82,7 @@ namespace WeldeNorHelper
 
         private static void OpenMultiCopy() => new WindowMultiCopy(null).Show();
 
-        private static void OpenPartPinNetExplorer() => new WindowPartPinNetExplorer().Show();
+        private static void OpenPartPinNetExplorer() => new WindowPartPinNetExplorer().ShowDialog();
 
         private static void OpenPartsSelection() => new WindowPartsSelection().Show();
 

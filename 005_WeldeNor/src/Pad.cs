@@ -252,7 +252,7 @@ namespace WeldeNor
 
         public string PartNumber => m_part.PartNumber;
 
-        /// <summary>A datum (reference) part: a board fiducial. Setting it gives the part's component that type.</summary>
+        /// <summary>A datum (reference) part: a board fiducial. Setting it gives this part that type.</summary>
         public bool IsDatum
         {
             get { return m_part.PartType == GCB_PART_TYPE.BRD_FID; }

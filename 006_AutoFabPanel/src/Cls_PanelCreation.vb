@@ -127,6 +127,8 @@ Public Class ClsLayerAct_Mask
                         End If
                     End If
                     dlbed.EditStatus = GCB_LAYER_EDIT_STATUS.GCB_LAYER_EDIT_STATIC
+                Else
+                    irc = ibed
                 End If
                 If DLGV_RunItem.Pin Then
                     ' Pins go on both the comp and pin layers when the comp layer is the target,

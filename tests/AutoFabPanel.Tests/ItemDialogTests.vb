@@ -68,6 +68,9 @@ Public Class ItemDialogTests
     Public Sub ManualItem_LayerNumber_IsPlacedAtTheCursorAndRecorded()
         PanelJob()
         Dim messages As New List(Of String)
+        ' A first run: no cached .cap, so each label's aperture is taught.
+        Dim capFolder = CStr(MdlMain.GetMethod("MDL_GetLayerNoFolder").Invoke(Nothing, Nothing)).Replace("\", "/")
+        If IO.Directory.Exists(capFolder) Then IO.Directory.Delete(capFolder, True)
 
         RunLayerNumber(messages)
 
@@ -76,6 +79,8 @@ Public Class ItemDialogTests
         Dim labels = Board.Current.Layers.Where(Function(l) l.Name = "PNL-BED").SelectMany(Function(l) l.Pads).ToList()
         Assert.Equal(2, labels.Count)
         Assert.All(labels, Sub(p) Assert.Contains("AUTOPANEL=LAYERNO-1", p.Attr))
+        ' Each label's aperture is the taught number shape of its layer.
+        Assert.Equal({"1", "2"}, labels.Select(Function(p) Board.Current.AList(2).Apers.Find(Function(a) a.Num = p.Aper).Custom))
         Assert.Equal(Board.Current.CursorX, labels.Average(Function(p) p.X), 6) ' both in the job's units, whatever the item set them to
         Assert.Equal(Board.Current.CursorY, labels.Average(Function(p) p.Y), 6)
         Assert.NotEqual(0.0, Board.Current.CursorX)

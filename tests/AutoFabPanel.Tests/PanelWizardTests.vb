@@ -122,6 +122,48 @@ Public Class PanelWizardTests
     End Sub
 
     <Fact>
+    Public Sub Default_OnTheSolderMaskWithBarOff_PutsTheMaskPinsAndJobNumbers()
+        LoadOutlineJob()
+        ' Top and bottom solder mask (physical type 4) beside the copper.
+        Dim job As String = File.ReadAllText(Board.Current.FilePath)
+        TestJob.Load(Function(xml) job.Replace("<Layer Id=""1""", "<Phys Num=""4"" Name=""TOPMASK"" Side=""0"" Type=""4"" />" &
+            "<Phys Num=""5"" Name=""BOTMASK"" Side=""1"" Type=""4"" /><Layer Id=""5"" Name=""tm.gbr"" Kind=""0"" Phys=""4"" ToolList=""1"" />" &
+            "<Layer Id=""6"" Name=""bm.gbr"" Kind=""0"" Phys=""5"" ToolList=""1"" /><Layer Id=""1"""))
+        TestJob.FreshDb()
+        Dim messages As New List(Of String)
+
+        Ui.Run(Sub() Call New ClsEntry().Run(Nothing),
+               Main("optdefault"),
+               Ui.On("FrmSetJob", Sub(f)
+                                      f.Get(Of TextBox)("txtbx").Text = "6"
+                                      f.Get(Of TextBox)("txtby").Text = "4.5"
+                                      f.Get(Of CheckBox)("chkmask").Checked = True
+                                      f.Get(Of Button)("btnnext").PerformClick()
+                                  End Sub),
+               Ui.On("Frm_SetPanelItems", Sub(f) f.Get(Of Button)("btnsetpin").PerformClick()),
+               Ui.On("Frm_SetPin_Main", Sub(f) f.Get(Of Button)("btnmasksetting").PerformClick()),
+               Ui.On("Frm_SetPin_Mask", Sub(f)
+                                            ' Donut 2: the mask pin shape a positive mask layer takes beside hatched bars (mode 0).
+                                            f.Get(Of RadioButton)("optdonut2").Checked = True
+                                            f.Get(Of Button)("btnsave_inner").PerformClick()
+                                        End Sub),
+               Ui.On("Frm_SetPin_Main", Sub(f) f.Get(Of Button)("btnsave").PerformClick()),
+               RunItems(Sub(f)
+                            f.Get(Of CheckBox)("chkbar").Checked = False
+                            f.Get(Of CheckBox)("chkpin").Checked = True
+                            f.Get(Of CheckBox)("chkjobno").Checked = True
+                        End Sub),
+               Ui.OnMessage(AddressOf messages.Add))
+
+        Assert.Empty(messages)
+        ' Bar off: the pins on each mask layer's PNL-PIN, the job number on its PNL-BED.
+        Dim pins As String = "0,-0.2/AUTOPANEL=pin_down1 4,-0.2/AUTOPANEL=pin_down2 0,3.2/AUTOPANEL=pin_up1 4,3.2/AUTOPANEL=pin_up2 " &
+                             "1,-0.2/AUTOPANEL=pin_down1 3,-0.2/AUTOPANEL=pin_down2 1,3.2/AUTOPANEL=pin_up1 3,3.2/AUTOPANEL=pin_up2"
+        Assert.Equal({"PNL-PIN@4: " & pins & " traces 0", "PNL-BED@4:  traces 0", "PNL-PIN@5: " & pins & " traces 0", "PNL-BED@5:  traces 0"}, Panel())
+        Assert.All(Layers("PNL-BED"), Sub(l) Assert.StartsWith("panel ", l.Texts.Single().Str))
+    End Sub
+
+    <Fact>
     Public Sub SavedRecord_ChosenAgainWithGo_GivesTheSamePanel_WithItsItemsOnAndOff()
         LoadOutlineJob()
         TestJob.FreshDb()

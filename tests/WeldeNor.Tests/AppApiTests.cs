@@ -18,6 +18,15 @@ namespace WeldeNor.Tests
         }
 
         [Fact]
+        public void AttributeCleanUpKeepsTheFirstEntryOfANameThenDropsTheUnusedOnes()
+        {
+            var board = TestJob.Load();
+            board.Layer(1).Pads[0].Attr = "REFDES=;REFDES=U1;X=;.B3=0;.B3=1;COMMENT=R5";
+            Gf.GarbageColletion();
+            Assert.Equal("COMMENT=R5", board.Layer(1).Pads[0].Attr);
+        }
+
+        [Fact]
         public void CursorIsMeasuredFromEachOrigin()
         {
             TestJob.Load();

@@ -25,6 +25,16 @@ namespace WeldeNorHelper.Tests
         }
 
         [Fact]
+        public void AnEmptyPickIsAGroupOfNoLayersBesideAnUnnamedLayer()
+        {
+            TestJob.Load();
+            TestJob.Layer(2).Name = "";
+            var lg = new ELayerGroup();                          // as Select Pads Only Covered By opens it: nothing ticked
+            TestJob.PickOk(() => Assert.True(lg.SetFromUserLayerPickDialog("Select Layer Covering")));
+            Assert.Equal(0, lg.Count);
+        }
+
+        [Fact]
         public void CleanLayerNamesRuleRemovesThePrefixesCaseSensitively()
         {
             TestJob.Load();

@@ -522,9 +522,9 @@ namespace WeldeNor
         }
 
         static string UsedAttributes(string attr)
-            => string.Join(";", attr.Split(';').Select(e => e.Split(new[] { '=' }, 2))
-                .Where(a => a.Length == 2 && a[1] != "" && (!a[0].StartsWith(".B") || a[1] == "1"))
-                .GroupBy(a => a[0]).Select(g => g.Key + "=" + g.First()[1]));
+            => string.Join(";", attr.Split(';').Select(e => e.Split(new[] { '=' }, 2)).Where(a => a.Length == 2)
+                .GroupBy(a => a[0]).Select(g => g.First()).Where(a => a[1] != "" && (!a[0].StartsWith(".B") || a[1] == "1"))
+                .Select(a => a[0] + "=" + a[1]));
 
         static void gutl_gcb_RunInsertTab(Board gcb, int nPattern, double dPathGap, int nBites, double dBitGap, double dOffset,
                                           double dBitsize, int bOneside, int nignoreCap, int nUnit)

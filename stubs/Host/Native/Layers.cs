@@ -16,7 +16,7 @@
 //   drills          the hole/rout layers
 //   anything else   the layers with that name
 // e.g. "all", "U.*", "P3,U.1", "Top silkscreen". The layers come in job order, each once. A text is valid when every
-// token has one of these forms and a name token names a layer of the job.
+// token has one of these forms and a name token names a layer of the job. An empty text is a valid group of no layers.
 using System;
 using System.Collections.Generic;
 using System.IO;
@@ -320,7 +320,7 @@ partial class Module1
     {
         var sel = new HashSet<Layer>();
         valid = text != null;
-        foreach (string tok in (text ?? "").Split(',').Select(t => t.Trim()))
+        foreach (string tok in (text ?? "").Trim() == "" ? new string[0] : text.Split(',').Select(t => t.Trim()))
         {
             Match m;
             if (tok.Equals("all", StringComparison.OrdinalIgnoreCase))

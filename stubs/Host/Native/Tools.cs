@@ -233,7 +233,8 @@ partial class Module1
     /// and DRAW (V1,V2 its end) or, for an arc, ARC_CW / ARC_CCW (V1,V2 its end, V3,V4 its centre);
     /// a round pad ROUND (V1,V2 its centre, V3 its size); any other pad, and a text (the stand-in
     /// draws no characters), RECT (V1..V4 the corners of its box). Dim1 / Dim2 are the extents' width
-    /// and height. Nothing to teach: no file.
+    /// and height. The taught aperture, named after the file, is also added last to the aperture list
+    /// of the (first) taught layer. Nothing to teach: no file.
     /// </summary>
     internal static void TeachCap(Board b, List<(Layer L, object Item)> items, string path)
     {
@@ -265,6 +266,11 @@ partial class Module1
                 Box(Turned(t.X, t.Y, t.Rot, t.Mirror ? -t.Str.Length * t.Width : 0, 0, t.Mirror ? 0 : t.Str.Length * t.Width, t.Height));
         }
         SaveCap(path, cap);
+        AList list = b.AList(items[0].L.ToolList);
+        if (items[0].L.Kind == 1 || list == null) return;
+        cap.Num = cap.TCode = list.Apers.Select(a => a.Num).DefaultIfEmpty().Max() + 1;
+        cap.Custom = Path.GetFileNameWithoutExtension(path);
+        list.Apers.Add(cap);
     }
 
     /// <summary>
