@@ -151,8 +151,8 @@ namespace CopperBalance.CadXY
 
 
         /// <summary>
-        /// These lists only ever grow in the code shown, so repeated compares on one instance keep
-        /// adding lines from earlier runs.
+        /// These lists are cleared at the start of each compare, so they only hold lines from the
+        /// latest run.
         /// </summary>
         private ArrayList unmatched_gc_err_strs = new ArrayList();
         private ArrayList unmatched_cad_err_strs = new ArrayList();
@@ -383,6 +383,13 @@ namespace CopperBalance.CadXY
 
             multi_refdes_cnt = 0;
 
+            unmatched_gc_err_strs.Clear();
+            unmatched_cad_err_strs.Clear();
+            centroids_off_err_strs.Clear();
+            angles_off_err_strs.Clear();
+            extra_cad_err_strs.Clear();
+            unmatched_Refdes_err_strs.Clear();
+
             string gc_1p0s, sep;
 
             // In merge mode, every unmatched-part line gets the edit-aborted note, and centroid,
@@ -560,9 +567,8 @@ namespace CopperBalance.CadXY
                         if (is_merge == true)
                         {
                             // Each pass through this block adds exactly one entry and then
-                            // increments multiple_matched_part_cnt. The index therefore points at
-                            // the entry just added only while the list held no entries from an
-                            // earlier call.
+                            // increments multiple_matched_part_cnt. The list is cleared at the
+                            // start of each compare, so the index points at the entry just added.
                             extra_cad_err_strs[multiple_matched_part_cnt] = 
                                 extra_cad_err_strs[multiple_matched_part_cnt]?.ToString() + 
                                 WeldeNor.Gf.PrintfString(new string[] { WeldeNor.Gf.GetStringFromID(IDS_GCB_CAD_STR91), 
@@ -944,16 +950,16 @@ namespace CopperBalance.CadXY
                     long last_time = -1; //ticks
 
                     // This spins until the print process's CPU time stops changing between two
-                    // reads. That is taken as the sign that the print handler has finished with
-                    // the file.
+                    // reads. The code then waits for the print handler process to exit.
                     while (last_time != proc.TotalProcessorTime.Ticks)
                     {
                         last_time = proc.TotalProcessorTime.Ticks;
                     }
+                    proc.WaitForExit();
 
                     // If the process has no window that accepts a close request, it is killed
                     // instead.
-                    if (proc.CloseMainWindow() == false)
+                    if (!proc.HasExited && proc.CloseMainWindow() == false)
                     {
                         proc.Kill();
                     }
