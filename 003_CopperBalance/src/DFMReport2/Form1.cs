@@ -274,14 +274,14 @@ namespace CopperBalance.DFMReport2
                 // newline characters.
                 string[] s2 = s3.Trim().Split('|');
 
-                // Five fields pass this check, but index 5 and index 8 are read below, so a record
-                // needs nine fields to avoid an exception.
+                // Five fields pass this check; fields at index 5 and index 8 are optional and are
+                // left empty when the record is shorter.
                 if (s2.Length > 4)
                 {
                     string sLayer = s2[0];
                     string sLayerNo = s2[2];
                     string sLayerInNetList = s2[4];
-                    string sNetListLayer = s2[5];
+                    string sNetListLayer = s2.Length > 5 ? s2[5] : "";
 
                     DataRow row = DT1.NewRow();
                     row[4] = sLayerNo;
@@ -294,7 +294,7 @@ namespace CopperBalance.DFMReport2
                         row[2] = "file:" + s2[7];
                     }
 
-                    row[3] = s2[8];
+                    row[3] = s2.Length > 8 ? s2[8] : "";
                     row[5] = sLayerInNetList;
                     row[6] = sNetListLayer;
                     DT1.Rows.Add(row);
