@@ -62,7 +62,7 @@ namespace CopperBalance.NorleVik
         {
             // The caller's list object is refilled in place, in grid row order, so the caller sees
             // the edits without a new reference.
-            _pls.Clear();
+            List<GCDBPanel> pls = new List<GCDBPanel>();
 
             // The last grid row is treated as the uncommitted new-entry row and is skipped.
             for (int ri = 0; ri < dataGridView1.Rows.Count - 1; ri++)
@@ -70,22 +70,40 @@ namespace CopperBalance.NorleVik
                 GCDBPanel p = new GCDBPanel();
 
                 DataGridViewRow r = dataGridView1.Rows[ri];
-                // Cell indexes must follow the designer column order: active, name, width, height,
-                // borders, unit, cost, comments.
-                p._bActive = (bool)r.Cells[0].Value;
-                p._sName = r.Cells[1].Value.ToString();
-                p._dWidth = double.Parse(r.Cells[2].Value.ToString());
-                p._dHeight = double.Parse(r.Cells[3].Value.ToString());
-                p._dBorderX = double.Parse(r.Cells[4].Value.ToString());
-                p._dBorderY = double.Parse(r.Cells[5].Value.ToString());
-                p._nUnit = r.Cells[6].Value.ToString();
-                if (r.Cells[7].Value != null)
+                for (int ci = 0; ci <= 6; ci++)
                 {
-                    p._dCost = double.Parse(r.Cells[7].Value.ToString());
+                    if (r.Cells[ci].Value == null)
+                    {
+                        r.ErrorText = "Required value";
+                        DialogResult = DialogResult.None;
+                        return;
+                    }
                 }
-                else
+                try
                 {
-                    p._dCost = 0;
+                    // Cell indexes must follow the designer column order: active, name, width, height,
+                    // borders, unit, cost, comments.
+                    p._bActive = (bool)r.Cells[0].Value;
+                    p._sName = r.Cells[1].Value.ToString();
+                    p._dWidth = double.Parse(r.Cells[2].Value.ToString());
+                    p._dHeight = double.Parse(r.Cells[3].Value.ToString());
+                    p._dBorderX = double.Parse(r.Cells[4].Value.ToString());
+                    p._dBorderY = double.Parse(r.Cells[5].Value.ToString());
+                    p._nUnit = r.Cells[6].Value.ToString();
+                    if (r.Cells[7].Value != null)
+                    {
+                        p._dCost = double.Parse(r.Cells[7].Value.ToString());
+                    }
+                    else
+                    {
+                        p._dCost = 0;
+                    }
+                }
+                catch (FormatException)
+                {
+                    r.ErrorText = "Invalid number";
+                    DialogResult = DialogResult.None;
+                    return;
                 }
                 if (r.Cells[8].Value != null)
                 {
@@ -95,8 +113,10 @@ namespace CopperBalance.NorleVik
                 {
                     p._sComments = "";
                 }
-                _pls.Add(p);
+                pls.Add(p);
             }
+            _pls.Clear();
+            _pls.AddRange(pls);
         }
 
         private void PanelEdit_Load(object sender, EventArgs e)
