@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Globalization;
 using System.Windows.Forms;
 
 namespace CopperBalance.Panelizer
@@ -55,7 +56,20 @@ namespace CopperBalance.Panelizer
         {
             // Clears and refills the caller's list in place, so the caller sees the edits through
             // its own reference. Save also carries DialogResult.OK, so the dialog closes after
-            // this runs.
+            // this runs, unless a required cell is still empty.
+            for (int i = 0; i < dataGridView1.Rows.Count - 1; i++)
+            {
+                DataGridViewRow chk = dataGridView1.Rows[i];
+                for (int c = 0; c <= 6; c++)
+                {
+                    if (chk.Cells[c].Value == null)
+                    {
+                        chk.ErrorText = "Required value";
+                        this.DialogResult = DialogResult.None;
+                        return;
+                    }
+                }
+            }
             _pls.Clear();
             // The last row is the grid's blank new-row placeholder, so it is skipped.
             for (int i = 0; i < dataGridView1.Rows.Count - 1; i++)
@@ -66,14 +80,14 @@ namespace CopperBalance.Panelizer
                 // BorderX, BorderY, Unit, Cost, Comments.
                 pl._bActive = (bool)row.Cells[0].Value;
                 pl._sName = row.Cells[1].Value.ToString();
-                pl._dWidth = double.Parse(row.Cells[2].Value.ToString());
-                pl._dHeight = double.Parse(row.Cells[3].Value.ToString());
-                pl._dBorderX = double.Parse(row.Cells[4].Value.ToString());
-                pl._dBorderY = double.Parse(row.Cells[5].Value.ToString());
+                pl._dWidth = Convert.ToDouble(row.Cells[2].Value, CultureInfo.InvariantCulture);
+                pl._dHeight = Convert.ToDouble(row.Cells[3].Value, CultureInfo.InvariantCulture);
+                pl._dBorderX = Convert.ToDouble(row.Cells[4].Value, CultureInfo.InvariantCulture);
+                pl._dBorderY = Convert.ToDouble(row.Cells[5].Value, CultureInfo.InvariantCulture);
                 pl._nUnit = row.Cells[6].Value.ToString();
                 // An empty cost cell is saved as 0. Together with the load step, any cost of 0 or
                 // less comes back as 0.
-                if (row.Cells[7].Value != null) pl._dCost = double.Parse(row.Cells[7].Value.ToString());
+                if (row.Cells[7].Value != null) pl._dCost = Convert.ToDouble(row.Cells[7].Value, CultureInfo.InvariantCulture);
                 else pl._dCost = 0.0;
                 if (row.Cells[8].Value != null) pl._sComments = (string)row.Cells[8].Value;
                 else pl._sComments = "";
