@@ -132,9 +132,6 @@ namespace WeldeNorHelper.Controls
             // LayerType must be assigned before SavedLgText, whose setter depends on it.
             this.LayerType = LayerType;
             SavedLgText = Layers.Text;
-            // SetupLayers runs before UIElement is assigned from ui, so on a first call with no
-            // earlier UIElement it returns without building anything.
-            SetupLayers();
             if (ui != null)
             {
                 UIElement = ui;
@@ -146,6 +143,10 @@ namespace WeldeNorHelper.Controls
                 // layer.
                 IsLGLayers = c.Name.ToLower().StartsWith("cblg");
             }
+
+            // SetupLayers runs after UIElement is assigned from ui, so a first call builds the
+            // layers.
+            SetupLayers();
 
             // The both-sides value means "keep current", so it never overwrites a side set
             // earlier.
@@ -229,10 +230,11 @@ namespace WeldeNorHelper.Controls
                             IsValid = false;
                     }
 
-                    // This assignment runs last on every checked path, so the CanReConfigure and
-                    // lg.Count branches above do not decide the final IsValid; each extra
-                    // assignment still raises IsValidChangedEvent.
-                    IsValid = isMatch;
+                    // The reconfigurable single-physical-layer path above does not set IsValid,
+                    // so it is taken from the match here; each assignment raises
+                    // IsValidChangedEvent.
+                    if (CanReConfigure && OnlyOnePhysicalLayer)
+                        IsValid = isMatch;
                 }
             }
 
