@@ -80,7 +80,7 @@ namespace WeldeNorHelper.Utilities
             ELayerGroup lgTo = new ELayerGroup(new LayerGroupTokenBuilder(LayerGroupToken.TokSide1).ToStringAND());
             if (lg != null && lg.Count > 0)
             {
-                lg.Edit();
+                lgTo.Edit();
                 var bResolved = lg.Resolve;
                 if (lgTo.Count > 0)
                 {
