@@ -150,6 +150,17 @@ namespace WeldeNorHelper.View
             return;
          }
 
+         if (cbRegEx.IsChecked == true)
+         {
+            try { new Regex(text); }
+            catch (ArgumentException)
+            {
+               UpdateDialogButtons();
+               Gf.RedisplayAllDataWindows();
+               return;
+            }
+         }
+
          if (cbCommentAttribute.IsChecked == true)
          {
             SearchCommentAndMark(lg, text, cbExact.IsChecked==true, cbRegEx.IsChecked==true);
@@ -251,6 +262,7 @@ namespace WeldeNorHelper.View
             foreach (var pad in p.GetPads())
             {
                AcompandPin = pad.GetX2AttributeComponent();
+               ACompPin = "";
                if (pad.GetX2AttributePartPinName(out string part, out string pin))
                {
                   ACompPin = $"{part}.{pin}";
