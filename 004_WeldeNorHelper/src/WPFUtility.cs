@@ -70,12 +70,12 @@ namespace WeldeNorHelper
                         window.Show();
                         tcs.SetResult(null); // the window is created, let the caller continue
                         // Blocks until the dispatcher shuts down; an exception after SetResult
-                        // would make SetException throw, since the task is already complete.
+                        // is not reported through the task, since the task is already complete.
                         Dispatcher.Run();
                     }
                     catch (Exception ex)
                     {
-                        tcs.SetException(ex);
+                        tcs.TrySetException(ex);
                     }
                 });
 
