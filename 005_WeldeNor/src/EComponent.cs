@@ -57,7 +57,7 @@ namespace WeldeNor
 				// Values of zero or below are ignored.
 				if (this.invalidate() && value > 0)
 				{
-					Module1.CompSetPackageIndex(this.m_pComp, (uint)value);
+					Module1.CompSetPackageIndex(this.m_pComp, (uint)(value - 1));
 				}
 				GC.KeepAlive(this);
 			}

@@ -363,8 +363,8 @@ partial class Module1
     /// <summary>The 0-based index of the component's package (the model keeps the 1-based number).</summary>
     internal static unsafe uint CompGetPackageIndex(CGCComponent* comp) => (uint)(Handles.Get<Component>(comp).Package - 1);
 
-    /// <summary>Takes the 1-based package number, as the wrapper's setter passes it.</summary>
-    internal static unsafe void CompSetPackageIndex(CGCComponent* comp, uint num) => Handles.Get<Component>(comp).Package = (int)num;
+    /// <summary>Takes the 0-based index of the package, as CompGetPackageIndex gives it.</summary>
+    internal static unsafe void CompSetPackageIndex(CGCComponent* comp, uint num) => Handles.Get<Component>(comp).Package = (int)num + 1;
 
     internal static unsafe int CompGetType(CGCComponent* comp) => Handles.Get<Component>(comp).Type;
 
