@@ -52,8 +52,7 @@ namespace WeldeNor
         }
 
         /// <summary>
-        /// The native emptiness query runs, but the value returned is the validity result, not that
-        /// query's result.
+        /// Returns the native emptiness query's result; false when the object is invalid.
         /// </summary>
         public virtual unsafe bool IsEmpty
         {
@@ -61,13 +60,14 @@ namespace WeldeNor
             get
             {
                 var valid = invalidate();
+                bool isEmpty = false;
                 if (valid)
                 {
-                    Module1.gpj(m_pSR);
+                    isEmpty = Module1.gpj(m_pSR) == 1;
                 }
 
                 GC.KeepAlive(this);
-                return valid;
+                return isEmpty;
             }
         }
 

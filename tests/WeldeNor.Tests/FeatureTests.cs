@@ -208,6 +208,7 @@ namespace WeldeNor.Tests
             steps.Add(new Step());
 
             EStepAndRepeatList sr = Layer("1").CreateStepAndRepeatList();
+            Assert.False(sr.IsEmpty);
             Assert.True(sr.First());
             Assert.Equal(GCB_STEP_AND_REPEAT_CONDITION.R90, sr.Condition);
             sr.YOffset = 2;
