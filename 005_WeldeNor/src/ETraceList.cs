@@ -182,7 +182,7 @@ namespace WeldeNor
         public unsafe ETraceList(ETraceList tl)
         {
             LineIterator* source = tl.m_pR;
-            LineIterator* iterBuffer = (LineIterator*)Module1.@new(56uL);
+            LineIterator* iterBuffer = (source != null) ? (LineIterator*)Module1.@new(56uL) : (LineIterator*)0;
             bool iterDone = false;
             LineIterator* iterator;
             try
