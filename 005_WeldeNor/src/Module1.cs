@@ -1433,13 +1433,18 @@ partial class Module1
             b = Math.Atan2(ey, ex);
         }
         double num2 = b;
-        // The end angle is lifted by one turn only when it lies below the start angle. Example
+        // The end angle is lifted by one turn when it lies below the start angle, and lowered by
+        // one turn when it lies more than a full turn above it. Example
         // with the centre at the origin: start (1,0) and end (0,1) counter-clockwise give PI/2 - 0
         // = PI/2. The same points clockwise are swapped, so a = PI/2 and b = 0, which gives TWO_PI
         // + 0 - PI/2 = 3PI/2.
         if (b < a)
         {
             num2 = TWO_PI + b;
+        }
+        else if (b - a > TWO_PI)
+        {
+            num2 = b - TWO_PI;
         }
         return num2 - a;
     }
