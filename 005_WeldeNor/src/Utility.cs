@@ -232,6 +232,7 @@ namespace WeldeNor
             if (ptr != null)
             {
                 global::Module1.delete((void*)ptr, 24UL);
+                this.m_pRct = null;
             }
             GC.KeepAlive(this);
         }
@@ -451,7 +452,10 @@ namespace WeldeNor
             {
                 // The bounds are loaded into the caller's buffer. The same pointer is returned so
                 // the call can be used inline.
-                global::Module1.GLABSRECTSLoadRect(this.m_pRct, a);
+                if (this.invalidate())
+                {
+                    global::Module1.GLABSRECTSLoadRect(this.m_pRct, a);
+                }
             }
             finally
             {
