@@ -74,9 +74,9 @@ namespace MilaRen
                 if (invalidate())
                 {
                     // Values of 0 or below are ignored without an error. Positive values are
-                    // passed through as given, without being shifted.
+                    // shifted from 1-based to the native 0-based number.
                     if (value > 0)
-                        m_pComp.SetPackageNumber((uint)value);
+                        m_pComp.SetPackageNumber((uint)(value - 1));
                 }
 
                 System.GC.KeepAlive(this);
