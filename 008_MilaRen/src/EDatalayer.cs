@@ -533,11 +533,11 @@ namespace MilaRen
         public virtual ETraceList CreateBoundedTraceList(ERect rct, bool bMarked)
         {
             ETraceList pTraceList = null;
-            // When the ID check passes the bounded list is built for any layer type, using the
+            // When the ID check passes the bounded list is built for surface layers only, using the
             // given rectangle and marked flag.
-            if (invalidate())
+            if (!invalidate())
             {
-                pTraceList = new ETraceList(m_nId, rct, bMarked);
+                pTraceList = null;
             }
             else
             {
@@ -555,11 +555,11 @@ namespace MilaRen
         public virtual EPadList CreateBoundedPadList(ERect rct, bool bMarked)
         {
             EPadList pPadList = null;
-            // Same rule as the bounded trace list: a valid ID builds the list for the given area
-            // and marked flag.
-            if (invalidate())
+            // Same rule as the bounded trace list: a valid ID on a surface layer builds the list for
+            // the given area and marked flag.
+            if (!invalidate())
             {
-                pPadList = new EPadList(m_nId, rct, bMarked);
+                pPadList = null;
             }
             else
             {
@@ -577,10 +577,10 @@ namespace MilaRen
         public virtual EPartList CreateBoundedPartList(ERect rct, bool bMarked)
         {
             EPartList pPartList = null;
-            // A valid ID builds the part list for the given area without checking the layer type.
-            if (invalidate())
+            // A valid ID builds the part list for the given area only on part layers.
+            if (!invalidate())
             {
-                pPartList = new EPartList(m_nId, rct, bMarked);
+                pPartList = null;
             }
             else
             {
