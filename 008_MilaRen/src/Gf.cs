@@ -659,12 +659,12 @@ namespace MilaRen
         }
 
         /// <summary>
-        /// Native 0 maps to UNDEFINE; native 62 maps to UNDO_LAST_EDIT, which is returned when the
-        /// availability check reports 0 and nothing is undone.
+        /// Native 1 maps to OK, returned when the edit is undone; native 62 maps to UNDO_LAST_EDIT,
+        /// which is returned when the availability check reports 0 and nothing is undone.
         /// </summary>
         public static unsafe PI_ERR UndoLastEdit()
         {
-            int nErr = 0;
+            int nErr = 1;
             if (Module1.hav(Module1.flu()) == 0)
                 nErr = 62;
             else
