@@ -936,13 +936,14 @@ namespace MilaRen
         {
             get
             {
+                bool result = false;
                 bool flag = this.invalidate();
                 if (flag)
                 {
-                    Module1.gqa(this.m_pSR);
+                    result = Module1.gqa(this.m_pSR) != 0;
                 }
                 GC.KeepAlive(this);
-                return flag;
+                return result;
             }
         }
 
