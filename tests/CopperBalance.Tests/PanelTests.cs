@@ -232,6 +232,22 @@ namespace CopperBalance.Tests
                 Assert.True(b[0] >= 0.5 - 1e-3 && b[1] >= 0.5 - 1e-3 && b[2] <= 17.5 + 1e-3 && b[3] <= 23.5 + 1e-3, "a board lies in the panel's border");
         }
 
+        [Fact]
+        public void APanelSizeThatIsNoNumberKeepsThePanelListAndTheDialogOpen()
+        {
+            var panels = new List<GCDBPanel> { new GCDBPanel { _bActive = true, _sName = "Panel1", _dWidth = 12, _dHeight = 18, _dBorderX = 0.5, _dBorderY = 0.5, _nUnit = "inch" } };
+            bool open = false;
+            Assert.True(Ui.Run(() => new PanelEdit(panels).ShowDialog(), Ui.On<PanelEdit>(f =>
+            {
+                Ui.Get<DataGridView>(f, "dataGridView1").Rows[0].Cells[2].Value = ".";   // the key filter lets a lone point through
+                Ui.Click(f, "btSave");
+                open = f.Visible && f.DialogResult == DialogResult.None;
+                Ui.Click(f, "btCancel");
+            })));
+            Assert.True(open);
+            Assert.Equal(12, Assert.Single(panels)._dWidth);
+        }
+
         static GCDBBoard BoardOf(double w, double h) => new GCDBBoard { _dW = w, _dH = h };
 
         [Fact]

@@ -56,7 +56,8 @@ namespace CopperBalance.Panelizer
         {
             // Clears and refills the caller's list in place, so the caller sees the edits through
             // its own reference. Save also carries DialogResult.OK, so the dialog closes after
-            // this runs, unless a required cell is still empty.
+            // this runs, unless a required cell is still empty or a number does not parse; the
+            // list is then left as it was.
             for (int i = 0; i < dataGridView1.Rows.Count - 1; i++)
             {
                 DataGridViewRow chk = dataGridView1.Rows[i];
@@ -70,7 +71,7 @@ namespace CopperBalance.Panelizer
                     }
                 }
             }
-            _pls.Clear();
+            List<GCDBPanel> pls = new List<GCDBPanel>();
             // The last row is the grid's blank new-row placeholder, so it is skipped.
             for (int i = 0; i < dataGridView1.Rows.Count - 1; i++)
             {
@@ -80,19 +81,30 @@ namespace CopperBalance.Panelizer
                 // BorderX, BorderY, Unit, Cost, Comments.
                 pl._bActive = (bool)row.Cells[0].Value;
                 pl._sName = row.Cells[1].Value.ToString();
-                pl._dWidth = Convert.ToDouble(row.Cells[2].Value, CultureInfo.InvariantCulture);
-                pl._dHeight = Convert.ToDouble(row.Cells[3].Value, CultureInfo.InvariantCulture);
-                pl._dBorderX = Convert.ToDouble(row.Cells[4].Value, CultureInfo.InvariantCulture);
-                pl._dBorderY = Convert.ToDouble(row.Cells[5].Value, CultureInfo.InvariantCulture);
-                pl._nUnit = row.Cells[6].Value.ToString();
-                // An empty cost cell is saved as 0. Together with the load step, any cost of 0 or
-                // less comes back as 0.
-                if (row.Cells[7].Value != null) pl._dCost = Convert.ToDouble(row.Cells[7].Value, CultureInfo.InvariantCulture);
-                else pl._dCost = 0.0;
+                try
+                {
+                    pl._dWidth = Convert.ToDouble(row.Cells[2].Value, CultureInfo.InvariantCulture);
+                    pl._dHeight = Convert.ToDouble(row.Cells[3].Value, CultureInfo.InvariantCulture);
+                    pl._dBorderX = Convert.ToDouble(row.Cells[4].Value, CultureInfo.InvariantCulture);
+                    pl._dBorderY = Convert.ToDouble(row.Cells[5].Value, CultureInfo.InvariantCulture);
+                    pl._nUnit = row.Cells[6].Value.ToString();
+                    // An empty cost cell is saved as 0. Together with the load step, any cost of 0 or
+                    // less comes back as 0.
+                    if (row.Cells[7].Value != null) pl._dCost = Convert.ToDouble(row.Cells[7].Value, CultureInfo.InvariantCulture);
+                    else pl._dCost = 0.0;
+                }
+                catch (FormatException)
+                {
+                    row.ErrorText = "Invalid number";
+                    this.DialogResult = DialogResult.None;
+                    return;
+                }
                 if (row.Cells[8].Value != null) pl._sComments = (string)row.Cells[8].Value;
                 else pl._sComments = "";
-                _pls.Add(pl);
+                pls.Add(pl);
             }
+            _pls.Clear();
+            _pls.AddRange(pls);
         }
 
 
