@@ -1,6 +1,7 @@
 using GCPlugin;
 using System;
 using System.Collections.Generic;
+using System.Globalization;
 using System.Windows.Forms;
 
 namespace CopperBalance.NorleVik
@@ -85,14 +86,14 @@ namespace CopperBalance.NorleVik
                     // borders, unit, cost, comments.
                     p._bActive = (bool)r.Cells[0].Value;
                     p._sName = r.Cells[1].Value.ToString();
-                    p._dWidth = double.Parse(r.Cells[2].Value.ToString());
-                    p._dHeight = double.Parse(r.Cells[3].Value.ToString());
-                    p._dBorderX = double.Parse(r.Cells[4].Value.ToString());
-                    p._dBorderY = double.Parse(r.Cells[5].Value.ToString());
+                    p._dWidth = Convert.ToDouble(r.Cells[2].Value, CultureInfo.InvariantCulture);
+                    p._dHeight = Convert.ToDouble(r.Cells[3].Value, CultureInfo.InvariantCulture);
+                    p._dBorderX = Convert.ToDouble(r.Cells[4].Value, CultureInfo.InvariantCulture);
+                    p._dBorderY = Convert.ToDouble(r.Cells[5].Value, CultureInfo.InvariantCulture);
                     p._nUnit = r.Cells[6].Value.ToString();
                     if (r.Cells[7].Value != null)
                     {
-                        p._dCost = double.Parse(r.Cells[7].Value.ToString());
+                        p._dCost = Convert.ToDouble(r.Cells[7].Value, CultureInfo.InvariantCulture);
                     }
                     else
                     {
