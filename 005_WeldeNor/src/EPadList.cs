@@ -165,7 +165,7 @@ namespace WeldeNor
         public unsafe EPadList(EPadList pl)
         {
             PadIterator* source = pl.m_pR;
-            PadIterator* iterBuffer = (PadIterator*)Module1.@new(56uL);
+            PadIterator* iterBuffer = (source != null) ? (PadIterator*)Module1.@new(56uL) : (PadIterator*)0;
             bool iterDone = false;
             PadIterator* iterator;
             try

@@ -155,7 +155,7 @@ namespace WeldeNor
             PartIterator* ptr = default;
             try
             {
-                ptr = (PartIterator*)Module1.@new(56ul);
+                ptr = (pSrcIterator != null) ? (PartIterator*)Module1.@new(56ul) : null;
                 if (ptr != null)
                     m_pR = Module1.grq(ptr, pSrcIterator);
                 else
