@@ -458,9 +458,8 @@ namespace WeldeNor
         /// </summary>
         public static PI_ERR UndoLastEdit()
         {
-            // This stays 0 when an undo is available and carried out, so the success path returns
-            // PlugInErrVal(0).
-            int nErr = 0;
+            // This stays 1 (OK) when an undo is available and carried out.
+            int nErr = 1;
             // Undo is only attempted when the editor reports one available. Otherwise
             // UNDO_LAST_EDIT (62) is returned and nothing is called.
             if (gutl_gcb_undo_available(gutl_gcb_get_my_gcb()) == 0)

@@ -97,7 +97,7 @@ namespace WeldeNor.Tests
             Assert.NotEmpty(vents);
             Assert.All(vents, p => Assert.True(p.X < -0.1 || p.X > 4.1 || p.Y < -0.1 || p.Y > 3.1));
 
-            Gf.UndoLastEdit();
+            Assert.Equal(PI_ERR.OK, Gf.UndoLastEdit());
             Assert.Single(board.Layer(2).Pads);
         }
     }
