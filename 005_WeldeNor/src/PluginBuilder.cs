@@ -128,7 +128,7 @@ namespace WeldeNor
             }
             System.Reflection.Assembly a = default(System.Reflection.Assembly);
             if (System.String.IsNullOrWhiteSpace(msdllpath)) {
-                a = System.Reflection.Assembly.GetExecutingAssembly();
+                a = System.Reflection.Assembly.LoadFile(dllPath);
             }
             else {
                 a = System.Reflection.Assembly.LoadFile(dllPath);
