@@ -77,12 +77,12 @@ namespace WeldeNorHelper.Utilities
         /// </summary>
         private void CopyTo(ref ELayerGroup lg)
         {
-            ELayerGroup lgTo = new ELayerGroup(new LayerGroupTokenBuilder(LayerGroupToken.TokSide1).ToStringAND());
+            ELayerGroup lgSide1 = new ELayerGroup(new LayerGroupTokenBuilder(LayerGroupToken.TokSide1).ToStringAND());
             if (lg != null && lg.Count > 0)
             {
-                lgTo.Edit();
+                lgSide1.Edit();
                 var bResolved = lg.Resolve;
-                if (lgTo.Count > 0)
+                if (lgSide1.Count > 0)
                 {
                     Gf.CopyToBuffer();
                     Gf.InsertBufferTo(lg.Text, true, new EDistance(0), new EDistance(0), false, true, true);
