@@ -368,7 +368,7 @@ Public Class CLSMain_BelbeRix
                     If i0 = False Then
                         padlist.x += dTextLen
                     End If
-                    padlist.y = rctsize.yMin - Dlg.LCornerDist + 2
+                    padlist.y = rctsize.yMin + Dlg.LCornerDist + 2
                 End If
                 ' Unmarking each pad once it is placed keeps later marked-set operations from
                 ' moving it again.
