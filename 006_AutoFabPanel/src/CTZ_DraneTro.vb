@@ -270,11 +270,19 @@ Public Class CTZ_DraneTro
                         Next
 
                         dl.EditStatus = GCB_LAYER_EDIT_STATUS.GCB_DONTCARE
-                    ' LtnLb5Index and eliassAperNum are set only in the PNL-COMP case. Data layers
-                    ' are walked from the highest index down, so unless PNL-COMP came earlier in
-                    ' this call they are still 0.
+                    ' LtnLb5Index and eliassAperNum are set in the PNL-COMP case. Data layers are
+                    ' walked from the highest index down, so when PNL-PIN is met first they are
+                    ' added here.
                     Case "PNL-PIN"
                         dl.EditStatus = GCB_LAYER_EDIT_STATUS.GCB_WORKANDDONTCARE
+                        If LtnLb5Index = 0 Then
+                            aper.AddAper(aper.NApers)
+                            aper(aper.NApers).SetNonCustom(GCB_APER_TYPE.GCB_RECT, minval, 20)
+                            LtnLb5Index = aper.NApers
+                            aper.AddAper(aper.NApers)
+                            aper(aper.NApers).SetNonCustom(GCB_APER_TYPE.GCB_RECT, 20, minval)
+                            eliassAperNum = aper.NApers
+                        End If
                         ' This uses the same mapping as PNL-COMP with the smaller pair, each 10
                         ' less in both sizes. With minval 8 the pin pads are 8 by 20 against 18 by
                         ' 30.
@@ -331,10 +339,9 @@ Public Class CTZ_DraneTro
             myST = New Struct_GumLoc
             myST.side = "Left_Down1"
             myST.locX = rctxmin.Value - edgeCoor
-            ' This divides rctymax itself, not the panel height, so the offset is a 6.5th of the
-            ' height only when rctymin is 0. With y 0..650 the pads sit at 100 and 143, and the Up
-            ' pair below at 550 and 507.
-            ycoor = rctymin.Value + rctymax.Value / Denominator
+            ' This divides the panel height, so the offset is a 6.5th of the height. With y 0..650
+            ' the pads sit at 100 and 143, and the Up pair below at 550 and 507.
+            ycoor = rctymin.Value + (rctymax.Value - rctymin.Value) / Denominator
             myST.locY = ycoor
             STLst.Add(myST)
             myST = New Struct_GumLoc
@@ -361,7 +368,7 @@ Public Class CTZ_DraneTro
             myST = New Struct_GumLoc
             myST.side = "Left_Up1"
             myST.locX = rctxmin.Value - edgeCoor
-            ycoor = rctymax.Value - rctymax.Value / Denominator
+            ycoor = rctymax.Value - (rctymax.Value - rctymin.Value) / Denominator
             myST.locY = ycoor
             STLst.Add(myST)
             myST = New Struct_GumLoc
@@ -386,8 +393,8 @@ Public Class CTZ_DraneTro
             '類比左（TOP）Down
             myST = New Struct_GumLoc
             myST.side = "Down1"
-            ' This scales rctxmax, not the width. With x 0..300 the two pairs fall at 99 and 201.
-            xCoor = rctxmin.Value + rctxmax.Value * Denominator_h
+            ' This scales the panel width. With x 0..300 the two pairs fall at 99 and 201.
+            xCoor = rctxmin.Value + (rctxmax.Value - rctxmin.Value) * Denominator_h
             myST.locX = xCoor
             myST.locY = rctymin.Value - edgeCoory
             STLst.Add(myST)
@@ -401,7 +408,7 @@ Public Class CTZ_DraneTro
             '類比右（TOP）Down
             myST = New Struct_GumLoc
             myST.side = "Down2"
-            LrxCoor = rctxmax.Value - rctxmax.Value * Denominator_h
+            LrxCoor = rctxmax.Value - (rctxmax.Value - rctxmin.Value) * Denominator_h
             myST.locX = LrxCoor
             myST.locY = rctymin.Value - edgeCoory
             STLst.Add(myST)
@@ -417,9 +424,9 @@ Public Class CTZ_DraneTro
             'LeftDown
             myST = New Struct_GumLoc
             myST.side = "Down_Left1"
-            ' The same scaling of rctxmax applies here. With x 0..650 the left pair sits at 100
+            ' The same scaling of the panel width applies here. With x 0..650 the left pair sits at 100
             ' and 143 and the right pair at 550 and 507.
-            xCoor = rctxmin.Value + rctxmax.Value / Denominator
+            xCoor = rctxmin.Value + (rctxmax.Value - rctxmin.Value) / Denominator
             ycoor = rctymin.Value - edgeCoory
 
             myST.locX = xCoor
@@ -450,7 +457,7 @@ Public Class CTZ_DraneTro
             'Right Down
             myST = New Struct_GumLoc
             myST.side = "Down_Right1"
-            xCoor = rctxmax.Value - rctxmax.Value / Denominator
+            xCoor = rctxmax.Value - (rctxmax.Value - rctxmin.Value) / Denominator
 
             ycoor = rctymin.Value - edgeCoory
 
@@ -482,7 +489,7 @@ Public Class CTZ_DraneTro
             myST = New Struct_GumLoc
             myST.side = "Left1"
             ' With y 0..300 the side pads fall at 99 and 201.
-            ycoor = rctymin.Value + rctymax.Value * Denominator_h
+            ycoor = rctymin.Value + (rctymax.Value - rctymin.Value) * Denominator_h
             myST.locX = rctxmin.Value - edgeCoor
             myST.locY = ycoor
             STLst.Add(myST)
@@ -497,7 +504,7 @@ Public Class CTZ_DraneTro
             '類比右（TOP）Down
             myST = New Struct_GumLoc
             myST.side = "Left2"
-            ycoor = rctymax.Value - rctymax.Value * Denominator_h
+            ycoor = rctymax.Value - (rctymax.Value - rctymin.Value) * Denominator_h
             myST.locX = rctxmin.Value - edgeCoor
             myST.locY = ycoor
             STLst.Add(myST)
