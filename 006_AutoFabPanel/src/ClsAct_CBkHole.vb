@@ -137,7 +137,8 @@ Public Class ClsAct_CBkHole
             Case 8 'left
                 y.Value = -DistPanel
                 If bleftright Then
-                    x.Value = 0.0 + PinSize + DistPin * (count + 2 - 1) + ddist.Value
+                    npads = count + CountLeftDown
+                    x.Value = 0.0 + PinSize + DistPin * (npads - 1) + ddist.Value + pdist
                 Else
                     x.Value = 0.0
                 End If
