@@ -324,7 +324,7 @@ Public Class ClsAct_CreateFont2
                 dlfnt.CreateText(rvalue, fpt.x, fpt.y, fheight, angle, False, ttp, False, _
                         New EDistance(12.0#), lthick, 1.0#)
 
-                If pl.Side = GCB_PHYSLAYER_SIDE.GCB_PLS_TOP Then '只要是內層都需要鏡射
+                If pl.Side = GCB_PHYSLAYER_SIDE.GCB_PLS_TOP AndAlso pl.LayerType = GCB_PHYSLAYER_TYPE.GCB_PLT_ELECTRICAL Then '只要是內層都需要鏡射
                     ' Only every second top electrical layer is mirrored, so the 2nd, 4th and so
                     ' on read reversed. Bottom layers are always mirrored.
                     If invsidecount Mod 2 = 0 Then '都是雙數才需鏡射
