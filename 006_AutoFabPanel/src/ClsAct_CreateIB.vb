@@ -126,7 +126,7 @@ Public Class ClsAct_CreateIB
         Else
 
             i = DLGV_PinMain.count + DLGV_PinMain.CountLeftDown
-            fyy.Value = 0 + (DLGV_PinMain.PinSize + DLGV_PinMain.DistPin * (i - 1)) + dblD * 0.3
+            fyy.Value = 0 + (DLGV_PinMain.PinSize + DLGV_PinMain.DistPin * (i - 1)) + dblD * 0.3 + dPinOffset
             fxx.Value = 0 - (DLGV_PinMain.DistPanel)
             dl.CreatePad(fxx, fyy, 0)
             'from click down
