@@ -443,6 +443,7 @@ Public Class ClsAct_CreateInnHole
 
         Ng_BotDrill.Text = _slg
         edlay = Ng_BotDrill.Item(1)
+        Dim sprefix As String = If(LCase(_slayertype) = "out", "out", "inn")
 
         epadl = edlay.CreatePadList
 
@@ -454,19 +455,19 @@ Public Class ClsAct_CreateInnHole
                 'up
                 If epadl.y > DLGV_JobInfo.py.Value Then
                     iup = iup + 1
-                    epadl.SetPointUserAttribute("AUTOPANEL", "inn_up" & iup)
+                    epadl.SetPointUserAttribute("AUTOPANEL", sprefix & "_up" & iup)
 
                 ElseIf epadl.x < 0 Then
                     ileft = ileft + 1
-                    epadl.SetPointUserAttribute("AUTOPANEL", "inn_left" & ileft)
+                    epadl.SetPointUserAttribute("AUTOPANEL", sprefix & "_left" & ileft)
 
                 ElseIf epadl.y < 0 Then
                     idown = idown + 1
-                    epadl.SetPointUserAttribute("AUTOPANEL", "inn_down" & idown)
+                    epadl.SetPointUserAttribute("AUTOPANEL", sprefix & "_down" & idown)
 
                 ElseIf epadl.x > DLGV_JobInfo.px.Value Then
                     ight = ight + 1
-                    epadl.SetPointUserAttribute("AUTOPANEL", "inn_right" & ight)
+                    epadl.SetPointUserAttribute("AUTOPANEL", sprefix & "_right" & ight)
 
                 End If
             End If
