@@ -270,6 +270,15 @@ Public Class ClsAct_CreateJobNo
                     GCBUNITS = DLGV_BarOut.unit
                     dMargin.Value = DLGV_BarOut.margin
             End Select
+        Else
+            Select Case LCase(slayertype)
+                Case "map", "inn"
+                    GCBUNITS = DLGV_BarInn.unit
+                    dMargin.Value = DLGV_BarInn.margin
+                Case "out", "mask", "silk", "sai"
+                    GCBUNITS = DLGV_BarOut.unit
+                    dMargin.Value = DLGV_BarOut.margin
+            End Select
         End If
 
         ' Scratch layer sharing tool list aL. Text is built here at the origin only to measure its
