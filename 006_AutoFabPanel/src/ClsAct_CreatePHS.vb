@@ -140,6 +140,12 @@ Public Class ClsAct_CreatePHS
                         rack.Item(rack.NDrills).Feed = holeDiam
                         rack.Sort()
                         result = rack.NDrills
+                        For i = 1 To rack.NDrills
+                            If rack.Item(i).Diam.Value = dlgvalue.HoleSize Then
+                                result = i
+                                Exit For
+                            End If
+                        Next
                     End If
 
 
