@@ -181,10 +181,12 @@ Public Class ClsAct_CreatePin
                     If _bupdown Then
                         koffpoint = GetCreatePoint(i, PinLoc.DownSide_Left, binner)
                         sDL.CreatePad(koffpoint.x, koffpoint.y, 0)
+                        If Not _bforview Then Assignatb(True)
                     End If
                     If _bleftright Then
                         koffpoint = GetCreatePoint(i, PinLoc.LeftSide_Down, binner)
                         sDL.CreatePad(koffpoint.x, koffpoint.y, 0)
+                        If Not _bforview Then Assignatb(False)
                     End If
                 Next
             End If
@@ -432,7 +434,7 @@ Public Class ClsAct_CreatePin
                         Else
                             Select Case m
                                 Case PinType.Round
-                                    Globals.GCBUNITS = _iunit
+                                    Globals.GCBUNITS = im
                                     kalist(kalist.NApers).SetNonCustom(GCB_APER_TYPE.gcbAPR_SQUARE, dsize, dsize)
                                 Case PinType.SquareRound
                                     Globals.GCBUNITS = im
