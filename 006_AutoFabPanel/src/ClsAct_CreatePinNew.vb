@@ -281,6 +281,9 @@ Public Class ClsAct_CreatePinNew
                     pt = GetCreatePoint(i, 1, bLast)
                     DL.PadAperNum = iaperno
                     DL.CreatePad(pt.x, pt.y, 0)
+                    If _bforview = False Then
+                        Assignatb(True)
+                    End If
 
                 End If
 
@@ -295,6 +298,9 @@ Public Class ClsAct_CreatePinNew
                     End If
 
                     DL.CreatePad(pt.x, pt.y, 0)
+                    If _bforview = False Then
+                        Assignatb(False)
+                    End If
                 End If
 
             Next
@@ -535,6 +541,7 @@ Public Class ClsAct_CreatePinNew
             Case GCB_PHYSLAYER_TYPE.BOTTOM_LAYER
                 Globals.GCBUNITS = _iunit
                 If DL.Polarity = GCB_LAYER_POLARITY.NEGATIVE Then
+                    tmp_al.AddAper(tmp_al.NApers)
                     Select Case DLGV_PinMask.type
                         Case 0
                             tmp_al.Aper(tmp_al.NApers).SetNonCustom(GCB_APER_TYPE.OCTAGON, _pinsize.Value + _pinsize.Value * 0.2, _pinsize.Value)
@@ -549,11 +556,13 @@ Public Class ClsAct_CreatePinNew
                     If DLGV_BarMask.mode = 0 Then
                         Select Case DLGV_PinMask.type
                             Case 2
+                                tmp_al.AddAper(tmp_al.NApers)
                                 tmp_al.Aper(tmp_al.NApers).SetNonCustom(GCB_APER_TYPE.OCTAGON, _pinsize.Value + _pinsize.Value * 0.2, _pinsize.Value)
                             Case Else
                                 bMap = True
                         End Select
                     Else
+                        tmp_al.AddAper(tmp_al.NApers)
                         If DLGV_PinMask.type = 0 Or DLGV_PinMask.type = 2 Then
                             tmp_al.Aper(tmp_al.NApers).SetNonCustom(GCB_APER_TYPE.OCTAGON, _pinsize.Value + _pinsize.Value * 0.2, _pinsize.Value)
                         Else
