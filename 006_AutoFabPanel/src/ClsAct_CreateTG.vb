@@ -123,6 +123,9 @@ Public Class ClsAct_CreateTG
                                     rk(j).IsPlated = False
                                     rk(j).Spindle = 18  'h
                                     rk(j).Feed = dnew8
+                                    For no As Integer = 1 To itmax
+                                        itno(no) = j
+                                    Next
                                     Exit For                                    '已加入此孔徑,退出迴圈
                                 End If
                             Next
