@@ -328,12 +328,13 @@ Public Class ClsAct_ManualItemCreation
     End Sub
 
     ''' <summary>
-    ''' Sets the item's column to -1 in xcustom_runitem for the row whose pname matches. There is no
-    ''' Try here, so a failed update stops the whole creation before SaveManualItem runs and before
+    ''' Sets the item's column to -1 in xcustom_runitem for the row whose pname matches. No error is
+    ''' caught here, so a failed update stops the whole creation before SaveManualItem runs and before
     ''' the item is drawn.
     ''' </summary>
     Private Sub SaveItem2CustomTable(ByRef cn As OleDb.OleDbConnection, ByRef scolname As String, ByRef srcname As String, ByRef sitemname As String)
         Dim act As New ClsDBAct_SaveRC
+        Try
         Using cmd As New OleDb.OleDbCommand
             cmd.Connection = cn
             ' A column name cannot be a parameter, so it is joined into the SQL text. Every caller
@@ -346,7 +347,9 @@ Public Class ClsAct_ManualItemCreation
             cmd.ExecuteNonQuery()
         End Using
         act.SaveManualItem(True, sitemname, srcname, _ictpadno)
-        act.Dispose()
+        Finally
+            act.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
