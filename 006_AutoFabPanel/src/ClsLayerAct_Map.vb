@@ -36,10 +36,10 @@ Public Class ClsLayerAct_Map
         ' inner layer when it has INN or TG. Both go in at data layer position 1.
         For i = 1 To eh.NLayers
             If UCase(eh.Item(i).Name) = "DRL-PNL" Then
-                _ipnl = CreatePnlLayer(pl, ial)
+                If _ipnl = 0 Then _ipnl = CreatePnlLayer(pl, ial)
             ElseIf UCase(eh.Item(i).Name) = "INN" Or _
                    UCase(eh.Item(i).Name) = "TG" Then
-                _iinn = createinnlayer(pl, ial)
+                If _iinn = 0 Then _iinn = createinnlayer(pl, ial)
             End If
         Next
         Dim tool As WeldeNor.ETool
