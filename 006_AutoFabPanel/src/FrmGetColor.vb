@@ -7,7 +7,7 @@ Imports System.IO
 ''' </summary>
 Public Class FrmGetColor
     Private _path As String = ""
-    Private _bEng As Boolean
+    Private _bEng As Boolean = MDL_IsEngLang()
 
     ' writeonly property 
     Public WriteOnly Property IsEngLang() As Boolean
@@ -40,7 +40,7 @@ Public Class FrmGetColor
         Me.Left = 120
         Me.Top = MDL_GetScreenCenterY(Me)
 
-        If MDL_IsEngLang() Then
+        If _bEng Then
             Me.Text = "Select Color"
 
             ' use color setting file
