@@ -75,7 +75,7 @@ Public Class FrmMain_BelbeRix
     End Function
 
     ''' <summary>
-    ''' CDbl throws if the text isn't numeric. btnrun only checks that it isn't empty.
+    ''' CDbl throws if the text isn't numeric. btnrun only closes OK when it is numeric.
     ''' </summary>
     Public Function GetValue_LcornerDist() As Double
         Return CDbl(txtlcorner_dist.Text)
@@ -205,6 +205,12 @@ Public Class FrmMain_BelbeRix
             MsgBox("請輸入「L角距離」!", MsgBoxStyle.Information, "訊息")
             Exit Sub
         End If
+        Try
+            Dim dlcorner As Double = CDbl(txtlcorner_dist.Text)
+        Catch ex As Exception
+            MsgBox("無效的「L角距離」!", MsgBoxStyle.Exclamation, "訊息")
+            Exit Sub
+        End Try
         If chksignal.Checked = False And chkmask.Checked = False And _
            chksilktop.Checked = False And chksilkbot.Checked = False Then
             MsgBox("尚未選擇任一個執行圖層 !", MsgBoxStyle.Information, "訊息")
