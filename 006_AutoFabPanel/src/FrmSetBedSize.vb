@@ -161,36 +161,36 @@ Public Class FrmSetBedSize
         If dropunit.SelectedIndex <> _iunit Then
             Try
 
-                ' Empty boxes are skipped so they stay empty instead of failing in CDbl.
-                If txtbx1.Text <> "" Then
+                ' Empty or non-numeric boxes are skipped so they stay as they are instead of failing in CDbl.
+                If IsNumeric(txtbx1.Text) Then
                     txtbx1.Text = Gf.ConvertUnits(CDbl(txtbx1.Text), _iunit, dropunit.SelectedIndex)
                 End If
 
-                If txtby1.Text <> "" Then
+                If IsNumeric(txtby1.Text) Then
                     txtby1.Text = Gf.ConvertUnits(CDbl(txtby1.Text), _iunit, dropunit.SelectedIndex)
                 End If
 
-                If txtbx2.Text <> "" Then
+                If IsNumeric(txtbx2.Text) Then
                     txtbx2.Text = Gf.ConvertUnits(CDbl(txtbx2.Text), _iunit, dropunit.SelectedIndex)
                 End If
 
-                If txtby2.Text <> "" Then
+                If IsNumeric(txtby2.Text) Then
                     txtby2.Text = Gf.ConvertUnits(CDbl(txtby2.Text), _iunit, dropunit.SelectedIndex)
                 End If
 
-                If txtbx4.Text <> "" Then
+                If IsNumeric(txtbx4.Text) Then
                     txtbx4.Text = Gf.ConvertUnits(CDbl(txtbx4.Text), _iunit, dropunit.SelectedIndex)
                 End If
 
-                If txtby4.Text <> "" Then
+                If IsNumeric(txtby4.Text) Then
                     txtby4.Text = Gf.ConvertUnits(CDbl(txtby4.Text), _iunit, dropunit.SelectedIndex)
                 End If
 
-                If txtbx6.Text <> "" Then
+                If IsNumeric(txtbx6.Text) Then
                     txtbx6.Text = Gf.ConvertUnits(CDbl(txtbx6.Text), _iunit, dropunit.SelectedIndex)
                 End If
 
-                If txtby6.Text <> "" Then
+                If IsNumeric(txtby6.Text) Then
                     txtby6.Text = Gf.ConvertUnits(CDbl(txtby6.Text), _iunit, dropunit.SelectedIndex)
                 End If
 
@@ -372,7 +372,7 @@ L1:
                 Try
                     dbcmd.ExecuteNonQuery()
                 Catch ex As Exception
-
+                    MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Warning")
                 End Try
 
             End Using
