@@ -33,6 +33,7 @@ Public Class FrmSetJob
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
+        _bEng = beng
         If beng Then
             ' With en-US, the numbers that CDbl and CStr read and write use "." as the decimal
             ' separator. That matters because the sizes go into SQL as text.
@@ -639,6 +640,7 @@ Public Class FrmSetJob
             txtby.Text = dpy + dby
         End If
         bfrmsetbedsize.Close()
+        bfrmsetbedsize.Dispose()
 
     End Sub
     Private Sub txtoname_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtoname.LostFocus
@@ -742,21 +744,28 @@ Public Class FrmSetJob
         ' This skips the conversion when the index has not changed, including when the unit is set
         ' back to the unit already in use.
         If dropunit.SelectedIndex = _iunit Then Exit Sub
+        Dim spx As String = txtpx.Text, spy As String = txtpy.Text
+        Dim sbx As String = txtbx.Text, sby As String = txtby.Text
         Try
-            If txtpx.Text <> "" Then
-                txtpx.Text = Gf.ConvertUnits(CDbl(txtpx.Text), _iunit, dropunit.SelectedIndex)
+            If spx <> "" Then
+                spx = Gf.ConvertUnits(CDbl(spx), _iunit, dropunit.SelectedIndex)
             End If
-            If txtpy.Text <> "" Then
-                txtpy.Text = Gf.ConvertUnits(CDbl(txtpy.Text), _iunit, dropunit.SelectedIndex)
+            If spy <> "" Then
+                spy = Gf.ConvertUnits(CDbl(spy), _iunit, dropunit.SelectedIndex)
             End If
-            If txtbx.Text <> "" Then
-                txtbx.Text = Gf.ConvertUnits(CDbl(txtbx.Text), _iunit, dropunit.SelectedIndex)
+            If sbx <> "" Then
+                sbx = Gf.ConvertUnits(CDbl(sbx), _iunit, dropunit.SelectedIndex)
             End If
-            If txtby.Text <> "" Then
-                txtby.Text = Gf.ConvertUnits(CDbl(txtby.Text), _iunit, dropunit.SelectedIndex)
+            If sby <> "" Then
+                sby = Gf.ConvertUnits(CDbl(sby), _iunit, dropunit.SelectedIndex)
             End If
+            txtpx.Text = spx
+            txtpy.Text = spy
+            txtbx.Text = sbx
+            txtby.Text = sby
         Catch ex As Exception
-
+            dropunit.SelectedIndex = _iunit
+            Exit Sub
         End Try
 
         ' _iunit and GCBUNITS move to the new unit, so the next change converts from it.
