@@ -272,7 +272,7 @@ Public Class Frm_GetCustomRecord
         Dim ScriptTool As New Cls_ScriptTools
 
         If lstrcname.Text = "" Then
-            MsgBox(MDL_GetProgramString(CLS_Strings.dlg_customrc_notselectrecord & " !"), MsgBoxStyle.Exclamation, "Warning")
+            MsgBox(MDL_GetProgramString(CLS_Strings.dlg_customrc_notselectrecord) & " !", MsgBoxStyle.Exclamation, "Warning")
             Exit Sub
         End If
 
@@ -528,7 +528,9 @@ Public Class Frm_GetCustomRecord
 
                 End Select
             Catch ex As Exception
-
+                MsgBox(MDL_GetProgramString(CLS_Strings.dlg_customrc_delrecorderr) & vbLf _
+                    & "Message : " & ex.Message, MsgBoxStyle.Critical, "message")
+                Exit Sub
             End Try
         End Using
         ' Cleared so ListRecordFunctions does not skip the reload for the same setup name.
