@@ -24,20 +24,20 @@ Public Class Frm_SetBar_INN
             Me.dropunit.Location = New System.Drawing.Point(Me.lblunit.Location.X + Me.lblunit.Size.Width + sglbuf, Me.dropunit.Location.Y)
 
             Me.lblkeepout.Text = MdlMain.MDL_GetProgramString("str_setbar_keepoutdist")
-            Me.txtkeepout.Location = New System.Drawing.Point(Me.lblkeepout.Location.X + Me.lblkeepout.Text.Length + sglbuf, Me.txtkeepout.Location.Y)
+            Me.txtkeepout.Location = New System.Drawing.Point(Me.lblkeepout.Location.X + Me.lblkeepout.Size.Width + sglbuf, Me.txtkeepout.Location.Y)
             Me.lbledge.Text = MdlMain.MDL_GetProgramString("str_setbar_margindist")
-            Me.txtedge.Location = New System.Drawing.Point(Me.txtedge.Location.X + Me.txtedge.Text.Length + sglbuf, Me.txtedge.Location.Y)
+            Me.txtedge.Location = New System.Drawing.Point(Me.lbledge.Location.X + Me.lbledge.Size.Width + sglbuf, Me.txtedge.Location.Y)
 
             Me.lblventmode.Text = MdlMain.MDL_GetProgramString("str_setbar_ventmode")
             Me.optventmode_dot.Text = MdlMain.MDL_GetProgramString("str_setbar_ventmode_dot")
             Me.optventmode_star.Text = MdlMain.MDL_GetProgramString("str_setbar_ventmode_stbust")
-            Me.optventmode_dot.Location = New System.Drawing.Point(Me.lblventmode.Location.X + Me.lblventmode.Text.Length + sglbuf, Me.optventmode_dot.Location.Y)
-            Me.optventmode_star.Location = New System.Drawing.Point(Me.optventmode_dot.Location.X + Me.optventmode_dot.Text.Length + sglbuf, Me.optventmode_star.Location.Y)
+            Me.optventmode_dot.Location = New System.Drawing.Point(Me.lblventmode.Location.X + Me.lblventmode.Size.Width + sglbuf, Me.optventmode_dot.Location.Y)
+            Me.optventmode_star.Location = New System.Drawing.Point(Me.optventmode_dot.Location.X + Me.optventmode_dot.Size.Width + sglbuf, Me.optventmode_star.Location.Y)
 
             Me.lblventpadsize.Text = MdlMain.MDL_GetProgramString("str_setbar_padsize")
-            Me.txtventpadsize.Location = New System.Drawing.Point(Me.lblventpadsize.Location.X + Me.lblventpadsize.Text.Length + sglbuf, Me.txtventpadsize.Location.Y)
+            Me.txtventpadsize.Location = New System.Drawing.Point(Me.lblventpadsize.Location.X + Me.lblventpadsize.Size.Width + sglbuf, Me.txtventpadsize.Location.Y)
             Me.lblventpaddist.Text = MdlMain.MDL_GetProgramString("str_setbar_paddist")
-            Me.txtventpaddist.Location = New System.Drawing.Point(Me.lblventpaddist.Location.X + Me.lblventpaddist.Text.Length + sglbuf, Me.txtventpaddist.Location.Y)
+            Me.txtventpaddist.Location = New System.Drawing.Point(Me.lblventpaddist.Location.X + Me.lblventpaddist.Size.Width + sglbuf, Me.txtventpaddist.Location.Y)
 
             Me.chkstagger.Text = "Staggered"
 
@@ -313,11 +313,15 @@ Public Class Frm_SetBar_INN
             DLGV_BarInn.IsSpokeStagger = Me.chkstagger.Checked
 
             DLGV_BarInn.baddstrength = Me.chkstrength.Checked
-            DLGV_BarInn.strengthLineleng = CDbl(Me.txtstrength.Text)
+            If IsNumeric(Me.txtstrength.Text) Then
+                DLGV_BarInn.strengthLineleng = CDbl(Me.txtstrength.Text)
+            End If
 
             DLGV_BarInn.bsandwichLine = Me.chksandwichline.Checked
             DLGV_BarInn.sandiwichSide = Me.dropswlineside.SelectedIndex
-            DLGV_BarInn.sandwichDist = CDbl(Me.txtswlinedist.Text)
+            If IsNumeric(Me.txtswlinedist.Text) Then
+                DLGV_BarInn.sandwichDist = CDbl(Me.txtswlinedist.Text)
+            End If
 
             ' When the form is shown modally, setting DialogResult closes it. Nothing is saved
             ' when validation fails.
@@ -355,37 +359,37 @@ Public Class Frm_SetBar_INN
     Private iunit As Integer = 0
     ''' <summary>
     ''' Converts every non-empty box from the unit in iunit to the new selection, so the values keep
-    ''' the same physical size. If a conversion throws, the boxes after it keep their old-unit text,
-    ''' but iunit and GCBUNITS are still updated.
+    ''' the same physical size. If a conversion throws, that box keeps its text and the other boxes
+    ''' are still converted.
     ''' </summary>
     Private Sub dropunit_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dropunit.SelectedIndexChanged
         If dropunit.SelectedIndex <> iunit Then
             Try
                 ' convert value in targetform
                 If Me.txtkeepout.Text <> "" Then
-                    Me.txtkeepout.Text = WeldeNor.Gf.ConvertUnits(txtkeepout.Text, iunit, dropunit.SelectedIndex)
+                    Me.txtkeepout.Text = ConvertUnitText(txtkeepout.Text)
                 End If
                 If Me.txtedge.Text <> "" Then
-                    Me.txtedge.Text = WeldeNor.Gf.ConvertUnits(txtedge.Text, iunit, dropunit.SelectedIndex)
+                    Me.txtedge.Text = ConvertUnitText(txtedge.Text)
                 End If
 
                 If Me.txtventpadsize.Text <> "" Then
-                    Me.txtventpadsize.Text = WeldeNor.Gf.ConvertUnits(txtventpadsize.Text, iunit, dropunit.SelectedIndex)
+                    Me.txtventpadsize.Text = ConvertUnitText(txtventpadsize.Text)
                 End If
                 If Me.txtventpaddist.Text <> "" Then
-                    Me.txtventpaddist.Text = WeldeNor.Gf.ConvertUnits(txtventpaddist.Text, iunit, dropunit.SelectedIndex)
+                    Me.txtventpaddist.Text = ConvertUnitText(txtventpaddist.Text)
                 End If
 
                 If Me.txtstrength.Text <> "" Then
-                    Me.txtstrength.Text = WeldeNor.Gf.ConvertUnits(txtstrength.Text, iunit, dropunit.SelectedIndex)
+                    Me.txtstrength.Text = ConvertUnitText(txtstrength.Text)
                 End If
 
                 If Me.txtstarwidth.Text <> "" Then
-                    Me.txtstarwidth.Text = WeldeNor.Gf.ConvertUnits(txtstarwidth.Text, iunit, dropunit.SelectedIndex)
+                    Me.txtstarwidth.Text = ConvertUnitText(txtstarwidth.Text)
                 End If
 
                 If Me.txtswlinedist.Text <> "" Then
-                    Me.txtswlinedist.Text = WeldeNor.Gf.ConvertUnits(txtswlinedist.Text, iunit, dropunit.SelectedIndex)
+                    Me.txtswlinedist.Text = ConvertUnitText(txtswlinedist.Text)
                 End If
 
 
@@ -397,5 +401,13 @@ Public Class Frm_SetBar_INN
         End If
 
     End Sub
+
+    Private Function ConvertUnitText(ByVal s As String) As String
+        Try
+            Return CStr(WeldeNor.Gf.ConvertUnits(s, iunit, dropunit.SelectedIndex))
+        Catch ex As Exception
+            Return s
+        End Try
+    End Function
 
 End Class
