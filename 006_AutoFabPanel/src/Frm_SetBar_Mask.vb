@@ -169,13 +169,13 @@ Public Class Frm_SetBar_Mask
     End Sub
 
     Private Sub optmode_fill_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optmode_fill.CheckedChanged
-        If (iplview > 0) Then
+        If (iplview > 0) AndAlso (CheckValuePass() = True) Then
             ShowResult()
         End If
     End Sub
 
     Private Sub optmode_empty_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optmode_empty.CheckedChanged
-        If (iplview > 0) Then
+        If (iplview > 0) AndAlso (CheckValuePass() = True) Then
             ShowResult()
         End If
     End Sub
@@ -185,27 +185,35 @@ Public Class Frm_SetBar_Mask
         If (dropunit.SelectedIndex <> _iunit) Then
 
             Try
-                If txtmargin.Text <> "" Then
+                Dim sMargin As String = txtmargin.Text
+                Dim sEdge As String = txtedge.Text
+                Dim sBox As String = txtoutboxdist.Text
+
+                If sMargin <> "" Then
                     ' The dropdown index is cast to GCB_UNITS, so the list order must match that
-                    ' enum. A box that is not a number stops conversion here, and _iunit keeps the
-                    ' old unit.
-                    txtmargin.Text = CStr(Gf.ConvertUnits(CDbl(txtmargin.Text), CType(_iunit, GCB_UNITS), CType(dropunit.SelectedIndex, GCB_UNITS)))
+                    ' enum. A box that is not a number stops conversion before any box is changed,
+                    ' and _iunit keeps the old unit.
+                    sMargin = CStr(Gf.ConvertUnits(CDbl(sMargin), CType(_iunit, GCB_UNITS), CType(dropunit.SelectedIndex, GCB_UNITS)))
                 End If
 
-                If txtedge.Text <> "" Then
-                    txtedge.Text = CStr(Gf.ConvertUnits(CDbl(txtedge.Text), CType(_iunit, GCB_UNITS), CType(dropunit.SelectedIndex, GCB_UNITS)))
+                If sEdge <> "" Then
+                    sEdge = CStr(Gf.ConvertUnits(CDbl(sEdge), CType(_iunit, GCB_UNITS), CType(dropunit.SelectedIndex, GCB_UNITS)))
                 End If
 
-                If txtoutboxdist.Text <> "" Then
-                    txtoutboxdist.Text = CStr(Gf.ConvertUnits(CDbl(txtoutboxdist.Text), CType(_iunit, GCB_UNITS), CType(dropunit.SelectedIndex, GCB_UNITS)))
+                If sBox <> "" Then
+                    sBox = CStr(Gf.ConvertUnits(CDbl(sBox), CType(_iunit, GCB_UNITS), CType(dropunit.SelectedIndex, GCB_UNITS)))
                 End If
+
+                txtmargin.Text = sMargin
+                txtedge.Text = sEdge
+                txtoutboxdist.Text = sBox
 
                 _iunit = dropunit.SelectedIndex
 
                 WeldeNor.Globals.GCBUNITS = dropunit.SelectedIndex
 
             Catch ex As Exception
-
+                dropunit.SelectedIndex = _iunit
             End Try
 
         End If
