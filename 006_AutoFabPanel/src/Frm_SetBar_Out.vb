@@ -129,11 +129,16 @@ Public Class Frm_SetBar_Out
         ' _iunit is the unit the text box values are currently in.
         If dropunit.SelectedIndex <> _iunit Then
             Try
-                If txtmargin.Text <> "" Then txtmargin.Text = Gf.ConvertUnits(txtmargin.Text, _iunit, dropunit.SelectedIndex)
-                If txtedge.Text <> "" Then txtedge.Text = Gf.ConvertUnits(txtedge.Text, _iunit, dropunit.SelectedIndex)
+                Dim smargin As String = txtmargin.Text
+                Dim sedge As String = txtedge.Text
+                If smargin <> "" Then smargin = Gf.ConvertUnits(smargin, _iunit, dropunit.SelectedIndex)
+                If sedge <> "" Then sedge = Gf.ConvertUnits(sedge, _iunit, dropunit.SelectedIndex)
+                txtmargin.Text = smargin
+                txtedge.Text = sedge
                 _iunit = dropunit.SelectedIndex
                 Globals.GCBUNITS = dropunit.SelectedIndex
             Catch ex As Exception
+                dropunit.SelectedIndex = _iunit
             End Try
         End If
     End Sub
