@@ -138,6 +138,9 @@ Public Class Frm_SetCheckBreakHole
             If Gf.GCBNumMarked > 0 Then
                 Gf.DeleteToBuffer()
             End If
+
+            Dim tempCPG As New ClsAct_PanelItemCreation
+            tempCPG.CreatePin(True, OpenLayerg.Text, iplview)
             '---------------
 
         End If
