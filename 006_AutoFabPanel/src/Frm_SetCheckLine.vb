@@ -99,7 +99,7 @@ Public Class Frm_SetCheckLine
     End Sub
 
     Private Function CheckValuePass() As Boolean
-        Dim bflag As Boolean = False
+        Dim bflag As Boolean = True
         Dim blayer As Boolean = False
 
         If lstname.Text <> "" Then
@@ -119,7 +119,6 @@ Public Class Frm_SetCheckLine
             MsgBox(MDL_GetProgramString(CLS.msg_selectAtLeast1Layer), MsgBoxStyle.Exclamation, "Message")
             blayer = False
         Else
-            bflag = True
             blayer = bflag
         End If
 
