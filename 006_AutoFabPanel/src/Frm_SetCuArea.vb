@@ -63,6 +63,7 @@ Public Class Frm_SetCuArea
         lngwidth = 0.6
 
         DLAYER.CreateText("Cu Area:", New WeldeNor.EDistance(1000), New WeldeNor.EDistance(1000), New WeldeNor.EDistance(150), 0, False, itempfont, False, New WeldeNor.EDistance(12), lngwidth, 1)
+        WeldeNor.Globals.GCBUNITS = iUnit
 
 
         Gf.Unmark()
