@@ -109,8 +109,9 @@ Public Class Frm_SetCustomPad
         Dim dir As New System.IO.DirectoryInfo(dirpath)
 
         lstcap.Items.Clear()
-        ' Every file in the folder is listed with no filter; a folder that does not exist makes
-        ' GetFiles throw.
+        ' Every file in the folder is listed with no filter; a folder that does not exist leaves
+        ' the list empty.
+        If Not dir.Exists Then Exit Sub
         For Each file As System.IO.FileInfo In dir.GetFiles
             lstcap.Items.Add(file.Name)
         Next
