@@ -89,6 +89,7 @@ Public Class Frm_SetCutHole
 
             Gf.Unmark()
             MDL_SetDisplaySuitLayer(pUtempLayer.LayerGroupText & "," & pUtempLayer2.LayerGroupText)
+            GCBUNITS = uoriunit
         End If
 
     End Sub
