@@ -47,7 +47,7 @@ Public Class Frm_SetFont2
 
     If chkmap.Checked Then txtmap.Text = MdlMain.DLGV_Font2.MapValue
     ' Only the first inner-layer value fits in the text box; the rest stay in the saved list.
-    If chkinn.Checked Then txtinn.Text = MdlMain.DLGV_Font2.InnValue(0)
+    If chkinn.Checked AndAlso MdlMain.DLGV_Font2.InnValue.Count > 0 Then txtinn.Text = MdlMain.DLGV_Font2.InnValue(0)
     If chkout.Checked Then txtout.Text = MdlMain.DLGV_Font2.OutValue
     If chkmask.Checked Then txtmask.Text = MdlMain.DLGV_Font2.MaskValue
     If chksilk.Checked Then txtsilk.Text = MdlMain.DLGV_Font2.SilkValue
@@ -69,6 +69,7 @@ Public Class Frm_SetFont2
       WeldeNor.Gf.Unmark()
       MDL_SetDisplaySuitLayer(L.LayerGroupText)
     End With
+    WeldeNor.Globals.GCBUNITS = oldunit
   End Sub
   ''' <summary>
   ''' Height must parse as a number; then the first checked layer with empty content shows one
@@ -132,6 +133,7 @@ Public Class Frm_SetFont2
     Dim d As New Frm_SetFont2_inner
     d.IsEngLang = _bEng
     If d.ShowDialog = Windows.Forms.DialogResult.OK AndAlso d.IsUseMultiTextValue Then
+      sinnvalue.Clear()
       For i As Integer = 0 To d.RowCount - 1 '以当前需要的回路层数确定行数
         sinnvalue.Add(d.GetSetNameValue(i))
       Next
