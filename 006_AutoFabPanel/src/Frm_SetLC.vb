@@ -168,6 +168,7 @@ Public Class Frm_SetLC
         ' The controls must be filled before ShowResult, which reads them, and iplview must be set
         ' first so the first draw does not request another view layer.
         _bEng = MDL_IsEngLang()
+        SetStringImage()
         SetDialogValue()
         iplview = MDL_GetTempViewPL(True)
         ShowResult()
