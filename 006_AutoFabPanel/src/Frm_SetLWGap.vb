@@ -73,7 +73,7 @@ Public Class Frm_SetLWGap
         pLu.EditStatus = WeldeNor.GCB_LAYER_EDIT_STATUS.EDIT_MARKED
 
 
-        ' The EDistance values below are read in mils from here on.
+        ' The EDistance values below are read in mils until the unit is set back after the text.
         WeldeNor.Globals.GCBUNITS = WeldeNor.GCB_UNITS.GCU_MIL
         text_format = WeldeNor.GCB_FONT.GCFT_ARIAL
         size = 0.6
@@ -87,6 +87,7 @@ Public Class Frm_SetLWGap
                            New WeldeNor.EDistance(150), 0, False, text_format, False, New WeldeNor.EDistance(12), size, 1)
         End If
 
+        WeldeNor.Globals.GCBUNITS = CType(unit, WeldeNor.GCB_UNITS)
         WeldeNor.Gf.Unmark()
         Call MDL_SetDisplaySuitLayer(pLu.LayerGroupText)
         Return
@@ -97,7 +98,7 @@ Public Class Frm_SetLWGap
     Private Function CheckValuePass() As Boolean
 
         Using cClsScr As New Cls_ScriptTools
-            If chklw_inn.Checked = True Then
+            If chklw_inn.Checked OrElse chkring_inn.Checked OrElse chklw_out.Checked OrElse chkring_out.Checked Then
                 If cClsScr.CheckTextBox(txtlw_inn, MyValueType.Ddouble, False, False, CStr(DLGV_LwGap.LW_inn), chklw_inn.Text) <> MyValueType.Pass Then
                     Return False
                 End If
