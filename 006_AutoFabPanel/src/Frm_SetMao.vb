@@ -178,6 +178,7 @@ Public Class Frm_SetMao
             Me.txtshape.Text = DLGV_Mao.CapName
             '
         End If
+        dlgCap.Dispose()
         ilg.Text = "P" & iplview
         ilg.SetEditStatus(WeldeNor.GCB_LAYER_EDIT_STATUS.GCB_EDIT_STATUS_EDITABLE)
         MDL_SetDisplaySize()
@@ -189,6 +190,7 @@ Public Class Frm_SetMao
 
     Private Sub btnsave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnsave.Click
         If CheckValuePass() Then
+            DLGV_Mao.Unit = Me.dropunit.SelectedIndex
             DLGV_Mao.HoleSize = Me.txtholesize.Text
             DLGV_Mao.CountX = Me.dropcountX.Text
             DLGV_Mao.CountY = Me.dropCountY.Text
