@@ -457,7 +457,7 @@ Public Class Frm_SetPanelItems
 
     Private Sub btnsetinnerhole_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnsetinnerhole.Click
         Dim frminn As New Frm_SetInnHole_LayerSelection
-        Dim frm As New Frm_SetInnHole
+        Dim frm As Frm_SetInnHole
         If frminn.ShowDialog = Windows.Forms.DialogResult.OK Then
             Me.Hide()
             SetMainFrameActive()
@@ -474,6 +474,7 @@ Public Class Frm_SetPanelItems
             frm.Dispose()
             Me.Show()
         End If
+        frminn.Dispose()
 
     End Sub
 
@@ -591,7 +592,7 @@ Public Class Frm_SetPanelItems
 
     Private Sub btnsilkcolor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnsilkcolor.Click
         Dim frm As New Frm_SetSilkColor
-        frm.IsAutoMode = False
+        frm.IsAutoMode = True
         ShowActDialog(frm)
     End Sub
 
