@@ -15,6 +15,8 @@ Public Class Frm_SetPin_Map
         Else
             DLGV_PinMap.mode = 1
         End If
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.Close()
 
     End Sub
 End Class
