@@ -80,6 +80,7 @@ Public Class Frm_SetProcess
         dlayer.CreateText(sname, New EDistance(1000), New EDistance(1000), New EDistance(140), 0, False, eFontType, False, New EDistance(12), fwrequiredParam, 1.0)
         Gf.Unmark()
         MDL_SetDisplaySuitLayer(dlayer.LayerGroupText)
+        Globals.GCBUNITS = GcbUnit
     End Sub
 
     Private Function CheckValuePass() As Boolean
