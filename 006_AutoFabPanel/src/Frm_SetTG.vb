@@ -222,6 +222,7 @@ Public Class Frm_SetTG
     End Sub
 
     Private Sub btnshape_Click(sender As Object, e As System.EventArgs) Handles btnshape.Click
+        If Not CheckValuePass() Then Exit Sub
         Dim aForm As New Frm_SetTGShape
         Dim aglayer As New ELayerGroup
         SetStructTGValue(True)
