@@ -59,13 +59,16 @@ Public Class ClsEntry
         End If
 
         ' The dialogs and record actions use dbcn while it is open. It is closed and disposed once
-        ' the main dialog flow returns.
+        ' the main dialog flow returns or throws.
         If MDL_CreateDBConnection(dbcn, "Main Sub") Then
-            _bENG = MDL_IsEngLang()
-            AlignZeroPoint()
-            ShowMainDialog()
-            If dbcn.State = ConnectionState.Open Then dbcn.Close()
-            dbcn.Dispose()
+            Try
+                _bENG = MDL_IsEngLang()
+                AlignZeroPoint()
+                ShowMainDialog()
+            Finally
+                If dbcn.State = ConnectionState.Open Then dbcn.Close()
+                dbcn.Dispose()
+            End Try
         End If
     End Sub
 
@@ -74,7 +77,7 @@ Public Class ClsEntry
     End Function
 
     ''' <summary>
-    ''' Unlike Run, this entry checks the permission and resets the per-run flags. Without the
+    ''' Unlike Run, this entry checks the permission. Like Run, it resets the per-run flags. Without the
     ''' reset, a second call on the same instance would start from the previous signal count and
     ''' autorun state.
     ''' </summary>
@@ -114,11 +117,14 @@ Public Class ClsEntry
         End If
 
         If MDL_CreateDBConnection(dbcn, "Main Sub") Then
-            _bENG = MDL_IsEngLang()
-            AlignZeroPoint()
-            ShowMainDialog()
-            If dbcn.State = ConnectionState.Open Then dbcn.Close()
-            dbcn.Dispose()
+            Try
+                _bENG = MDL_IsEngLang()
+                AlignZeroPoint()
+                ShowMainDialog()
+            Finally
+                If dbcn.State = ConnectionState.Open Then dbcn.Close()
+                dbcn.Dispose()
+            End Try
         End If
     End Sub
 
