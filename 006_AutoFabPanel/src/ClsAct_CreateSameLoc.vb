@@ -140,7 +140,7 @@ Public Class ClsAct_CreateSameLoc
             dl.CreatePad(w1, pt, 0)
         Else
             vcperbox = DLGV_PinMain.count + DLGV_PinMain.CountLeftDown
-            pt.Value = 0 + PinSize.Value + (DistPin.Value * (vcperbox - 1)) + PtLd.Value
+            pt.Value = 0 + PinSize.Value + (DistPin.Value * (vcperbox - 1)) + PtLd.Value + JobLd.Value
             w1.Value = 0 - DistPt.Value
             dl.CreatePad(w1, pt, 0)
 
