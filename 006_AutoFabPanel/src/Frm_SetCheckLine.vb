@@ -65,6 +65,7 @@ Public Class Frm_SetCheckLine
 
         Dim L As New ELayerGroup, b As EDatalayer
         Dim AL As New EALists
+        Dim uoriunit As Integer = GCBUNITS
 
         If lstname.Text <> "" Then
             L.Text = "all"
@@ -92,6 +93,7 @@ Public Class Frm_SetCheckLine
             ' The units are set to mils so the pad lands at 1000,1000 mils.
             GCBUNITS = GCB_UNIT.GCBDU_MILLS
             b.CreatePad(New EDistance(1000), New EDistance(1000), 0)
+            GCBUNITS = uoriunit
             Gf.Unmark()
             MDL_SetDisplaySuitLayer(b.LayerGroupText)
         End If
