@@ -192,6 +192,93 @@ Public Class ItemDialogTests
         Assert.Equal({"Frm_SetMao_GetShape:0", "Frm_SetCheckLine:0"}, lists)
     End Sub
 
+    ''' <summary>
+    ''' The dialogs that draw their preview in mils as they open set the job's unit back, and the text
+    ''' dialog opens on a ticked inner layer that has no text yet.
+    ''' </summary>
+    <Fact>
+    Public Sub PreviewDialogs_OpenAndLeaveTheJobUnitAsTheyFoundIt()
+        TestJob.Load()
+        Dim font2 As Object = Dlgv("DLGV_Font2")
+        font2.ChkInn = True
+        font2.InnValue = New List(Of String)
+        Dlgv("DLGV_CutHole").holeSize = 0.25
+        Dim shapes = CStr(MdlMain.GetMethod("MDL_GetCheckLineShapeFolder").Invoke(Nothing, Nothing)).Replace("\", "/")
+        Directory.CreateDirectory(shapes)
+        File.WriteAllText(Path.Combine(shapes, "default.cap"), "<Cap Dim1=""0.1"" Dim2=""0.1"" />")
+        Dlgv("DLGV_CHeckLine").Shape = ""
+        Dim names = {"Frm_SetLWGap", "Frm_SetCuArea", "Frm_SetCutHole", "Frm_SetFont2", "Frm_SetProcess", "Frm_SetCheckLine"}
+        Dim seen As New List(Of String), errors As New List(Of String)
+        Dim onError As Threading.ThreadExceptionEventHandler = Sub(s, e) errors.Add(e.Exception.Message)
+        AddHandler Application.ThreadException, onError
+        Try
+            For Each name In names
+                WeldeNor.Globals.GCBUNITS = 0
+                Using dialog As Form = CType(Activator.CreateInstance(GetType(ClsEntry).Assembly.GetType("AutoFabPanel." & name)), Form)
+                    Ui.Run(Sub() dialog.ShowDialog(), Ui.On(name, Sub(f) f.Close()), Ui.OnMessage(AddressOf errors.Add))
+                End Using
+                seen.Add(name & ":" & CInt(WeldeNor.Globals.GCBUNITS))
+            Next
+        Finally
+            RemoveHandler Application.ThreadException, onError
+            File.Delete(Path.Combine(shapes, "default.cap"))
+        End Try
+
+        Assert.Empty(errors)
+        Assert.Equal(names.Select(Function(n) n & ":0"), seen)
+    End Sub
+
+    ''' <summary>Line width: every number box is checked whichever item is ticked, so a blank one keeps the dialog open.</summary>
+    <Fact>
+    Public Sub LineWidthDialog_ABlankBoxWithOnlyAnOuterItemTicked_KeepsTheDialogOpen()
+        TestJob.Load()
+        Dim messages As New List(Of String), open As Boolean = False
+
+        Ui.Run(Sub() Call New Frm_SetLWGap().ShowDialog(),
+               Ui.On("Frm_SetLWGap", Sub(f)
+                                         For Each t In {"txtlw_inn", "txtgap_inn", "txtring_inn", "txtlw_out", "txtring_out"}
+                                             f.Get(Of TextBox)(t).Text = "4"
+                                         Next
+                                         f.Get(Of TextBox)("txtgap_out").Text = ""
+                                         f.Get(Of CheckBox)("chklw_inn").Checked = False
+                                         f.Get(Of CheckBox)("chkring_out").Checked = True
+                                         f.Get(Of Button)("btnsave").PerformClick()
+                                     End Sub),
+               Ui.OnMessage(AddressOf messages.Add),
+               Ui.On("Frm_SetLWGap", Sub(f)
+                                         open = True
+                                         f.Close()
+                                     End Sub))
+
+        Assert.Single(messages)
+        Assert.True(open)
+    End Sub
+
+    ''' <summary>Rivet: the unit chosen in the dialog is saved with the sizes typed in it.</summary>
+    <Fact>
+    Public Sub RivetDialog_SavesTheChosenUnit()
+        TestJob.Load()
+        TestJob.FreshDb()
+        Call New ClsDBAct_SaveRC().Dispose()
+        Dim cn As Object = TestJob.OpenDb()
+        Try
+            Call New ClsDBAct_GetRC().GetRecord_SetMao(cn, "xcustom_", " where pname='default'")
+        Finally
+            cn.Close()
+        End Try
+        Dim mao As Object = Dlgv("DLGV_Mao")
+        mao.Unit = 0
+
+        Ui.Run(Sub() Call New Frm_SetMao().ShowDialog(),
+               Ui.On("Frm_SetMao", Sub(f)
+                                       f.Get(Of ComboBox)("dropunit").SelectedIndex = 1
+                                       f.Get(Of Button)("btnsave").PerformClick()
+                                   End Sub),
+               Ui.OnMessage(Sub(m) Throw New Exception(m)))
+
+        Assert.Equal(1, CInt(mao.Unit))
+    End Sub
+
     ''' <summary>Each settings dialog builds from its layout: captions, and the combo items its code reads by index.</summary>
     <Fact>
     Public Sub SettingsDialogs_BuildFromTheirLayouts()

@@ -122,6 +122,22 @@ Public Class PanelWizardTests
     End Sub
 
     <Fact>
+    Public Sub Default_WithAnExtraPinBelow_TagsEveryPin()
+        LoadOutlineJob()
+        TestJob.FreshDb()
+        Call New ClsDBAct_SaveRC().Dispose() ' opens, and so makes, the database
+        TestJob.Exec("update xcustom_setpin set pincountleftdown=1 where pname='default'")
+        Dim messages As New List(Of String)
+
+        Ui.Run(Sub() Call New ClsEntry().Run(Nothing), Main("optdefault"), SetJob("btnnext"), RunItems(), Ui.OnMessage(AddressOf messages.Add))
+
+        Assert.Empty(messages)
+        Dim pins As List(Of Pad) = Layers("DRL-PNL").Single().Pads
+        Assert.Equal(9, pins.Count)
+        Assert.All(pins, Sub(p) Assert.StartsWith("AUTOPANEL=pin_", p.Attr))
+    End Sub
+
+    <Fact>
     Public Sub Default_OnTheSolderMaskWithBarOff_PutsTheMaskPinsAndJobNumbers()
         LoadOutlineJob()
         ' Top and bottom solder mask (physical type 4) beside the copper.

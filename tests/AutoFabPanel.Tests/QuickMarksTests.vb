@@ -50,6 +50,28 @@ Public Class QuickMarksTests
     End Sub
 
     <Fact>
+    Public Sub ShowDialog_AnLCornerDistanceThatIsNoNumber_KeepsTheDialogOpenAndDrawsNothing()
+        LoadMarksJob()
+        Dim messages As New List(Of String), open As Boolean = False
+
+        Ui.Run(Sub() Call New CLSMain_BelbeRix().ShowDialog(),
+               Ui.On("FrmMain_BelbeRix", Sub(f)
+                                             f.Get(Of TextBox)("txtono").Text = "JOB12"
+                                             f.Get(Of TextBox)("txtlcorner_dist").Text = "abc"
+                                             f.Get(Of Button)("btnrun").PerformClick()
+                                         End Sub),
+               Ui.OnMessage(AddressOf messages.Add),
+               Ui.On("FrmMain_BelbeRix", Sub(f)
+                                             open = True
+                                             f.Close()
+                                         End Sub))
+
+        Assert.Single(messages)
+        Assert.True(open)
+        Assert.DoesNotContain(Board.Current.Layers, Function(l) l.Name = "PNL")
+    End Sub
+
+    <Fact>
     Public Sub DeleteMenu_UnloadsThePnlLayers()
         LoadMarksJob()
         Dim j As String = File.ReadAllText(Path.Combine(TestJob.Root, "job", "panel.xml")).Replace("</Job>",
