@@ -202,10 +202,10 @@ Public Class CTZ_DraneTro
             End If
         End If
 
-        Dim ltn8Index As Integer = 0
-        Dim LtnLb5Index As Integer = 0
-        Dim eliassAperNum As Integer = 0
-        Dim fakeGumSymIndex As Integer = 0
+        Dim compTallAperNum As Integer = 0
+        Dim pinTallAperNum As Integer = 0
+        Dim pinWideAperNum As Integer = 0
+        Dim compWideAperNum As Integer = 0
 
 
         SetGumSymbolLocation(STLst)
@@ -227,20 +227,20 @@ Public Class CTZ_DraneTro
 
                         ' The four apertures are added once, on the first PNL-COMP layer met.
                         ' Their indices are reused for every later bottom layer.
-                        If fakeGumSymIndex = 0 Then
+                        If compWideAperNum = 0 Then
                             aper.AddAper(aper.NApers)
                             aper(aper.NApers).SetNonCustom(GCB_APER_TYPE.GCB_RECT, minval, 20)
-                            LtnLb5Index = aper.NApers
+                            pinTallAperNum = aper.NApers
 
                             aper.AddAper(aper.NApers)
                             aper(aper.NApers).SetNonCustom(GCB_APER_TYPE.GCB_RECT, 20, minval)
-                            eliassAperNum = aper.NApers
+                            pinWideAperNum = aper.NApers
                             aper.AddAper(aper.NApers)
                             aper(aper.NApers).SetNonCustom(GCB_APER_TYPE.GCB_RECT, minval + 10, 30)
-                            ltn8Index = aper.NApers
+                            compTallAperNum = aper.NApers
                             aper.AddAper(aper.NApers)
                             aper(aper.NApers).SetNonCustom(GCB_APER_TYPE.GCB_RECT, 30, minval + 10)
-                            fakeGumSymIndex = aper.NApers
+                            compWideAperNum = aper.NApers
                         End If
 
                         ' Both branches agree on one rule. Pads beside the left and right edges
@@ -251,17 +251,17 @@ Public Class CTZ_DraneTro
                             If rctymax.Value - rctymin.Value > rctxmax.Value - rctxmin.Value Then
 
                                 If InStr(myStruct.side, "_") > 0 Then
-                                    dl.PadAperNum = ltn8Index
+                                    dl.PadAperNum = compTallAperNum
                                 Else
-                                    dl.PadAperNum = fakeGumSymIndex
+                                    dl.PadAperNum = compWideAperNum
 
                                 End If
 
                             ElseIf InStr(myStruct.side, "_") > 0 Then
-                                dl.PadAperNum = fakeGumSymIndex
+                                dl.PadAperNum = compWideAperNum
 
                             Else
-                                dl.PadAperNum = ltn8Index
+                                dl.PadAperNum = compTallAperNum
 
                             End If
 
@@ -270,18 +270,18 @@ Public Class CTZ_DraneTro
                         Next
 
                         dl.EditStatus = GCB_LAYER_EDIT_STATUS.GCB_DONTCARE
-                    ' LtnLb5Index and eliassAperNum are set in the PNL-COMP case. Data layers are
+                    ' pinTallAperNum and pinWideAperNum are set in the PNL-COMP case. Data layers are
                     ' walked from the highest index down, so when PNL-PIN is met first they are
                     ' added here.
                     Case "PNL-PIN"
                         dl.EditStatus = GCB_LAYER_EDIT_STATUS.GCB_WORKANDDONTCARE
-                        If LtnLb5Index = 0 Then
+                        If pinTallAperNum = 0 Then
                             aper.AddAper(aper.NApers)
                             aper(aper.NApers).SetNonCustom(GCB_APER_TYPE.GCB_RECT, minval, 20)
-                            LtnLb5Index = aper.NApers
+                            pinTallAperNum = aper.NApers
                             aper.AddAper(aper.NApers)
                             aper(aper.NApers).SetNonCustom(GCB_APER_TYPE.GCB_RECT, 20, minval)
-                            eliassAperNum = aper.NApers
+                            pinWideAperNum = aper.NApers
                         End If
                         ' This uses the same mapping as PNL-COMP with the smaller pair, each 10
                         ' less in both sizes. With minval 8 the pin pads are 8 by 20 against 18 by
@@ -290,17 +290,17 @@ Public Class CTZ_DraneTro
                             If rctymax.Value - rctymin.Value > rctxmax.Value - rctxmin.Value Then
 
                                 If InStr(myStruct.side, "_") > 0 Then
-                                    dl.PadAperNum = LtnLb5Index
+                                    dl.PadAperNum = pinTallAperNum
 
                                 Else
-                                    dl.PadAperNum = eliassAperNum
+                                    dl.PadAperNum = pinWideAperNum
 
                                 End If
                             ElseIf InStr(myStruct.side, "_") > 0 Then
-                                dl.PadAperNum = eliassAperNum
+                                dl.PadAperNum = pinWideAperNum
 
                             Else
-                                dl.PadAperNum = LtnLb5Index
+                                dl.PadAperNum = pinTallAperNum
 
                             End If
 
