@@ -124,7 +124,7 @@ Public Class ClsAct_CreateInnHole
     Public Sub Act()
         Dim iholeno As Integer
 
-        Dim Ng_TopDrill, Ng_BotDrill As New WeldeNor.ELayerGroup
+        Dim lgRun, lgAll As New WeldeNor.ELayerGroup
         Dim edlay As WeldeNor.EDatalayer
         Dim erks As New WeldeNor.ERacks
         Dim erk As WeldeNor.ERack
@@ -149,9 +149,9 @@ Public Class ClsAct_CreateInnHole
         Dim erect As New WeldeNor.ERect
 
         '***********
-        Ng_TopDrill.Text = _slg
+        lgRun.Text = _slg
 
-        edlay = Ng_TopDrill.Item(1)
+        edlay = lgRun.Item(1)
         ' Hole size and distances are read in the caller's unit from here on.
         Globals.GCBUNITS = _iunit
 
@@ -201,8 +201,8 @@ Public Class ClsAct_CreateInnHole
 
         Globals.GCBUNITS = _iunit
         If _bforview = False Then
-            Ng_BotDrill.Text = "all"
-            Ng_BotDrill.SetEditStatus(GCB_LAYER_EDIT_STATUS.GCBLES_EDITABLE) '若不解鎖的話，外層touch不到
+            lgAll.Text = "all"
+            lgAll.SetEditStatus(GCB_LAYER_EDIT_STATUS.GCBLES_EDITABLE) '若不解鎖的話，外層touch不到
         End If
 
         edlay.EditStatus = GCB_LAYER_EDIT_STATUS.GCBLES_ACTIVE
@@ -431,18 +431,18 @@ Public Class ClsAct_CreateInnHole
     ''' no AUTOPANEL label. Already-tagged pads keep their label.
     ''' </summary>
     Public Sub Assignatb(ByVal bunmark As Boolean)
-        Dim Ng_BotDrill As New WeldeNor.ELayerGroup
+        Dim lgRun As New WeldeNor.ELayerGroup
         Dim edlay As WeldeNor.EDatalayer
         Dim epadl As WeldeNor.EPadList
         Dim iup As Integer
-        Dim ight As Integer
+        Dim iright As Integer
         Dim ileft As Integer
         Dim idown As Integer
 
         '此method 必須要在工作方窗且解鎖 才會分正確
 
-        Ng_BotDrill.Text = _slg
-        edlay = Ng_BotDrill.Item(1)
+        lgRun.Text = _slg
+        edlay = lgRun.Item(1)
         Dim sprefix As String = If(LCase(_slayertype) = "out", "out", "inn")
 
         epadl = edlay.CreatePadList
@@ -466,8 +466,8 @@ Public Class ClsAct_CreateInnHole
                     epadl.SetPointUserAttribute("AUTOPANEL", sprefix & "_down" & idown)
 
                 ElseIf epadl.x > DLGV_JobInfo.px.Value Then
-                    ight = ight + 1
-                    epadl.SetPointUserAttribute("AUTOPANEL", sprefix & "_right" & ight)
+                    iright = iright + 1
+                    epadl.SetPointUserAttribute("AUTOPANEL", sprefix & "_right" & iright)
 
                 End If
             End If

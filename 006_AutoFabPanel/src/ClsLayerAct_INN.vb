@@ -202,18 +202,18 @@ Public Class ClsLayerAct_INN
                         ' The size is this layer's inner ordinal, plus one when outer layers also
                         ' take same-location items. For example, the second inner layer with
                         ' ChkOut set gives 3.
-                        Dim iscilntisize As Integer
+                        Dim isamelocno As Integer
                         If DLGV_SameLoc.ChkOut = False Then
-                            iscilntisize = itotal
+                            isamelocno = itotal
 
                         Else
-                            iscilntisize = itotal + 1
+                            isamelocno = itotal + 1
                         End If
                         pdlinn = pl.GetNthDataLayer(inndlayernum)
-                        clsact.CreateSameLoc(pdlinn.LayerGroupText, pl.Value, iscilntisize, sameloccreatecount)
+                        clsact.CreateSameLoc(pdlinn.LayerGroupText, pl.Value, isamelocno, sameloccreatecount)
 
                         pdllc = pl.GetNthDataLayer(ipnl)
-                        clsact.CreateSameLoc(pdllc.LayerGroupText, pl.Value, iscilntisize, sameloccreatecount)
+                        clsact.CreateSameLoc(pdllc.LayerGroupText, pl.Value, isamelocno, sameloccreatecount)
 
                     End If
                 End If

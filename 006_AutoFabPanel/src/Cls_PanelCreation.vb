@@ -45,7 +45,7 @@ Public Class ClsLayerAct_Mask
         Dim irc As Integer
 
         Dim al As EAList
-        Dim dlpin, dlcomp, dlgump, dlbed As EDatalayer
+        Dim dlpin, dlcomp, dljobno, dlbed As EDatalayer
         Dim ipin, icomp, iboard, iguide, ibed As Integer
         Dim ip As Integer
         Dim dmask As New EDistance
@@ -144,8 +144,8 @@ Public Class ClsLayerAct_Mask
                     End If
                 End If
                 If DLGV_RunItem.JobNo Then
-                    dlgump = phl.GetNthDataLayer(irc)
-                    pic.CreateJobNo(False, dlgump.LayerGroupText, phl.Value, "mask", 0)
+                    dljobno = phl.GetNthDataLayer(irc)
+                    pic.CreateJobNo(False, dljobno.LayerGroupText, phl.Value, "mask", 0)
                 End If
                 If DLGV_RunItem.LC Then
                     dlbed = phl.GetNthDataLayer(ibed)
@@ -224,7 +224,7 @@ Public Class ClsLayerAct_Out
         Dim irc As Integer
 
         Dim al As EAList
-        Dim dlpin, dlcomp, dlgump, dlbed As EDatalayer
+        Dim dlpin, dlcomp, dljobno, dlbed As EDatalayer
         Dim ipin, icomp, iboard, iguide, ibed As Integer
         Dim ip As Integer
 
@@ -305,8 +305,8 @@ Public Class ClsLayerAct_Out
                     pic.CreatePhenSi(dlpin.LayerGroupText, phl.Value, "out")
                 End If
                 If DLGV_RunItem.JobNo Then
-                    dlgump = phl.GetNthDataLayer(irc)
-                    pic.CreateJobNo(False, dlgump.LayerGroupText, phl.Value, "out", 0)
+                    dljobno = phl.GetNthDataLayer(irc)
+                    pic.CreateJobNo(False, dljobno.LayerGroupText, phl.Value, "out", 0)
                 End If
                 If DLGV_RunItem.LC Then
                     dlpin = phl.GetNthDataLayer(ipin)

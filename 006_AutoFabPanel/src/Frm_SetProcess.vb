@@ -70,14 +70,14 @@ Public Class Frm_SetProcess
         ' Units are switched to mil here, so the fixed distances below are taken in mil.
         Globals.GCBUNITS = GCB_UNIT_MIL
         eFontType = GCB_FONT.GCB_FONT_GCB
-        Dim fwrequiredParam As Double = 0.6
+        Dim dWidthRatio As Double = 0.6
         ' Clear the previous preview so only the current name is shown.
         Dim ecelllist As EPadList = dlayer.CreatePadList()
         While ecelllist.Next()
             ecelllist.DeleteThisPad()
         End While
         ' The preview sits at 1000,1000 with a fixed height of 140, not the typed height.
-        dlayer.CreateText(sname, New EDistance(1000), New EDistance(1000), New EDistance(140), 0, False, eFontType, False, New EDistance(12), fwrequiredParam, 1.0)
+        dlayer.CreateText(sname, New EDistance(1000), New EDistance(1000), New EDistance(140), 0, False, eFontType, False, New EDistance(12), dWidthRatio, 1.0)
         Gf.Unmark()
         MDL_SetDisplaySuitLayer(dlayer.LayerGroupText)
         Globals.GCBUNITS = GcbUnit
