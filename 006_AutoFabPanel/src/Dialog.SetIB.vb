@@ -40,7 +40,7 @@ Public Class Frm_SetIB
         Dim idl As EDatalayer
         Dim ilgmap As New ELayerGroup
         Dim ilgfont As New ELayerGroup
-        Dim itblptl As Integer
+        Dim itable As Integer
 
         Dim clsActItem As New ClsAct_PanelItemCreation
 
@@ -54,7 +54,7 @@ Public Class Frm_SetIB
             ipl.Name = "Map"
             MDL_RemoveDataLayersInPLView(ipl)
 
-            itblptl = MDL_GetFabPanelTable(True)
+            itable = MDL_GetFabPanelTable(True)
 
             ' Each new data layer is inserted after the 0th, so the second one ("Font") ends up
             ' first and "keepout" second. The group names P<n>.1 and P<n>.2 below rely on that
@@ -71,7 +71,7 @@ Public Class Frm_SetIB
                     idl.PadColor = GCB_COLOR.GREEN
                     idl.TraceColor = GCB_COLOR.WHITE
                 End If
-                idl.SetToolList(GCB_TOOL_LIST_TYPE.HOLE_TOOL, itblptl, GCB_TOO_FEW_TOOLS_ACTION.CREATE_TOOL)
+                idl.SetToolList(GCB_TOOL_LIST_TYPE.HOLE_TOOL, itable, GCB_TOO_FEW_TOOLS_ACTION.CREATE_TOOL)
             Next
             bfirstshow = False
             ilgfont.Text = "P" & iplview & ".1"

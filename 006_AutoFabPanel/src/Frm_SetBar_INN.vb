@@ -111,7 +111,7 @@ Public Class Frm_SetBar_INN
         MDL_RemoveDataLayersInPLView(pl)
 
 
-        Dim plt As Integer = MDL_GetFabPanelTable(True)
+        Dim itable As Integer = MDL_GetFabPanelTable(True)
         ' AddNewDataLayerAfterNth(0) inserts at the top, so each new layer pushes the earlier ones
         ' down. After this loop Vent is layer 1 and keepout is layer 2.
         For i = 1 To 2
@@ -125,7 +125,7 @@ Public Class Frm_SetBar_INN
                 dl.PadColor = WeldeNor.GCB_COLOR.GCB_COLOR_CYAN
                 dl.TraceColor = WeldeNor.GCB_COLOR.GCB_COLOR_NAVY
             End If
-            dl.SetToolList(WeldeNor.GCB_TOOL_LIST_TYPE.GCB_TOOL_TABLE_ALL_TOOLS, plt, WeldeNor.GCB_TOO_FEW_TOOLS_ACTION.GCB_DO_NOTHING_OR_SCALE)
+            dl.SetToolList(WeldeNor.GCB_TOOL_LIST_TYPE.GCB_TOOL_TABLE_ALL_TOOLS, itable, WeldeNor.GCB_TOO_FEW_TOOLS_ACTION.GCB_DO_NOTHING_OR_SCALE)
 
         Next
 
@@ -133,7 +133,7 @@ Public Class Frm_SetBar_INN
             pl.AddNewDataLayerAfterNth(0)
             dl = pl.GetNthDataLayer(1)
             dl.Name = "COMP"
-            dl.SetToolList(WeldeNor.GCB_TOOL_LIST_TYPE.GCB_TOOL_TABLE_ALL_TOOLS, plt, WeldeNor.GCB_TOO_FEW_TOOLS_ACTION.GCB_DO_NOTHING_OR_SCALE)
+            dl.SetToolList(WeldeNor.GCB_TOOL_LIST_TYPE.GCB_TOOL_TABLE_ALL_TOOLS, itable, WeldeNor.GCB_TOO_FEW_TOOLS_ACTION.GCB_DO_NOTHING_OR_SCALE)
             dl.Polarity = WeldeNor.GCB_LAYER_POLARITY.GCB_POS_POLARITY
 
             ' Group names follow layer position in this view. For example, with iplview = 5 in
@@ -155,7 +155,7 @@ Public Class Frm_SetBar_INN
 
         dl.EditStatus = WeldeNor.GCB_LAYER_EDIT_STATUS.GCB_EDIT_STATUS_AMBIGUOUS
 
-        atl = eals(plt)
+        atl = eals(itable)
 
         If Me.optventmode_dot.Checked = True Then
             dl = lgb(1)

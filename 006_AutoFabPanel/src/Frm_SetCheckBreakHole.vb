@@ -55,7 +55,7 @@ Public Class Frm_SetCheckBreakHole
         Dim dl As EDatalayer
         Dim PVtestlayerg As New ELayerGroup
         Dim OpenLayerg As New ELayerGroup
-        Dim imaxtool As Integer
+        Dim itable As Integer
 
         Dim ACCBK As New ClsAct_CBkHole
 
@@ -74,7 +74,7 @@ Public Class Frm_SetCheckBreakHole
             ' Clears earlier data layers so reopening the dialog does not stack them.
             MDL_RemoveDataLayersInPLView(ipl)
 
-            imaxtool = MDL_GetFabPanelTable(True)
+            itable = MDL_GetFabPanelTable(True)
 
             For ilayer As Integer = 1 To 2
 
@@ -97,7 +97,7 @@ Public Class Frm_SetCheckBreakHole
                 End If
 
                
-                dl.SetToolList(0, imaxtool)
+                dl.SetToolList(0, itable)
 
             Next
 

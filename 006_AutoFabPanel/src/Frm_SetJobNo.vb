@@ -120,7 +120,7 @@ Public Class Frm_SetJobNo
 
             ' Removes any data layers already in the view, so only the two below remain.
             MDL_RemoveDataLayersInPLView(ipl)
-            Dim imaotc As Integer = MDL_GetFabPanelTable(True)
+            Dim itable As Integer = MDL_GetFabPanelTable(True)
 
             'Create Two Datalayer to Show
             For icnt = 1 To 2
@@ -140,7 +140,7 @@ Public Class Frm_SetJobNo
                     idl.TraceColor = GCE_COLOR.GCD_YELLOW
                 End If
 
-                idl.SetToolList(GCE_TOOL_LIST_TYPE.GCD_TOOL_LIST_STANDARD, imaotc, GCE_TOO_FEW_TOOLS_ACTION.GCD_TOO_FEW_TOOLS_ADJUST)
+                idl.SetToolList(GCE_TOOL_LIST_TYPE.GCD_TOOL_LIST_STANDARD, itable, GCE_TOO_FEW_TOOLS_ACTION.GCD_TOO_FEW_TOOLS_ADJUST)
             Next
 
             ' Cleared before the layer groups are built, so every later call takes the redraw

@@ -47,7 +47,7 @@ Public Class Frm_SetLC
         Dim lyinn As ELayerGroup = New ELayerGroup
 
         Dim I As Integer
-        Dim tooltol As Integer
+        Dim itable As Integer
 
         Dim actlc As ClsAct_CreateLC = New ClsAct_CreateLC
         Dim structdb As Struct_DialogValue_LC = New Struct_DialogValue_LC
@@ -66,7 +66,7 @@ Public Class Frm_SetLC
             plview = plmap.Item(iplview)
             plview.Name = "Map"
             MDL_RemoveDataLayersInPLView(plview)
-            tooltol = MDL_GetFabPanelTable(True)
+            itable = MDL_GetFabPanelTable(True)
 
             ' Each pass inserts after position 0 and then names layer 1, so the layer made on the
             ' first pass ("keepout") ends up second.
@@ -82,7 +82,7 @@ Public Class Frm_SetLC
                     dasup.PadColor = GCB_COLOR.COLOR_YELLOW
                     dasup.TraceColor = GCB_COLOR.COLOR_YELLOW
                 End If
-                dasup.SetToolList(GCB_TOOL_LIST_TYPE.TOOL_LIST_ACTIVE, tooltol, GCB_TOO_FEW_TOOLS_ACTION.TOO_FEW_NONE)
+                dasup.SetToolList(GCB_TOOL_LIST_TYPE.TOOL_LIST_ACTIVE, itable, GCB_TOO_FEW_TOOLS_ACTION.TOO_FEW_NONE)
             Next
             bfirstshow = False
             lyinn.Text = "P" & iplview & ".1"

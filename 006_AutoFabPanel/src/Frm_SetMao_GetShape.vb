@@ -34,7 +34,7 @@ Public Class Frm_SetMao_GetShape
             If idlu = 0 Then
                 'Load rc.
 
-                Dim icount As Integer = MDL_GetFabPanelTable(True)
+                Dim itable As Integer = MDL_GetFabPanelTable(True)
                 eul.AddNewUnassignedLayer(0)
 
                 If (eul.NLayers > 1) Then
@@ -42,7 +42,7 @@ Public Class Frm_SetMao_GetShape
                 End If
 
                 ed = eul(eul.NLayers)
-                ed.SetToolList(WeldeNor.GCB_TOOL_LIST_TYPE.GCB_TLT_PANEL, icount, WeldeNor.GCB_TOO_FEW_TOOLS_ACTION.GCB_TFTA_EmptyUsed)
+                ed.SetToolList(WeldeNor.GCB_TOOL_LIST_TYPE.GCB_TLT_PANEL, itable, WeldeNor.GCB_TOO_FEW_TOOLS_ACTION.GCB_TFTA_EmptyUsed)
                 idlu = eul.NLayers
             Else
                 ' Delete the previous preview before drawing the new shape.

@@ -36,7 +36,7 @@ Public Class Frm_SetPHS
         Dim datalayer As EDatalayer
         Dim ds As New ELayerGroup
         Dim lgview As New ELayerGroup
-        Dim ttno As Integer
+        Dim itable As Integer
         Dim vact As ClsAct_CreatePHS = New ClsAct_CreatePHS()
         ' If the input fails the check, the old preview stays on screen unchanged.
         If Me.CheckValuePass() Then
@@ -48,7 +48,7 @@ Public Class Frm_SetPHS
                 ipl = pl.Item(Me.iplview)
                 ipl.Name = "Map"
                 MdlMain.MDL_RemoveDataLayersInPLView(ipl)
-                ttno = MdlMain.MDL_GetFabPanelTable(True)
+                itable = MdlMain.MDL_GetFabPanelTable(True)
                 For i As Integer = 1 To 2
                     ' Each pass inserts at position 1. So the layer made second ("Font") ends up
                     ' before "keepout".
@@ -63,7 +63,7 @@ Public Class Frm_SetPHS
                         datalayer.PadColor = GCB_COLOR.COLOR_BLUE
                         datalayer.TraceColor = GCB_COLOR.COLOR_YELLOW
                     End If
-                    datalayer.SetToolList(GCB_TOOL_LIST_TYPE.TOOL_LIST_NC, ttno, GCB_TOO_FEW_TOOLS_ACTION.GCB_TFTA_ADD_CYCLIC)
+                    datalayer.SetToolList(GCB_TOOL_LIST_TYPE.TOOL_LIST_NC, itable, GCB_TOO_FEW_TOOLS_ACTION.GCB_TFTA_ADD_CYCLIC)
                 Next
                 Me.bfirstshow = False
                 ' Layer names come from the view number. For example, view 3 gives "P3.1" for the

@@ -23,7 +23,7 @@ Public Class Frm_SetPin_Main
         Dim pDL As WeldeNor.EDatalayer
         Dim LaG4PreView As New WeldeNor.ELayerGroup
         Dim LaG4Pin As New WeldeNor.ELayerGroup
-        Dim checkpoint As Integer
+        Dim itable As Integer
         Dim CP As New ClsAct_CreatePin
 
         ' If validation fails, the old preview stays on screen unchanged.
@@ -38,7 +38,7 @@ Public Class Frm_SetPin_Main
         ' instead of piling on more layers.
         MDL_RemoveDataLayersInPLView(pobjPL)
 
-        checkpoint = MDL_GetFabPanelTable(True)
+        itable = MDL_GetFabPanelTable(True)
 
         ' Each new data layer is inserted after position 0 and then read back as the first one, so
         ' the later "PIN" layer ends up first and "keepout" second. This matches the group names
@@ -54,7 +54,7 @@ Public Class Frm_SetPin_Main
                 pDL.PadColor = WeldeNor.GCB_COLOR.CGC_COLOR_YELLOW
                 pDL.TraceColor = WeldeNor.GCB_COLOR.CGC_COLOR_BROWN
             End If
-            pDL.SetToolList(WeldeNor.GCB_TOOL_LIST_TYPE.CGC_TOOL_LIST_SYSTEM, checkpoint, WeldeNor.GCB_TOO_FEW_TOOLS_ACTION.CGC_TOO_FEW_TOOLS_ACTION_ADD_ROUND_PADSTACK)
+            pDL.SetToolList(WeldeNor.GCB_TOOL_LIST_TYPE.CGC_TOOL_LIST_SYSTEM, itable, WeldeNor.GCB_TOO_FEW_TOOLS_ACTION.CGC_TOO_FEW_TOOLS_ACTION_ADD_ROUND_PADSTACK)
         Next
 
         ' With iplview 3 the names are "P3.1" for the PIN layer and "P3.2" for the keepout layer.
