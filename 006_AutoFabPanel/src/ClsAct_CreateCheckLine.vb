@@ -21,11 +21,11 @@ Public Class ClsAct_CreateCheckLine
     Sub Act(ByVal bforview As Boolean, ByVal bautomode As Boolean)
         Dim ijs, ijo As Boolean
         Dim lgrs As New WeldeNor.ELayerGroup
-        Dim grblgr As New WeldeNor.ELayerGroup
+        Dim tmplgr As New WeldeNor.ELayerGroup
         Dim lgr As New WeldeNor.ELayerGroup
         Dim dlb, tmpdly, hdldly As WeldeNor.EDatalayer
         Dim alists As New WeldeNor.EALists
-        Dim tmplgr As WeldeNor.EAList
+        Dim tmpal As WeldeNor.EAList
         Dim palys As New WeldeNor.EPhysicalLayers
         Dim paly As WeldeNor.EPhysicalLayer
         Dim cpt As New WeldeNor.EPoint
@@ -33,7 +33,7 @@ Public Class ClsAct_CreateCheckLine
         Dim i, j, cdn, Pdn, cpdn As Integer
         Dim capf, plstr As String
         Dim pll As WeldeNor.EPadList
-        Dim lrot, lroy As Double
+        Dim lrox, lroy As Double
         Dim layr As WeldeNor.ERect
         Dim cpw, cph As New WeldeNor.EDistance
 
@@ -84,17 +84,17 @@ Public Class ClsAct_CreateCheckLine
         lgr.Text = "all"
         lgr.SetEditStatus(WeldeNor.GCB_LAYER_EDIT_STATUS.GCB_EDITSTATUS_UNMARKED)
 
-        grblgr.Text = MDL_CreateTempViewULayer()
-        tmpdly = grblgr(1)
+        tmplgr.Text = MDL_CreateTempViewULayer()
+        tmpdly = tmplgr(1)
         tmpdly.Name = "temp-autopanel"
 
         '使用工具列表,创建Shape
-        tmplgr = alists(tmpdly.ToolListNum)
+        tmpal = alists(tmpdly.ToolListNum)
         ' The shape file becomes a new user-shape aperture on the temp layer's tool list and is
         ' flashed once at the origin.
-        tmplgr.AddAper(tmplgr.NApers)
-        tmplgr(tmplgr.NApers).SetCustom(WeldeNor.GCB_APER_TYPE.GCB_APER_FLASH_USHAPE_BYUSER, plstr)
-        tmpdly.PadAperNum = tmplgr.NApers
+        tmpal.AddAper(tmpal.NApers)
+        tmpal(tmpal.NApers).SetCustom(WeldeNor.GCB_APER_TYPE.GCB_APER_FLASH_USHAPE_BYUSER, plstr)
+        tmpdly.PadAperNum = tmpal.NApers
 
         tmpdly.EditStatus = WeldeNor.GCB_LAYER_EDIT_STATUS.GCB_EDITSTATUS_EDITABLE
         tmpdly.CreatePad(New WeldeNor.EDistance(0.0#), New WeldeNor.EDistance(0.0#), 0)
@@ -117,15 +117,15 @@ Public Class ClsAct_CreateCheckLine
         '将所有对象全选
         WeldeNor.Gf.MarkAll(tmpdly.LayerGroupText)
         '计算Pad的中心坐标
-        lrot = layr.xMin + (layr.xMax - layr.xMin) / 2.0#
+        lrox = layr.xMin + (layr.xMax - layr.xMin) / 2.0#
         lroy = layr.yMin + (layr.yMax - layr.yMin) / 2.0#
         '移动到放置的坐标
-        WeldeNor.Gf.OffsetMarked(New WeldeNor.EDistance(cpt.X.Value - lrot), New WeldeNor.EDistance(cpt.Y.Value - lroy))
+        WeldeNor.Gf.OffsetMarked(New WeldeNor.EDistance(cpt.X.Value - lrox), New WeldeNor.EDistance(cpt.Y.Value - lroy))
         WeldeNor.Gf.Unmark()
 
         layr = tmpdly.GetLayerExtents
 
-        lrot = layr.xMin + (layr.xMax - layr.xMin) / 2.0#
+        lrox = layr.xMin + (layr.xMax - layr.xMin) / 2.0#
 
         cpdn = 0
         '循环所有层次,为Check Line  标签创建PAD
@@ -178,9 +178,9 @@ Public Class ClsAct_CreateCheckLine
                     ' them.
                     cpdn = cpdn + 1
                 End If
-                tmpdly = grblgr(1)
+                tmpdly = tmplgr(1)
                 tmpdly.EditStatus = WeldeNor.GCB_LAYER_EDIT_STATUS.GCB_EDITSTATUS_EDITABLE
-                WeldeNor.Gf.MarkAll(grblgr.Text)
+                WeldeNor.Gf.MarkAll(tmplgr.Text)
                 ' Copying keeps the shape on the temp layer for the next layer.
                 WeldeNor.Gf.CopyToBuffer()
                 WeldeNor.Gf.InsertBufferTo("P" + CStr(i) + "." + CStr(Pdn), True, New WeldeNor.EDistance(0.0#), New WeldeNor.EDistance(0.0#), False, False, False)
@@ -214,12 +214,12 @@ Public Class ClsAct_CreateCheckLine
                 If cdn <> 0 Then
                     hdldly = paly.GetNthDataLayer(cdn)
                     '通过工具列表,创建十字光标
-                    tmplgr = alists(hdldly.ToolListNum)
-                    tmplgr.AddAper(tmplgr.NApers)
+                    tmpal = alists(hdldly.ToolListNum)
+                    tmpal.AddAper(tmpal.NApers)
                     ' The crosshair is 50 larger than the shape in each direction, e.g. a 20 x 10
                     ' shape gives 70 x 60. Each layer gets its own new aperture on its tool list.
-                    tmplgr(tmplgr.NApers).SetNonCustom(WeldeNor.GCB_APER_TYPE.GCB_APER_FLASH_AUTO_CROSSHAIR, cpw.Value + 50.0#, cph.Value + 50.0#)
-                    hdldly.PadAperNum = tmplgr.NApers
+                    tmpal(tmpal.NApers).SetNonCustom(WeldeNor.GCB_APER_TYPE.GCB_APER_FLASH_AUTO_CROSSHAIR, cpw.Value + 50.0#, cph.Value + 50.0#)
+                    hdldly.PadAperNum = tmpal.NApers
                     hdldly.EditStatus = WeldeNor.GCB_LAYER_EDIT_STATUS.GCB_EDITSTATUS_EDITABLE
                     hdldly.CreatePad(cpt.X, cpt.Y, 0)
 
@@ -239,7 +239,7 @@ Public Class ClsAct_CreateCheckLine
             End If
         Next i
 
-        tmpdly = grblgr(1)
+        tmpdly = tmplgr(1)
         ' Runs once after the loop, since the same shape served every layer.
         alists(tmpdly.ToolListNum).Compress()
         tmpdly.Unload(True)

@@ -32,7 +32,7 @@ Public Class ClsAct_CreateCustomPad
         Dim i, j, cdn, bdn, cpdn As Integer
         Dim plstr, capf As String
         Dim pll As WeldeNor.EPadList
-        Dim lrot, lroy As Double
+        Dim lrox, lroy As Double
         Dim layr As WeldeNor.ERect
         Dim cpw, cph As New WeldeNor.EDistance
 
@@ -226,10 +226,10 @@ Public Class ClsAct_CreateCustomPad
                 layr = plg.GetLayerExtents
                 cpw.Value = layr.xMax - layr.xMin
                 cph.Value = layr.yMax - layr.yMin
-                lrot = layr.xMin + (layr.xMax - layr.xMin) / 2.0#
+                lrox = layr.xMin + (layr.xMax - layr.xMin) / 2.0#
                 lroy = layr.yMin + (layr.yMax - layr.yMin) / 2.0#
                 '移动到放置的坐标
-                WeldeNor.Gf.OffsetMarked(New WeldeNor.EDistance(cpt.X.Value - lrot), New WeldeNor.EDistance(cpt.Y.Value - lroy))
+                WeldeNor.Gf.OffsetMarked(New WeldeNor.EDistance(cpt.X.Value - lrox), New WeldeNor.EDistance(cpt.Y.Value - lroy))
 
                 '将所有对象全选
                 WeldeNor.Gf.MarkAll(plg.LayerGroupText)

@@ -37,7 +37,7 @@ Public Class ClsAct_CreateLwGap
     ''' </summary>
     Public Sub Act(ByVal bforview As Boolean, ByVal bautomode As Boolean)
         Dim lgu, lgc, lgi, lgo, lgr As New ELayerGroup
-        Dim dlu, dlc, dli, dlo, dlr As EDatalayer
+        Dim dlu, dlr, dli, dlo, dlc As EDatalayer
         Dim phys As New EPhysicalLayers
         Dim pl As EPhysicalLayer
         Dim ul As New EUnassignedLayers
@@ -125,10 +125,10 @@ Public Class ClsAct_CreateLwGap
         dst.Value = pos.y.Value
 
         If DLGV_LwGap.ChkLW_Inn = True Then
-            dlr = lgc.Layer(1)
-            dlr.EditStatus = GCB_LAYER_EDIT_STATUS.EditNew
-            dlr.CreateText("MinTrace/Gap:" & DLGV_LwGap.LW_inn & "/" & DLGV_LwGap.Gap_inn, dsl, dst, dss, 0, False, ft, False, dsr, wid, 1)
-            dlr.EditStatus = GCB_LAYER_EDIT_STATUS.EditOff
+            dlc = lgc.Layer(1)
+            dlc.EditStatus = GCB_LAYER_EDIT_STATUS.EditNew
+            dlc.CreateText("MinTrace/Gap:" & DLGV_LwGap.LW_inn & "/" & DLGV_LwGap.Gap_inn, dsl, dst, dss, 0, False, ft, False, dsr, wid, 1)
+            dlc.EditStatus = GCB_LAYER_EDIT_STATUS.EditOff
         End If
         ' Step down one line only when the trace/gap label exists, so a lone ring label stays at
         ' pos.
@@ -157,10 +157,10 @@ Public Class ClsAct_CreateLwGap
         End If
 
         If DLGV_LwGap.ChkRing_out = True Then
-            dlc = lgr.Layer(1)
-            dlc.EditStatus = GCB_LAYER_EDIT_STATUS.EditNew
-            dlc.CreateText("MinRing:" & DLGV_LwGap.Ring_out, dsl, dst, dss, 0, False, ft, False, dsr, wid, 1)
-            dlc.EditStatus = GCB_LAYER_EDIT_STATUS.EditOff
+            dlr = lgr.Layer(1)
+            dlr.EditStatus = GCB_LAYER_EDIT_STATUS.EditNew
+            dlr.CreateText("MinRing:" & DLGV_LwGap.Ring_out, dsl, dst, dss, 0, False, ft, False, dsr, wid, 1)
+            dlr.EditStatus = GCB_LAYER_EDIT_STATUS.EditOff
         End If
 
 

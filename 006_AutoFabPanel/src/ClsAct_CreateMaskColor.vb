@@ -34,7 +34,7 @@ Public Class ClsAct_CreateMaskColor
         Dim dstGrp As New ELayerGroup
 
         Dim stdLayer As EDatalayer
-        Dim drillLayer As EDatalayer
+        Dim targetLayer As EDatalayer
         Dim mapLayer As EDatalayer
 
         Dim aperLists As New EALists
@@ -57,7 +57,7 @@ Public Class ClsAct_CreateMaskColor
         Dim padlist2 As EPadList
         Dim orgx, orgy, twidth, px, py As Double
         Dim lrect As ERect
-        Dim textwidth As New EDistance
+        Dim textheight As New EDistance
         Dim scopepadwidth As New EDistance
         Dim scopepadheight As New EDistance
         Dim tfont As GCB_FONT
@@ -169,7 +169,7 @@ Public Class ClsAct_CreateMaskColor
                     ' unit cent was computed in.
                     GCBUNITS = GCB_UNITS.gUNITS_INCHES
 
-                    textwidth.Value = 140.0
+                    textheight.Value = 140.0
 
                     ' py holds the text angle here and is reused below as the Y offset. Side 2
                     ' gives 90 degrees, side 4 gives 270, and any other side gives 0.
@@ -181,7 +181,7 @@ Public Class ClsAct_CreateMaskColor
                         py = 0.0
                     End If
 
-                    Call stdLayer.CreateText(retstr, cent.x, cent.y, textwidth, py, False, tfont, False, _
+                    Call stdLayer.CreateText(retstr, cent.x, cent.y, textheight, py, False, tfont, False, _
                                                      New EDistance(12), twidth, 1.0)
 
                     ' Text is mirrored about its own centre line: across cent.x for sides 1 and 3,
@@ -224,15 +224,15 @@ Public Class ClsAct_CreateMaskColor
 
                     Call OffsetMarked(New EDistance(px), New EDistance(py))
 
-                    drillLayer = physL1.GetNthDataLayer(k)
+                    targetLayer = physL1.GetNthDataLayer(k)
 
                     ' Moving the text into the buffer empties the temporary layer, so the next
                     ' layer's extents cover only its own text.
                     Call DeleteToBuffer()
 
-                    Call InsertBufferTo(drillLayer.LayerGroupText, True, New EDistance(0), New EDistance(0), False, False, False)
+                    Call InsertBufferTo(targetLayer.LayerGroupText, True, New EDistance(0), New EDistance(0), False, False, False)
 
-                    padlist2 = drillLayer.CreatePadList()
+                    padlist2 = targetLayer.CreatePadList()
 
                     ' Marked pads get the mask-colour attribute name and are then unmarked, so
                     ' each one is tagged once.

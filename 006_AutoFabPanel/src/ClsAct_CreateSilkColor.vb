@@ -44,7 +44,7 @@ Public Class ClsAct_CreateSilkColor
         Dim wid As Double, st As Double, rex As Double, rey As Double, rx As Double, ry As Double
         Dim ent As Boolean
         Dim ext As ERect
-        Dim dst As New EDistance, dsw As New EDistance, dsh As New EDistance
+        Dim dst As New EDistance, dheight As New EDistance, dwidth As New EDistance
         Dim ftt As GCB_FONT  'text font
         ftt = GCB_FONT.Arial
         Dim pvname As String = MDL_GetManualAtbName("silkcolor")
@@ -111,7 +111,7 @@ Public Class ClsAct_CreateSilkColor
                     dlu = lgt.Layer(1)
                     dlu.EditStatus = GCB_LAYER_EDIT_STATUS.EditNew
                     GCBUNITS = 2
-                    dsw.Value = 110
+                    dheight.Value = 110
                     Dim tdir As Double
                     ' Text runs at 90 or 270 degrees on the vertical sides 2 and 4, and flat on
                     ' sides 1 and 3.
@@ -122,7 +122,7 @@ Public Class ClsAct_CreateSilkColor
                     Else
                         tdir = 0
                     End If
-                    dlu.CreateText(ct, pos.x, pos.y, dsw, tdir, False, ftt, False, New EDistance(12), st, 1)
+                    dlu.CreateText(ct, pos.x, pos.y, dheight, tdir, False, ftt, False, New EDistance(12), st, 1)
 
 
                     ' On the solder side the label is mirrored about pos.x for sides 1 and 3, and
@@ -139,7 +139,7 @@ Public Class ClsAct_CreateSilkColor
                     ' extents 100..500 with pos.x 600 move it by 300.
                     GF.MarkAll()
                     ext = dlu.GetLayerExtents()
-                    dsh.Value = ext.xMax - ext.xMin
+                    dwidth.Value = ext.xMax - ext.xMin
                     dst.Value = ext.yMax - ext.yMin
                     rex = ext.xMin + (ext.xMax - ext.xMin) / 2
                     rey = ext.yMin + (ext.yMax - ext.yMin) / 2

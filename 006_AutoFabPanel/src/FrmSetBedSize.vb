@@ -348,14 +348,14 @@ L1:
 
     Private Sub btndelrc_Click(sender As Object, e As EventArgs) Handles btndelrc.Click
         Dim msg As String
-        Dim title As String
+        Dim sconfirm As String
 
         If Not _bEng Then
             msg = "請選擇要刪除的記錄 !"
-            title = "要刪除「" & lstrcname.Text & "」的記錄，確定 ?"
+            sconfirm = "要刪除「" & lstrcname.Text & "」的記錄，確定 ?"
         Else
             msg = "Select Record Name !"
-            title = "Delete Record [" & lstrcname.Text & "] , confirm ?"
+            sconfirm = "Delete Record [" & lstrcname.Text & "] , confirm ?"
         End If
 
         ' Both messages are built first, and the confirmation text includes the selected name.
@@ -364,7 +364,7 @@ L1:
             Return
         End If
 
-        If MsgBox(title, MsgBoxStyle.YesNo, "Warning") = MsgBoxResult.Yes Then
+        If MsgBox(sconfirm, MsgBoxStyle.YesNo, "Warning") = MsgBoxResult.Yes Then
             Using dbcmd = New OleDbCommand
                 dbcmd.Connection = dbcn
                 dbcmd.CommandText = "delete from custombedsizeformat where bname=?"

@@ -605,7 +605,7 @@ Public Class FrmSetJob
     ''' </summary>
     Private Sub btnsetbedsize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnsetbedsize.Click
         Dim ipanelsizeunit As Integer
-        Dim bfrmsetbedsize As FrmSetBedSize
+        Dim frmBedSize As FrmSetBedSize
         Dim dpx, dpy, dbx, dby As Double
 
         ' The board size must be present, because the panel size is built on it.
@@ -614,18 +614,18 @@ Public Class FrmSetJob
             Exit Sub
         End If
 
-        bfrmsetbedsize = New FrmSetBedSize
+        frmBedSize = New FrmSetBedSize
 
-        If bfrmsetbedsize.ShowDialog = Windows.Forms.DialogResult.OK Then
+        If frmBedSize.ShowDialog = Windows.Forms.DialogResult.OK Then
             ' Counts of 0, 3 or 5 match no case, so the margin stays 0 and the panel equals the
             ' board.
             Select Case _isignalcount
-                Case 1 : dbx = bfrmsetbedsize.GetBx1Value : dby = bfrmsetbedsize.GetBy1Value
-                Case 2 : dbx = bfrmsetbedsize.GetBx2Value : dby = bfrmsetbedsize.GetBy2Value
-                Case 4 : dbx = bfrmsetbedsize.GetBx4Value : dby = bfrmsetbedsize.GetBy4Value
-                Case Is >= 6 : dbx = bfrmsetbedsize.GetBx6Value : dby = bfrmsetbedsize.GetBy6Value
+                Case 1 : dbx = frmBedSize.GetBx1Value : dby = frmBedSize.GetBy1Value
+                Case 2 : dbx = frmBedSize.GetBx2Value : dby = frmBedSize.GetBy2Value
+                Case 4 : dbx = frmBedSize.GetBx4Value : dby = frmBedSize.GetBy4Value
+                Case Is >= 6 : dbx = frmBedSize.GetBx6Value : dby = frmBedSize.GetBy6Value
             End Select
-            ipanelsizeunit = bfrmsetbedsize.GetBedSizeUnit
+            ipanelsizeunit = frmBedSize.GetBedSizeUnit
             ' The margins come back in the bed dialog's own unit and are converted to the unit
             ' shown before adding.
             If ipanelsizeunit <> dropunit.SelectedIndex Then
@@ -639,8 +639,8 @@ Public Class FrmSetJob
             txtbx.Text = dpx + dbx
             txtby.Text = dpy + dby
         End If
-        bfrmsetbedsize.Close()
-        bfrmsetbedsize.Dispose()
+        frmBedSize.Close()
+        frmBedSize.Dispose()
 
     End Sub
     Private Sub txtoname_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtoname.LostFocus

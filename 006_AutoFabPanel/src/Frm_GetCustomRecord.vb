@@ -385,7 +385,7 @@ Public Class Frm_GetCustomRecord
     End Sub
 
     Private Sub btndelrcvalue_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btndelrcvalue.Click
-        Dim sfun As String, ssql As String, scur As String
+        Dim sfun As String, sconfirm As String, scur As String
         Dim curindex As Integer
 
         ' The selected setup's index is kept so the same setup can be shown again after the
@@ -404,12 +404,12 @@ Public Class Frm_GetCustomRecord
         End If
         sfun = lstrcvalue.Text
         If MDL_IsEngLang() = True Then
-            ssql = "Remove " & sfun & " from " & lstrcname.Text & " , Confirm ?"
+            sconfirm = "Remove " & sfun & " from " & lstrcname.Text & " , Confirm ?"
         Else
 
-            ssql = "確定要把 " & sfun & " 從" & lstrcname.Text & "裡移除 ?"
+            sconfirm = "確定要把 " & sfun & " 從" & lstrcname.Text & "裡移除 ?"
         End If
-        If MsgBox(ssql, MsgBoxStyle.Question Or MsgBoxStyle.YesNo, "Message") = MsgBoxResult.No Then Exit Sub
+        If MsgBox(sconfirm, MsgBoxStyle.Question Or MsgBoxStyle.YesNo, "Message") = MsgBoxResult.No Then Exit Sub
         Using cmd As New OleDbCommand
             cmd.Connection = dbcn
             ' The single positional parameter is used by whichever update below runs.
