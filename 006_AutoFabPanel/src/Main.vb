@@ -8,8 +8,7 @@ Public Class ClsEntry
     Implements IDisposable
 
     ''' <summary>
-    ''' These values must stay equal to the literals that ShowMainDialog assigns to saction, because
-    ''' ShowSetJobDialog compares against these constants and not against the literals.
+    ''' The actions ShowMainDialog passes on to ShowSetJobDialog as saction.
     ''' </summary>
     Private Structure Struct_ActName
         Public Const srecord As String = "UseRecord"
@@ -182,7 +181,7 @@ Showmain:
             saction = MainDlg.getaction
             Select Case saction
                 Case MainDlg.OptName_Record
-                    saction = "UseRecord"
+                    saction = Struct_ActName.srecord
                     sRecordname = MainDlg.GetRecordUsed()
                     sFrmRet = ShowSetJobDialog(saction, sRecordname)
                     If sFrmRet = "btnback" Or sFrmRet = "" Then
@@ -192,7 +191,7 @@ Showmain:
                     End If
 
                 Case MainDlg.OptName_Default
-                    saction = "UseDefault"
+                    saction = Struct_ActName.sdefault
                     sRecordname = "default"
                     sFrmRet = ShowSetJobDialog(saction, sRecordname)
                     If sFrmRet = "btnback" Or sFrmRet = "" Then
@@ -201,7 +200,7 @@ Showmain:
                         GoTo Jobnext
                     End If
                 Case MainDlg.OptName_SameLast
-                    saction = "UseLast"
+                    saction = Struct_ActName.suselast
                     sRecordname = _sprevRC
                     sFrmRet = ShowSetJobDialog(saction, sRecordname)
                     If sFrmRet = "btnback" Or sFrmRet = "" Then
@@ -237,11 +236,11 @@ Showmain:
 Jobnext:
         MainDlg.Dispose()
 
-        If saction = "UseRecord" Or saction = "UseDefault" Or saction = "UseLast" Then
+        If saction = Struct_ActName.srecord Or saction = Struct_ActName.sdefault Or saction = Struct_ActName.suselast Then
             ' "Same as last" keeps the current tables and reads the item flags from them. Record
             ' and default first clear the current tables, so the load below starts from empty
             ' scurrent_ data.
-            If saction = "UseLast" Then
+            If saction = Struct_ActName.suselast Then
                 GetManualItemActFromCurrentTable()
             Else
                 DeleteDBRecord()
