@@ -27,7 +27,7 @@ Public Class ClsAct_CreateLC
     ''' Setting Unit also changes the global GCBUNITS, which affects every later geometry call, not
     ''' only this object.
     ''' </summary>
-    Private _unit As Integer            '1:mil 2:mm
+    Private _unit As Integer            '0:inch 1:mm 2:mil 3:micron
 
 
     ''' <summary>

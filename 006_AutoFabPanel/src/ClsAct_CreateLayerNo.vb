@@ -335,9 +335,9 @@ Public Class ClsAct_CreateLayerNo
                     Gf.InsertBufferTo("P" & ild & "." & c2, True, New EDistance(0), New EDistance(0))
 
                     ' Xoay lại để đúng với chiều who ra gia cong
-                    If PCBLr.Side = 2 Then 'BOT
-                        ' Bottom labels are mirrored only on even counts (2nd, 4th, ...), while
-                        ' top labels are always mirrored. Sides 1 and 3 mirror in X and sides 2
+                    If PCBLr.Side = 2 Then 'INNER
+                        ' Inner labels are mirrored only on even counts (2nd, 4th, ...), while
+                        ' bottom labels are always mirrored. Sides 1 and 3 mirror in X and sides 2
                         ' and 4 mirror in Y.
                         If (STapprc.iinn Mod 2) = 0 Then
                             If DLGV_LayerNo.Side = 1 Or DLGV_LayerNo.Side = 3 Then
@@ -346,7 +346,7 @@ Public Class ClsAct_CreateLayerNo
                                 Gf.MirrorYMarked(New EDistance(txtY), True)
                             End If
                         End If
-                    ElseIf PCBLr.Side = 1 Then 'TOP
+                    ElseIf PCBLr.Side = 1 Then 'BOTTOM
                         If DLGV_LayerNo.Side = 1 Or DLGV_LayerNo.Side = 3 Then
                             Gf.MirrorXMarked(New EDistance(txtX), True)
                         Else '2 or 4

@@ -202,7 +202,7 @@ Public Class ClsAct_CreatePin
                             If sDL.Polarity = GCB_LAYER_POLARITY.gcbPOS_POLARITY Then
                                 ialist = New EAList
                                 ialist.Index = sDL.ToolListNum
-                                Globals.GCBUNITS = 2 'Milimeters
+                                Globals.GCBUNITS = GCB_UNITS.MIL
                                 ialist.AddAper(ialist.NApers)
                                 ialist(ialist.NApers).SetNonCustom(GCB_APER_TYPE.gcbAPR_RECTANGLE, 230, 230) '縮小0,3mm(一辺）
                                 klist = sDL.CreatePadList
@@ -414,7 +414,7 @@ Public Class ClsAct_CreatePin
                                     ' dsize. For dsize 2.0 that gives 2.4 and 2.0.
                                     kalist(kalist.NApers).SetNonCustom(GCB_APER_TYPE.gcbAPR_DONUT, dsize + dsize * 0.2, dsize)
                                 Case PinType.SquareRound
-                                    Globals.GCBUNITS = 2 'Milimeters
+                                    Globals.GCBUNITS = GCB_UNITS.MIL
                                     kalist(kalist.NApers).SetNonCustom(GCB_APER_TYPE.gcbAPR_RECTANGLE, 230, 230) '縮小0,3mm(一辺）
                                     Globals.GCBUNITS = im
                                     kalist.AddAper(kalist.NApers)
@@ -439,7 +439,7 @@ Public Class ClsAct_CreatePin
                                 Case PinType.SquareRound
                                     Globals.GCBUNITS = im
                                     kalist(kalist.NApers).SetNonCustom(GCB_APER_TYPE.gcbAPR_SQUARE, dsize, dsize)
-                                    Globals.GCBUNITS = 2
+                                    Globals.GCBUNITS = GCB_UNITS.MIL
                                     ' Dim1 and Dim2 of the square are read back in unit 2, so the
                                     ' 20 is added in unit 2. The donut then replaces the square on
                                     ' the same aperture.
@@ -447,13 +447,13 @@ Public Class ClsAct_CreatePin
                                 Case PinType.SquareWithFillet
                                     Globals.GCBUNITS = im
                                     kalist(kalist.NApers).SetNonCustom(GCB_APER_TYPE.gcbAPR_SQUARE, dsize, dsize)
-                                    Globals.GCBUNITS = 2
+                                    Globals.GCBUNITS = GCB_UNITS.MIL
                                     kalist(kalist.NApers).SetNonCustom(GCB_APER_TYPE.gcbAPR_DONUT, kalist(kalist.NApers).Dim1 + 20, kalist(kalist.NApers).Dim2)
                                 Case PinType.Square
                                     Globals.GCBUNITS = im
                                     If DLGV_BarOut.brun Then
                                         kalist(kalist.NApers).SetNonCustom(GCB_APER_TYPE.gcbAPR_SQUARE, dsize, dsize)
-                                        Globals.GCBUNITS = 2 'Milimeters
+                                        Globals.GCBUNITS = GCB_UNITS.MIL
                                         ' Dim1 is read back after the switch to unit 2, so the
                                         ' ring runs from Dim1 + 5.5 to Dim1 + 6. That gives a wall
                                         ' of (6 - 5.5) / 2 = 0.25 in those units around the
@@ -523,7 +523,7 @@ Public Class ClsAct_CreatePin
                     kalist.AddAper(kalist.NApers)
                     Globals.GCBUNITS = DLGV_PinOut.unit
                     kalist(kalist.NApers).SetNonCustom(GCB_APER_TYPE.gcbAPR_SQUARE, DLGV_PinOut.size, DLGV_PinOut.size)
-                    Globals.GCBUNITS = 2
+                    Globals.GCBUNITS = GCB_UNITS.MIL
                     kalist(kalist.NApers).SetNonCustom(GCB_APER_TYPE.gcbAPR_DONUT, kalist(kalist.NApers).Dim1 + 20, kalist(kalist.NApers).Dim2)
 
                     For g = 1 To 5
