@@ -96,11 +96,11 @@ Public Class ClsAct_CreateCuArea
                 stunit = 2.54
                 stratio = 0.254
             End If
-            'Bug 2897: 文字类型变化
+            '文字类型变化
             gcufont = Nothing
             stlineratio = 0.6
             '文字旋转角度
-            Select Case DLGV_CuArea.Side                   'Bug3223
+            Select Case DLGV_CuArea.Side
                 Case CLS_Side.Opposite_Soldering_Side : strotate = 90.0#
                 Case CLS_Side.Opposite_Solder_Mask_Side : strotate = 270.0#
                 Case Else : strotate = 0.0#
@@ -142,9 +142,9 @@ Public Class ClsAct_CreateCuArea
                     stxt = CStr(sct.CalcArea("drills,P" + CStr(i))) + cunitname
 
                     tmpdly = tmplgr(1)
-                    tmpdly.EditStatus = WeldeNor.GCB_LAYER_EDIT_STATUS.GCB_EDITSTATUS_EDITABLE 'Bug4122
-                    'Bug3223-CuArea标签方向
-                    tmpdly.CreateText(stxt, spt.X, spt.Y, New WeldeNor.EDistance(stunit), strotate, CType(IIf(paly.Side = WeldeNor.GCB_PHYSLAYER_SIDE.GCB_SIDE_BOTTOM, True, False), Boolean), gcufont, False, New WeldeNor.EDistance(stratio), stlineratio, 1.0#)
+                    tmpdly.EditStatus = WeldeNor.GCB_LAYER_EDIT_STATUS.GCB_EDITSTATUS_EDITABLE
+                    'CuArea标签方向
+                    tmpdly.CreateText(stxt, spt.X, spt.Y, New WeldeNor.EDistance(stunit), strotate, paly.Side = WeldeNor.GCB_PHYSLAYER_SIDE.GCB_SIDE_BOTTOM, gcufont, False, New WeldeNor.EDistance(stratio), stlineratio, 1.0#)
 
                     ' The text is centred on the point. Extents 10..30 give xo = 20, so with spt.X
                     ' = 100 the text moves by 80.

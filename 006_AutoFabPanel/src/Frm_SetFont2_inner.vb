@@ -21,7 +21,7 @@ Public Class Frm_SetFont2_inner
     Public ReadOnly Property IsUseMultiTextValue As Boolean
         Get
             ' True only after Set has listed at least one layer.
-            Return IIf(iinncount > 0, True, False)
+            Return iinncount > 0
         End Get
     End Property
     Public ReadOnly Property RowCount As Integer

@@ -87,7 +87,7 @@ Public Class Frm_SetLWGap
                            New WeldeNor.EDistance(150), 0, False, text_format, False, New WeldeNor.EDistance(12), size, 1)
         End If
 
-        WeldeNor.Globals.GCBUNITS = CType(unit, WeldeNor.GCB_UNITS)
+        WeldeNor.Globals.GCBUNITS = unit
         WeldeNor.Gf.Unmark()
         Call MDL_SetDisplaySuitLayer(pLu.LayerGroupText)
         Return
