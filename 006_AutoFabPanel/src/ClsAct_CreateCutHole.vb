@@ -133,9 +133,10 @@ Public Class ClsAct_CreateCutHole
             pdist1.Value = pdhight.Value
             'add drill if no drill
             If ndrillidx = 0 Then
-                ' The scan keeps the rack in ascending diameter order. It inserts before the first
-                ' larger drill: with 20, 30, 50 and a hole of 40, the new drill lands at index 3
-                ' and 50 moves to 4. If no drill is larger, the append below runs.
+                ' The scan keeps the rack in ascending diameter order after drill 1, the pin drill
+                ' at T1, which stays first. It inserts before the first larger drill: with 20, 30,
+                ' 50 and a hole of 40, the new drill lands at index 3 and 50 moves to 4. If no
+                ' drill is larger, the append below runs.
                 For bredj = 2 To ERack_t.NDrills
                     If ERack_t.Drill(bredj).Diam.Value > pdhight.Value Then
                         ERack_t.AddDrill(bredj - 1)
