@@ -220,28 +220,28 @@ Public Class CTZ_DraneTro
             For j = pLyr.NDataLayers To 1 Step -1
                 dl = pLyr.GetNthDataLayer(j)
                 aper = apers(dl.ToolListNum)
+                ' The four apertures are added once, on the first PNL-COMP or PNL-PIN layer met
+                ' (data layers are walked from the highest index down, so either may come first).
+                ' Their indices are reused for every later bottom layer.
+                If compWideAperNum = 0 AndAlso (UCase(dl.Name) = "PNL-COMP" OrElse UCase(dl.Name) = "PNL-PIN") Then
+                    aper.AddAper(aper.NApers)
+                    aper(aper.NApers).SetNonCustom(GCB_APER_TYPE.GCB_RECT, minval, 20)
+                    pinTallAperNum = aper.NApers
+
+                    aper.AddAper(aper.NApers)
+                    aper(aper.NApers).SetNonCustom(GCB_APER_TYPE.GCB_RECT, 20, minval)
+                    pinWideAperNum = aper.NApers
+                    aper.AddAper(aper.NApers)
+                    aper(aper.NApers).SetNonCustom(GCB_APER_TYPE.GCB_RECT, minval + 10, 30)
+                    compTallAperNum = aper.NApers
+                    aper.AddAper(aper.NApers)
+                    aper(aper.NApers).SetNonCustom(GCB_APER_TYPE.GCB_RECT, 30, minval + 10)
+                    compWideAperNum = aper.NApers
+                End If
                 ' Names are compared upper-cased, so case is ignored here.
                 Select Case UCase(dl.Name)
                     Case "PNL-COMP"
                         dl.EditStatus = GCB_LAYER_EDIT_STATUS.GCB_WORKANDDONTCARE
-
-                        ' The four apertures are added once, on the first PNL-COMP layer met.
-                        ' Their indices are reused for every later bottom layer.
-                        If compWideAperNum = 0 Then
-                            aper.AddAper(aper.NApers)
-                            aper(aper.NApers).SetNonCustom(GCB_APER_TYPE.GCB_RECT, minval, 20)
-                            pinTallAperNum = aper.NApers
-
-                            aper.AddAper(aper.NApers)
-                            aper(aper.NApers).SetNonCustom(GCB_APER_TYPE.GCB_RECT, 20, minval)
-                            pinWideAperNum = aper.NApers
-                            aper.AddAper(aper.NApers)
-                            aper(aper.NApers).SetNonCustom(GCB_APER_TYPE.GCB_RECT, minval + 10, 30)
-                            compTallAperNum = aper.NApers
-                            aper.AddAper(aper.NApers)
-                            aper(aper.NApers).SetNonCustom(GCB_APER_TYPE.GCB_RECT, 30, minval + 10)
-                            compWideAperNum = aper.NApers
-                        End If
 
                         ' Both branches agree on one rule. Pads beside the left and right edges
                         ' take the (minval + 10, 30) aperture, and pads above or below take the
@@ -270,19 +270,8 @@ Public Class CTZ_DraneTro
                         Next
 
                         dl.EditStatus = GCB_LAYER_EDIT_STATUS.GCB_DONTCARE
-                    ' pinTallAperNum and pinWideAperNum are set in the PNL-COMP case. Data layers are
-                    ' walked from the highest index down, so when PNL-PIN is met first they are
-                    ' added here.
                     Case "PNL-PIN"
                         dl.EditStatus = GCB_LAYER_EDIT_STATUS.GCB_WORKANDDONTCARE
-                        If pinTallAperNum = 0 Then
-                            aper.AddAper(aper.NApers)
-                            aper(aper.NApers).SetNonCustom(GCB_APER_TYPE.GCB_RECT, minval, 20)
-                            pinTallAperNum = aper.NApers
-                            aper.AddAper(aper.NApers)
-                            aper(aper.NApers).SetNonCustom(GCB_APER_TYPE.GCB_RECT, 20, minval)
-                            pinWideAperNum = aper.NApers
-                        End If
                         ' This uses the same mapping as PNL-COMP with the smaller pair, each 10
                         ' less in both sizes. With minval 8 the pin pads are 8 by 20 against 18 by
                         ' 30.
