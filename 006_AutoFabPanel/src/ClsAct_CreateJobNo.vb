@@ -186,6 +186,8 @@ Public Class ClsAct_CreateJobNo
                     GCBUNITS = DLGV_BarInn.unit
                     dMargin.Value = DLGV_BarInn.margin
                 Case "inn"
+                    ' The opposite side of layer L(k) in a job of n signal layers is L(n + 1 - k).
+                    gwhich = DLGV_JobInfo.signalcount
                     For ipl = 1 To IMAX
                         If dlgvalue.DropLayerSide(ipl) = 0 Then
                             ' iinnno is 0-based, so adding 1 gives the 1-based layer name, e.g. 2
@@ -280,6 +282,12 @@ Public Class ClsAct_CreateJobNo
                     dMargin.Value = DLGV_BarOut.margin
             End Select
         End If
+
+        ' The side mark below tells a single-sided legend (one legend layer) from a double-sided one (two).
+        ipl = 0
+        For ia = 1 To pLgs.NLayers
+            If pLgs.PhysicalLayer(ia).LayerType = GCB_PHYSLAYER_TYPE.GCB_PHYSLAYER_LEGEND Then ipl = ipl + 1
+        Next
 
         ' Scratch layer sharing tool list aL. Text is built here at the origin only to measure its
         ' extents before it is moved onto the target layer.

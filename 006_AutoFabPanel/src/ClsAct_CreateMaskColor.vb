@@ -129,13 +129,17 @@ Public Class ClsAct_CreateMaskColor
 
                 ' PNL-COMP is taken first. PNL-BED is the fallback, and if several layers match
                 ' it, the last one wins. With layer selection off, or with neither name present, k
-                ' stays 0 and the layer gets no text.
+                ' stays 0 and the layer gets no text. The map pad around the text goes on that
+                ' PNL-BED (kmap) when the text itself is on PNL-COMP.
                 If bLayerSelect Then
                     For j = 1 To physL1.NDataLayers
                         If UCase(physL1.GetNthDataLayer(j).Name) = "PNL-COMP" Then
                             k = j
                             Exit For
                         End If
+                    Next
+                    For j = 1 To physL1.NDataLayers
+                        If UCase(physL1.GetNthDataLayer(j).Name) = "PNL-BED" Then kmap = j
                     Next
                     If k = 0 Then
                         For j = 1 To physL1.NDataLayers

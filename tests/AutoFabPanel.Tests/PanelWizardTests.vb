@@ -180,6 +180,79 @@ Public Class PanelWizardTests
     End Sub
 
     <Fact>
+    Public Sub Default_JobNumbers_NameTheOppositeInnerLayer_AndMarkATwoSidedLegend()
+        LoadOutlineJob()
+        ' Two inner signal layers and a legend (physical type 3) on each side: four signal layers.
+        Dim job As String = File.ReadAllText(Board.Current.FilePath)
+        TestJob.Load(Function(xml) job.Replace("<Layer Id=""1""", "<Phys Num=""6"" Name=""L2"" Side=""2"" Type=""2"" /><Phys Num=""7"" Name=""L3"" Side=""2"" Type=""2"" />" &
+            "<Phys Num=""8"" Name=""SST"" Side=""0"" Type=""3"" /><Phys Num=""9"" Name=""SSB"" Side=""1"" Type=""3"" />" &
+            "<Layer Id=""5"" Name=""l2.gbr"" Kind=""0"" Phys=""6"" ToolList=""1"" /><Layer Id=""6"" Name=""l3.gbr"" Kind=""0"" Phys=""7"" ToolList=""1"" />" &
+            "<Layer Id=""7"" Name=""sst.gbr"" Kind=""0"" Phys=""8"" ToolList=""1"" /><Layer Id=""8"" Name=""ssb.gbr"" Kind=""0"" Phys=""9"" ToolList=""1"" /><Layer Id=""1"""))
+        TestJob.FreshDb()
+        Call New ClsDBAct_SaveRC().Dispose() ' opens, and so makes, the database
+        ' Position 1 names the opposite side; the legend gets the single/double-sided mark.
+        TestJob.Exec("update xcustom_setfont set tl1=1, tmarkside=-1 where pname='default'")
+        ' The mark's shape, in the (Chinese) shape folder of the tests' job.
+        Dim shape As String = Path.Combine(Directory.CreateDirectory(Path.Combine(TestJob.Root, "板框程式工具", "特殊形狀")).FullName, "雙面文字.cap")
+        File.WriteAllText(shape, "<Cap Dim1=""0.2"" Dim2=""0.1"" />")
+        Dim messages As New List(Of String)
+
+        Try
+            Ui.Run(Sub() Call New ClsEntry().Run(Nothing),
+                   Main("optdefault"),
+                   Ui.On("FrmSetJob", Sub(f)
+                                          f.Get(Of TextBox)("txtbx").Text = "6"
+                                          f.Get(Of TextBox)("txtby").Text = "4.5"
+                                          f.Get(Of CheckBox)("chkinner").Checked = True
+                                          f.Get(Of CheckBox)("chksilk").Checked = True
+                                          f.Get(Of Button)("btnnext").PerformClick()
+                                      End Sub),
+                   RunItems(Sub(f) f.Get(Of CheckBox)("chkjobno").Checked = True),
+                   Ui.OnMessage(AddressOf messages.Add))
+        Finally
+            File.Delete(shape)
+        End Try
+
+        Assert.Empty(messages)
+        ' The job numbers end in the opposite layer's name: the legends' and the inner layers' (L2 faces L3).
+        Assert.Equal({"SSB", "SST", "L3", "L2"}, Layers("PNL-PIN").Select(Function(l) l.Texts.Single().Str.Split(" "c).Last()))
+        ' Each legend's job number (the first two) has the double-sided mark beside it.
+        Assert.All(Layers("PNL-PIN").Take(2), Sub(l) Assert.Single(l.Pads, Function(p) Board.Current.ALists.Single(Function(a) a.Num = l.ToolList).Apers.Single(Function(a) a.Num = p.Aper).Custom = "雙面文字"))
+    End Sub
+
+    <Fact>
+    Public Sub Default_MaskColour_OnTheMaskCompLayer_WithAWindowPadOnItsBed()
+        LoadOutlineJob()
+        Dim job As String = File.ReadAllText(Board.Current.FilePath)
+        TestJob.Load(Function(xml) job.Replace("<Layer Id=""1""", "<Phys Num=""4"" Name=""TOPMASK"" Side=""0"" Type=""4"" />" &
+            "<Phys Num=""5"" Name=""BOTMASK"" Side=""1"" Type=""4"" /><Layer Id=""5"" Name=""tm.gbr"" Kind=""0"" Phys=""4"" ToolList=""1"" />" &
+            "<Layer Id=""6"" Name=""bm.gbr"" Kind=""0"" Phys=""5"" ToolList=""1"" /><Layer Id=""1"""))
+        TestJob.FreshDb()
+        Call New ClsDBAct_SaveRC().Dispose() ' opens, and so makes, the database
+        ' The mask colour label below the panel, half way along.
+        TestJob.Exec("update xcustom_runitem set runmaskcolor=-1 where pname='default'")
+        TestJob.Exec("insert into xcustom_mmaskcolor values('default',1,0,0.5,0.3,'green','black')")
+        Dim messages As New List(Of String)
+
+        Ui.Run(Sub() Call New ClsEntry().Run(Nothing),
+               Main("optdefault"),
+               Ui.On("FrmSetJob", Sub(f)
+                                      f.Get(Of TextBox)("txtbx").Text = "6"
+                                      f.Get(Of TextBox)("txtby").Text = "4.5"
+                                      f.Get(Of CheckBox)("chkmask").Checked = True
+                                      f.Get(Of Button)("btnnext").PerformClick()
+                                  End Sub),
+               RunItems(),
+               Ui.OnMessage(AddressOf messages.Add))
+
+        Assert.Empty(messages)
+        ' The label on each mask layer's PNL-COMP, and the window pad around it on its PNL-BED.
+        Assert.Equal({"COLOR : GREEN", "COLOR : BLACK"}, Layers("PNL-COMP").Select(Function(l) l.Texts.Last().Str))
+        Assert.All(Layers("PNL-BED"), Sub(l) Assert.Single(l.Pads, Function(p) p.Attr = "AUTOPANEL=MASKCOLOR-1"))
+        Assert.Equal(2, Layers("PNL-BED").Count)
+    End Sub
+
+    <Fact>
     Public Sub SavedRecord_ChosenAgainWithGo_GivesTheSamePanel_WithItsItemsOnAndOff()
         LoadOutlineJob()
         TestJob.FreshDb()
