@@ -7,9 +7,9 @@ Friend Class FrmExtractBOM
 #Region "Private Constants and Member Variables"
 	Private Declare Function GetWindowLong Lib "user32" Alias "GetWindowLongA" (ByVal hwnd As Integer, ByVal nIndex As Integer) As Integer
 	Private Declare Function SetWindowLong Lib "user32" Alias "SetWindowLongA" (ByVal hwnd As Integer, ByVal nIndex As Integer, ByVal dwNewLong As Integer) As Integer
-	Private Declare Function GetRunningObjectTable Lib "ole32.dll" (ByVal reserved As Integer) As IRunningObjectTable
-	Private Declare Function CreateItemMoniker Lib "ole32.dll" (ByVal lpszDelim As String, ByVal lpszItem As String) As IMoniker
-	Private Declare Function CreateBindCtx Lib "ole32.dll" (ByVal reserved As Integer) As IBindCtx
+	Private Declare Function GetRunningObjectTable Lib "ole32.dll" (ByVal reserved As Integer, ByRef prot As IRunningObjectTable) As Integer
+	Private Declare Unicode Function CreateItemMoniker Lib "ole32.dll" (ByVal lpszDelim As String, ByVal lpszItem As String, ByRef ppmk As IMoniker) As Integer
+	Private Declare Function CreateBindCtx Lib "ole32.dll" (ByVal reserved As Integer, ByRef ppbc As IBindCtx) As Integer
 	''' <summary>
 	''' Edit-control style that makes the box convert typed letters to upper case.
 	''' </summary>
@@ -84,13 +84,15 @@ Friend Class FrmExtractBOM
             Dim wb As Object = Nothing
             enumMoniker = Nothing
 
-            Dim rot As IRunningObjectTable = GetRunningObjectTable(0)
+            Dim rot As IRunningObjectTable = Nothing
+            GetRunningObjectTable(0, rot)
             rot.EnumRunning(enumMoniker)
             enumMoniker.Reset()
 
             ' Next returns 0 while it fetched a moniker into slot 0.
             While enumMoniker.Next(1, monikers, IntPtr.Zero) = 0
-                Dim ctx As IBindCtx = CreateBindCtx(0)
+                Dim ctx As IBindCtx = Nothing
+                CreateBindCtx(0, ctx)
                 Dim strDisplayName As String = ""
                 monikers(0).GetDisplayName(ctx, Nothing, strDisplayName)
                 strDisplayName = strDisplayName.ToUpper()
@@ -123,6 +125,7 @@ Friend Class FrmExtractBOM
 
         Try
             ReDim monikers(1)
+            CreateBindCtx(0, ctx)
             ctx.GetRunningObjectTable(rot)
             rot.EnumRunning(enumMoniker)
             enumMoniker.Reset()
@@ -1077,9 +1080,9 @@ ErrorHandler:
                 blnIsValid = True
             End If
 
-            ' Check if 2-char string follows format AA-IV
+            ' Check if 2-char string follows format AA-IV: A to H take any second letter, I only A to V
         ElseIf Len(strColLtrs) = 2 Then
-            If (Asc(Mid(strColLtrs, 1, 1)) >= 65 And Asc(Mid(strColLtrs, 1, 1)) <= 73) Or (Asc(Mid(strColLtrs, 2, 1)) >= 65 And Asc(Mid(strColLtrs, 2, 1)) <= 86) Then
+            If (Asc(Mid(strColLtrs, 1, 1)) >= 65 And Asc(Mid(strColLtrs, 1, 1)) <= 72 And Asc(Mid(strColLtrs, 2, 1)) >= 65 And Asc(Mid(strColLtrs, 2, 1)) <= 90) Or (Asc(Mid(strColLtrs, 1, 1)) = 73 And Asc(Mid(strColLtrs, 2, 1)) >= 65 And Asc(Mid(strColLtrs, 2, 1)) <= 86) Then
                 blnIsValid = True
             End If
         End If

@@ -178,6 +178,26 @@ Public Class ExtractBOMTests
         Assert.Equal(label, shown)
     End Sub
 
+    ' Column letters: A to Z, then AA to IV; a letter and a digit, or a column past IV, is none.
+    <Theory>
+    <InlineData("AZ", "AZ1:AZ5")>
+    <InlineData("A1", "<<NONE>>")>
+    <InlineData("JA", "<<NONE>>")>
+    <InlineData("IW", "<<NONE>>")>
+    Public Sub ColumnLetters_AreValidatedAsTyped(column As String, label As String)
+        Dim file As String = Sample("bom.csv")
+        Dim widths(14) As Integer
+        Dim shown As String = Nothing
+        CallDll(file, widths,
+            OnBom(Sub(f)
+                      f.Get(Of TextBox)("txtColumnRefDeg").Text = column
+                      shown = f.Get(Of Label)("lblRangeRefDes").Text
+                      f.Press("cmdCancel")
+                  End Sub))
+
+        Assert.Equal(label, shown)
+    End Sub
+
     <Theory>
     <InlineData("$4:$5,$2:$4,", "$2:$5,")>
     <InlineData("$5:$5,$3:$2,", "$2:$3,$5:$5,")>
