@@ -12,11 +12,11 @@ namespace CopperBalance.Tests
     /// <summary>Flex PCB import (FlexPcbOptim, NorleVik.PanelMain) in an inch job and in an mm job.</summary>
     public class FlexImportTests : IDisposable
     {
-        readonly string _home = Path.Combine(Path.GetTempPath(), "FlexImportTests-" + Guid.NewGuid().ToString("N"));
+        readonly string _home = Path.Combine(Path.GetTempPath(), "Flex Import Tests-" + Guid.NewGuid().ToString("N"));
         readonly string _dataHome = Environment.GetEnvironmentVariable("XDG_DATA_HOME");
         readonly string _configHome = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME");
 
-        /// <summary>The form's settings and the nester's files go to a fresh folder, so the form starts as on a first run (in mm).</summary>
+        /// <summary>The form's settings and the nester's files go to a fresh folder (its name with spaces), so the form starts as on a first run (in mm).</summary>
         public FlexImportTests()
         {
             Environment.SetEnvironmentVariable("XDG_DATA_HOME", Directory.CreateDirectory(Path.Combine(_home, "data")).FullName);
@@ -32,12 +32,21 @@ namespace CopperBalance.Tests
 
         /// <summary>
         /// A 2.5 x 1 in board (63.5 x 25.4 mm) nested on a 10 x 8 in sheet given in mm, with 0.1 in
-        /// clearance and spacing: the imported boards and the sheet's box are in the job's units.
+        /// clearance and spacing: the imported boards and the sheet's box are in the job's units,
+        /// also where the user's culture writes a decimal comma.
         /// </summary>
         [Theory]
-        [InlineData(0, 1.0)]
-        [InlineData(1, 25.4)]
-        public void FlexImportPutsTheBoardsOnTheSheetInTheJobsUnits(int units, double k)
+        [InlineData(0, 1.0, "en-US")]
+        [InlineData(1, 25.4, "de-DE")]
+        public void FlexImportPutsTheBoardsOnTheSheetInTheJobsUnits(int units, double k, string culture)
+        {
+            CultureInfo before = CultureInfo.CurrentCulture;
+            CultureInfo.CurrentCulture = new CultureInfo(culture);
+            try { FlexImport(units, k); }
+            finally { CultureInfo.CurrentCulture = before; }
+        }
+
+        void FlexImport(int units, double k)
         {
             string job = string.Format(CultureInfo.InvariantCulture, @"<Job Units='{0}' BedXMax='{1}' BedYMax='{1}'>
   <Layer Id='1' Name='outline.gbr' Kind='2' ToolList='1'>

@@ -133,6 +133,55 @@ namespace CopperBalance.Tests
             Assert.Equal(2, model.dbSetting._nRotations);
         }
 
+        /// <summary>
+        /// Open: a file of another kind is kept and its error shown; a settings file opened stays
+        /// the one Save writes, also after a run (which saves the default file too).
+        /// </summary>
+        [Fact]
+        public void FlexOpenKeepsAFileOfAnotherKind_AndSaveWritesTheSettingsFileOpened()
+        {
+            LoadJob(MmJob);
+            string other = Path.Combine(_home, "other.xml"), mine = Path.Combine(_home, "mine.xml");
+            File.WriteAllText(other, "<notes/>");
+            using (var w = new StreamWriter(mine))
+                new XmlSerializer(typeof(GCDBPanelModel)).Serialize(w, new GCDBPanelModel());
+            string message = null;
+            int settled = 0;
+            // Mono's file dialog: the path typed into its name box, then Open (once it has settled).
+            Ui.Step choose(string path) => Ui.On<Form>(d =>
+            {
+                var all = new List<Control>();
+                void Walk(Control c) { foreach (Control x in c.Controls) { all.Add(x); Walk(x); } }
+                Walk(d);
+                all.OfType<ComboBox>().First(c => c.DropDownStyle == ComboBoxStyle.DropDown).Text = path;
+                all.OfType<Button>().First(b => b.Text == "Open").PerformClick();
+            }, d => d.GetType().Name == "DialogForm" && ++settled % 10 == 0);
+            Ui.Step flex(Action<Form> act) => Ui.On<Form>(act, f => f.Text == "FlexPCB Optimization");
+
+            Assert.True(Ui.Run(() => { new FlexPcbOptim().Optimize(0, 0, 0, 0); Loop("FlexPCB Optimization"); },
+                Ui.On<Form>(f => Get<Button>(f, "btOK").PerformClick(), f => f.Text == "Job Board"),
+                flex(f => Field<ToolStripButton>(f, "openToolStripButton").PerformClick()),
+                choose(other),
+                Ui.On<Form>(box => { message = (string)box.GetType().GetField("msgbox_text", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).GetValue(box); box.Close(); },
+                            box => box.GetType().Name == "MessageBoxForm"),
+                flex(f => Field<ToolStripButton>(f, "openToolStripButton").PerformClick()),
+                choose(mine),
+                flex(f =>
+                {
+                    Get<TextBox>(f, "numericTextBox4").Text = "100";
+                    Get<TextBox>(f, "numericTextBox3").Text = "80";
+                    Get<Button>(f, "btRun").PerformClick();
+                    Get<TextBox>(f, "numericTextBox4").Text = "150";
+                    Field<ToolStripButton>(f, "saveToolStripButton").PerformClick();
+                    f.Close();
+                })));
+
+            Assert.True(File.Exists(other));
+            Assert.NotNull(message);
+            var model = (GCDBPanelModel)new XmlSerializer(typeof(GCDBPanelModel)).Deserialize(new StringReader(File.ReadAllText(mine)));
+            Assert.Equal(150, model.dbBorad._dW);
+        }
+
         [Fact]
         public void FlexRunWithoutAJobBoardSaysSoInsteadOfFailing()
         {

@@ -27,10 +27,20 @@ namespace CopperBalance.InsertTab
 
         private void btOk_Click(object sender, EventArgs e)
         {
-            _dBiteGap = Convert.ToDouble(tbBiteGap.Text);
-            _dBiteOffset = Convert.ToDouble(tbOffset.Text);
-            _dDiam = Convert.ToDouble(tbDiam.Text);
-            _dPathGap = Convert.ToDouble(tbPathGap.Text);
+            // A box that holds no number (a cleared box, for one) is reported, and nothing is
+            // inserted or saved.
+            try
+            {
+                _dBiteGap = Convert.ToDouble(tbBiteGap.Text);
+                _dBiteOffset = Convert.ToDouble(tbOffset.Text);
+                _dDiam = Convert.ToDouble(tbDiam.Text);
+                _dPathGap = Convert.ToDouble(tbPathGap.Text);
+            }
+            catch (FormatException)
+            {
+                MessageBox.Show(this, "Invalid number", "Insert Rout Tab", MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
+                return;
+            }
             _nBites = (int)nbNumBites.Value;
             // Bite side is stored as 0 for left and 1 for anything else, matching the 0/1 test in
             // uInsertTab_Load.

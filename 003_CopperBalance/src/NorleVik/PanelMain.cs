@@ -9,6 +9,7 @@ using System.Collections.Generic;
 using CopperBalance.Properties;
 using System.Runtime.InteropServices;
 using System.Diagnostics;
+using System.Globalization;
 using System.Reflection;
 
 namespace CopperBalance.NorleVik
@@ -267,10 +268,11 @@ namespace CopperBalance.NorleVik
         }
 
         /// <summary>
-        /// A settings file that fails to deserialize is deleted, so a corrupt default file is
-        /// replaced on the next save instead of failing on every start.
+        /// A default settings file that fails to deserialize is deleted, so a corrupt default file
+        /// is replaced on the next save instead of failing on every start. A file the user opened
+        /// is kept and the error shown; false tells that nothing was loaded.
         /// </summary>
-        private void LoadIniXML(string FileName)
+        private bool LoadIniXML(string FileName)
         {
             TextReader txtWriter = new StreamReader(FileName);
             try
@@ -286,10 +288,16 @@ namespace CopperBalance.NorleVik
             catch (Exception e)
             {
                 txtWriter.Close();
+                if (FileName != System.Environment.GetFolderPath(System.Environment.SpecialFolder.LocalApplicationData) + "\\FlexPCBOptimization.xml")
+                {
+                    MessageBox.Show(this, e.Message, "Panel Optimization", MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
+                    return false;
+                }
                 File.Delete(FileName);
-                return;
+                return false;
             }
             txtWriter.Close();
+            return true;
         }
 
         #endregion
@@ -304,8 +312,8 @@ namespace CopperBalance.NorleVik
             if (ofdlg.ShowDialog(this) == DialogResult.OK)
             {
                 string sFile = ofdlg.FileName;
-                LoadIniXML(sFile);
-                _siniPath = sFile;
+                if (LoadIniXML(sFile))
+                    _siniPath = sFile;
             }
         }
 
@@ -709,8 +717,8 @@ namespace CopperBalance.NorleVik
             double w = WeldeNor.Gf.ConvertUnits(this._dbPanelModel.dbBorad._dW, _CUnit, WeldeNor.GCB_UNITS.GCB_MM);
             double h = WeldeNor.Gf.ConvertUnits(this._dbPanelModel.dbBorad._dH, _CUnit, WeldeNor.GCB_UNITS.GCB_MM);
 
-            String y = h.ToString();
-            String x = w.ToString();
+            String y = h.ToString(CultureInfo.InvariantCulture);
+            String x = w.ToString(CultureInfo.InvariantCulture);
             String rect = "<rect x=\"0\" y=\"0\" width=\"" + x + "\" height=\"" + y + "\"\r\n                  style=\"stroke:pink;stroke-width:1;fill-opacity:0.1\"/>\n";
 
             txt = prefix + rect;
@@ -737,16 +745,15 @@ namespace CopperBalance.NorleVik
                 double ex = tt.xEnd;
                 double ey = tt.yEnd;
 
-                // Numbers are written with the current culture's ToString. A culture with a
-                // decimal comma would put commas into the SVG coordinates.
-                String sxe = ex.ToString();
-                String sye = ey.ToString();
+                // Numbers are written with a decimal point, whatever the current culture.
+                String sxe = ex.ToString(CultureInfo.InvariantCulture);
+                String sye = ey.ToString(CultureInfo.InvariantCulture);
 
                 // A subpath starts at the first segment and again after any segment that closes
                 // back onto the current subpath start.
                 if (bNewPath)
                 {
-                    oline = oline + " M" + sx.ToString() + " " + sy.ToString() + "\n";
+                    oline = oline + " M" + sx.ToString(CultureInfo.InvariantCulture) + " " + sy.ToString(CultureInfo.InvariantCulture) + "\n";
                     sStartX = sx;
                     sStartY = sy;
                     bNewPath = false;
@@ -754,7 +761,7 @@ namespace CopperBalance.NorleVik
 
                 if (bBreakAferThis)
                 {
-                    oline = oline + " L" + sx.ToString() + " " + sy.ToString() + "\n";
+                    oline = oline + " L" + sx.ToString(CultureInfo.InvariantCulture) + " " + sy.ToString(CultureInfo.InvariantCulture) + "\n";
                     sStartX = sx;
                     sStartY = sy;
                     bBreakAferThis = false;
@@ -779,7 +786,7 @@ namespace CopperBalance.NorleVik
                         // SVG uses it for both rx and ry with no x-axis rotation, so every arc is
                         // circular.
                         double dist = Math.Sqrt((ex - cx) * (ex - cx) + (ey - cy) * (ey - cy));
-                        oline = oline + "A " + dist.ToString() + " " + dist.ToString() + " 0 " + sflag + sweep + sxe + " " + sye + "\n";
+                        oline = oline + "A " + dist.ToString(CultureInfo.InvariantCulture) + " " + dist.ToString(CultureInfo.InvariantCulture) + " 0 " + sflag + sweep + sxe + " " + sye + "\n";
                     }
 
                     else
@@ -866,11 +873,10 @@ namespace CopperBalance.NorleVik
             // The optimiser takes nine pipe-separated fields in this fixed order: rotations,
             // population, mutation, spacing mm, arc tolerance mm, mode, clearance mm, array,
             // pair-only. Reordering breaks the external contract.
-            String args1 = fixdeg + "|" + fixpop + "|" + fixmut + "|" + dparam1.ToString() + "|" + dparam2.ToString() + "|" + ip + "|" + q.ToString() + "|" + carray + "|" + ponly;
+            String args1 = fixdeg + "|" + fixpop + "|" + fixmut + "|" + dparam1.ToString(CultureInfo.InvariantCulture) + "|" + dparam2.ToString(CultureInfo.InvariantCulture) + "|" + ip + "|" + q.ToString(CultureInfo.InvariantCulture) + "|" + carray + "|" + ponly;
 
-            // The paths are not quoted, so a path containing a space would split into extra
-            // arguments.
-            String args = _svgPath + " " + _svgPathOut + " " + args1;
+            // The paths are quoted, so a path containing a space stays one argument.
+            String args = "\"" + _svgPath + "\" \"" + _svgPathOut + "\" " + args1;
             // This blocks until the nester exits while still pumping UI messages. The import
             // button is re-enabled only if the output SVG exists afterwards.
             ExecuteCommand(sExe, args);
@@ -878,12 +884,14 @@ namespace CopperBalance.NorleVik
             this.btRun.Enabled = true;
 
             // The settings are saved both to the last-used file and to the per-user default file,
-            // which is reloaded on the next start.
+            // which is reloaded on the next start. The last-used file stays the one Save writes.
             Save(_siniPath);
+            string sLastPath = _siniPath;
 
             string sPath = System.Environment.GetFolderPath(System.Environment.SpecialFolder.LocalApplicationData) + "\\FlexPCBOptimization.xml";
 
             Save(sPath);
+            _siniPath = sLastPath;
 
         }
 
@@ -977,11 +985,11 @@ namespace CopperBalance.NorleVik
                 string gt = item.Attributes[0].Value;
                 string[] gtt = gt.Split(new char[] { '(', ')' });
                 string[] gttt = gtt[1].Split(new char[] { ' ' });
-                float gx = float.Parse(gttt[0]);
-                float gy = float.Parse(gttt[1]);
+                float gx = float.Parse(gttt[0], CultureInfo.InvariantCulture);
+                float gy = float.Parse(gttt[1], CultureInfo.InvariantCulture);
                 gx = (float)(WeldeNor.Gf.ConvertUnits(gx, WeldeNor.GCB_UNITS.GCB_MM, _JobU));
                 gy = (float)(WeldeNor.Gf.ConvertUnits(gy, WeldeNor.GCB_UNITS.GCB_MM, _JobU));
-                float rot = float.Parse(gtt[3]);
+                float rot = float.Parse(gtt[3], CultureInfo.InvariantCulture);
                 Matrix m = new Matrix();
                 m.Translate(gx, gy);
                 m.Rotate(rot);
@@ -1131,13 +1139,13 @@ namespace CopperBalance.NorleVik
                     string gt = node.Attributes[0].Value;
                     string[] gtt = gt.Split(new char[] { '(', ')' });
                     string[] gttt = gtt[1].Split(new char[] { ' ' });
-                    float gx = float.Parse(gttt[0]);
-                    float gy = float.Parse(gttt[1]);
+                    float gx = float.Parse(gttt[0], CultureInfo.InvariantCulture);
+                    float gy = float.Parse(gttt[1], CultureInfo.InvariantCulture);
                     // The nesting output is in mm, because the exporter writes mm. Only the
                     // translation is converted to job units; the angle carries no unit.
                     gx = (float)(WeldeNor.Gf.ConvertUnits(gx, WeldeNor.GCB_UNITS.GCB_MM, _JobU));
                     gy = (float)(WeldeNor.Gf.ConvertUnits(gy, WeldeNor.GCB_UNITS.GCB_MM, _JobU));
-                    float rot = float.Parse(gtt[3]);
+                    float rot = float.Parse(gtt[3], CultureInfo.InvariantCulture);
                     // Matrix.Translate and Rotate prepend by default, so the point is rotated
                     // first and then translated. This matches the SVG order translate(...)
                     // rotate(...).
@@ -1650,11 +1658,11 @@ namespace CopperBalance.NorleVik
                 string gt = item.Attributes[0].Value;
                 string[] gtt = gt.Split(new char[] { '(', ')' });
                 string[] gttt = gtt[1].Split(new char[] { ' ' });
-                float gx = float.Parse(gttt[0]);
-                float gy = float.Parse(gttt[1]);
+                float gx = float.Parse(gttt[0], CultureInfo.InvariantCulture);
+                float gy = float.Parse(gttt[1], CultureInfo.InvariantCulture);
                 gx = (float)(WeldeNor.Gf.ConvertUnits(gx, WeldeNor.GCB_UNITS.GCB_MM, _JobU));
                 gy = (float)(WeldeNor.Gf.ConvertUnits(gy, WeldeNor.GCB_UNITS.GCB_MM, _JobU));
-                float rot = float.Parse(gtt[3]);
+                float rot = float.Parse(gtt[3], CultureInfo.InvariantCulture);
                 // The last placement with rotation under 0.1 degrees becomes the reference, and t0
                 // stays -1 when there is none.
                 if (Math.Abs(rot) < 0.1)
