@@ -385,7 +385,7 @@ namespace MilaRen
                         // With no area tools the layer reports UNPLATED, whatever the line tool
                         // count is.
                         if (0 != nFeatArea)
-                            Plating = (0 == nFeatLine) ? GCB_LAYER_PLATING.BOTH: GCB_LAYER_PLATING.PLATED;
+                            Plating = (0 == nFeatLine) ? GCB_LAYER_PLATING.PLATED : GCB_LAYER_PLATING.BOTH;
                         else
                             Plating = GCB_LAYER_PLATING.UNPLATED;
 

@@ -680,7 +680,7 @@ namespace MilaRen
                 bool flag = this.invalidate();
                 if (flag)
                 {
-                    Module1.gqp(this.m_pR, (short)value);
+                    Module1.PartSetValUnits2(this.m_pR, (short)value);
                 }
                 GC.KeepAlive(this);
             }
@@ -1009,7 +1009,7 @@ namespace MilaRen
             {
                 if (this.invalidate())
                 {
-                    Module1.gpw(this.m_pSR, value);
+                    Module1.StepRepeatSetYOffset(this.m_pSR, value);
                 }
                 GC.KeepAlive(this);
             }
