@@ -288,8 +288,15 @@ namespace CopperBalance.InsertTab
         {
             if ((double)nbNumBites.Value > 0)
             {
-                double dist = Convert.ToDouble(tbPathGap.Text) / (double)nbNumBites.Value;
-                tbBiteGap.Text = dist.ToString();
+                try
+                {
+                    double dist = Convert.ToDouble(tbPathGap.Text) / (double)nbNumBites.Value;
+                    tbBiteGap.Text = dist.ToString();
+                }
+                catch (FormatException)
+                {
+                    MessageBox.Show(this, "Invalid number", "Insert Rout Tab", MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
+                }
             }
         }
 
@@ -298,8 +305,15 @@ namespace CopperBalance.InsertTab
         /// </summary>
         private void tbPathGap_MouseDoubleClick(object sender, MouseEventArgs e)
         {
-            double dist = (double)nbNumBites.Value * Convert.ToDouble(tbBiteGap.Text);
-            tbPathGap.Text = dist.ToString();
+            try
+            {
+                double dist = (double)nbNumBites.Value * Convert.ToDouble(tbBiteGap.Text);
+                tbPathGap.Text = dist.ToString();
+            }
+            catch (FormatException)
+            {
+                MessageBox.Show(this, "Invalid number", "Insert Rout Tab", MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
+            }
         }
 
         private void tbBiteGap_MouseEnter(object sender, EventArgs e)
