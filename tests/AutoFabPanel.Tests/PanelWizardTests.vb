@@ -21,6 +21,18 @@ Public Class PanelWizardTests
                                       .Replace("<Layer Id=""1""", "<Phys Num=""3"" Name=""OUTLINE"" Side=""3"" Type=""7"" /><Layer Id=""1"""))
     End Sub
 
+    ''' <summary>The outline job with more physical and data layers (their XML) before its first layer.</summary>
+    Private Shared Sub LoadOutlineJob(more As String)
+        LoadOutlineJob()
+        Dim job As String = File.ReadAllText(Board.Current.FilePath)
+        TestJob.Load(Function(xml) job.Replace("<Layer Id=""1""", more & "<Layer Id=""1"""))
+    End Sub
+
+    ''' <summary>Top and bottom solder mask (physical type 4) beside the copper.</summary>
+    Private Const MaskLayers As String = "<Phys Num=""4"" Name=""TOPMASK"" Side=""0"" Type=""4"" />" &
+        "<Phys Num=""5"" Name=""BOTMASK"" Side=""1"" Type=""4"" /><Layer Id=""5"" Name=""tm.gbr"" Kind=""0"" Phys=""4"" ToolList=""1"" />" &
+        "<Layer Id=""6"" Name=""bm.gbr"" Kind=""0"" Phys=""5"" ToolList=""1"" />"
+
     Private Shared Function Layers(prefix As String) As List(Of Layer)
         Return Board.Current.Layers.Where(Function(l) l.Name.StartsWith(prefix)).ToList()
     End Function
@@ -139,12 +151,7 @@ Public Class PanelWizardTests
 
     <Fact>
     Public Sub Default_OnTheSolderMaskWithBarOff_PutsTheMaskPinsAndJobNumbers()
-        LoadOutlineJob()
-        ' Top and bottom solder mask (physical type 4) beside the copper.
-        Dim job As String = File.ReadAllText(Board.Current.FilePath)
-        TestJob.Load(Function(xml) job.Replace("<Layer Id=""1""", "<Phys Num=""4"" Name=""TOPMASK"" Side=""0"" Type=""4"" />" &
-            "<Phys Num=""5"" Name=""BOTMASK"" Side=""1"" Type=""4"" /><Layer Id=""5"" Name=""tm.gbr"" Kind=""0"" Phys=""4"" ToolList=""1"" />" &
-            "<Layer Id=""6"" Name=""bm.gbr"" Kind=""0"" Phys=""5"" ToolList=""1"" /><Layer Id=""1"""))
+        LoadOutlineJob(MaskLayers)
         TestJob.FreshDb()
         Dim messages As New List(Of String)
 
@@ -181,13 +188,11 @@ Public Class PanelWizardTests
 
     <Fact>
     Public Sub Default_JobNumbers_NameTheOppositeInnerLayer_AndMarkATwoSidedLegend()
-        LoadOutlineJob()
         ' Two inner signal layers and a legend (physical type 3) on each side: four signal layers.
-        Dim job As String = File.ReadAllText(Board.Current.FilePath)
-        TestJob.Load(Function(xml) job.Replace("<Layer Id=""1""", "<Phys Num=""6"" Name=""L2"" Side=""2"" Type=""2"" /><Phys Num=""7"" Name=""L3"" Side=""2"" Type=""2"" />" &
+        LoadOutlineJob("<Phys Num=""6"" Name=""L2"" Side=""2"" Type=""2"" /><Phys Num=""7"" Name=""L3"" Side=""2"" Type=""2"" />" &
             "<Phys Num=""8"" Name=""SST"" Side=""0"" Type=""3"" /><Phys Num=""9"" Name=""SSB"" Side=""1"" Type=""3"" />" &
             "<Layer Id=""5"" Name=""l2.gbr"" Kind=""0"" Phys=""6"" ToolList=""1"" /><Layer Id=""6"" Name=""l3.gbr"" Kind=""0"" Phys=""7"" ToolList=""1"" />" &
-            "<Layer Id=""7"" Name=""sst.gbr"" Kind=""0"" Phys=""8"" ToolList=""1"" /><Layer Id=""8"" Name=""ssb.gbr"" Kind=""0"" Phys=""9"" ToolList=""1"" /><Layer Id=""1"""))
+            "<Layer Id=""7"" Name=""sst.gbr"" Kind=""0"" Phys=""8"" ToolList=""1"" /><Layer Id=""8"" Name=""ssb.gbr"" Kind=""0"" Phys=""9"" ToolList=""1"" />")
         TestJob.FreshDb()
         Call New ClsDBAct_SaveRC().Dispose() ' opens, and so makes, the database
         ' Position 1 names the opposite side; the legend gets the single/double-sided mark.
@@ -222,11 +227,7 @@ Public Class PanelWizardTests
 
     <Fact>
     Public Sub Default_MaskColour_OnTheMaskCompLayer_WithAWindowPadOnItsBed()
-        LoadOutlineJob()
-        Dim job As String = File.ReadAllText(Board.Current.FilePath)
-        TestJob.Load(Function(xml) job.Replace("<Layer Id=""1""", "<Phys Num=""4"" Name=""TOPMASK"" Side=""0"" Type=""4"" />" &
-            "<Phys Num=""5"" Name=""BOTMASK"" Side=""1"" Type=""4"" /><Layer Id=""5"" Name=""tm.gbr"" Kind=""0"" Phys=""4"" ToolList=""1"" />" &
-            "<Layer Id=""6"" Name=""bm.gbr"" Kind=""0"" Phys=""5"" ToolList=""1"" /><Layer Id=""1"""))
+        LoadOutlineJob(MaskLayers)
         TestJob.FreshDb()
         Call New ClsDBAct_SaveRC().Dispose() ' opens, and so makes, the database
         ' The mask colour label below the panel, half way along.

@@ -106,10 +106,11 @@ namespace CopperBalance.Tests
         }
 
         /// <summary>
-        /// Opens the rout-tab control in the host's extension dialog, runs act on it, then presses
-        /// Cancel (which closes the dialog); returns what the host wrote to its log.
+        /// Opens the rout-tab control in the host's extension dialog, runs act on it, then the
+        /// answers (steps on the forms act opens), then presses Cancel (which closes the dialog);
+        /// returns what the host wrote to its log.
         /// </summary>
-        internal static string RoutTab(Action<Form> act)
+        internal static string RoutTab(Action<Form> act, params Ui.Step[] answers)
         {
             var log = new StringWriter();
             TextWriter stdout = Console.Out;
@@ -120,7 +121,8 @@ namespace CopperBalance.Tests
                 {
                     Gf.ShowFloatDialog(typeof(CuBalance).Assembly.Location, "CopperBalance.InsertTab.uInsertTab", "Insert Rout Tab", "", 0);
                     Application.Run(Application.OpenForms.Cast<Form>().Last());
-                }, Ui.On<Form>(f => { act(f); Find<Button>(f, "btCancel").PerformClick(); })));
+                }, new[] { Ui.On<Form>(act) }.Concat(answers)
+                     .Append(Ui.On<Form>(f => Find<Button>(f, "btCancel").PerformClick(), f => f.GetType().Name != "MessageBoxForm")).ToArray()));
             }
             finally
             {

@@ -162,8 +162,7 @@ namespace CopperBalance.Tests
                 Ui.On<Form>(f => Get<Button>(f, "btOK").PerformClick(), f => f.Text == "Job Board"),
                 flex(f => Field<ToolStripButton>(f, "openToolStripButton").PerformClick()),
                 choose(other),
-                Ui.On<Form>(box => { message = (string)box.GetType().GetField("msgbox_text", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).GetValue(box); box.Close(); },
-                            box => box.GetType().Name == "MessageBoxForm"),
+                Ui.OnMessage(m => message = m),
                 flex(f => Field<ToolStripButton>(f, "openToolStripButton").PerformClick()),
                 choose(mine),
                 flex(f =>

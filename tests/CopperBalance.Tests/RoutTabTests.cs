@@ -1,11 +1,7 @@
-using System;
 using System.Configuration;
-using System.Linq;
-using System.Reflection;
 using System.IO;
 using System.Windows.Forms;
 using HostStandIn;
-using WeldeNor;
 using Xunit;
 using static CopperBalance.Tests.CopperTests;
 
@@ -51,28 +47,11 @@ namespace CopperBalance.Tests
         public void OkWithAClearedBox_SaysSoAndInsertsNothing()
         {
             Board.Load(Path.Combine(Path.GetDirectoryName(typeof(RoutTabTests).Assembly.Location), "sample.xml"));
-            var log = new StringWriter();
-            TextWriter stdout = Console.Out;
-            Console.SetOut(log);
             string message = null;
-            try
-            {
-                Assert.True(Ui.Run(() =>
-                    {
-                        Gf.ShowFloatDialog(typeof(CuBalance).Assembly.Location, "CopperBalance.InsertTab.uInsertTab", "Insert Rout Tab", "", 0);
-                        Application.Run(Application.OpenForms.Cast<Form>().Last());
-                    },
-                    Ui.On<Form>(f => { Find<TextBox>(f, "tbPathGap").Text = ""; Find<Button>(f, "btOk").PerformClick(); }),
-                    Ui.On<Form>(box => { message = (string)box.GetType().GetField("msgbox_text", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(box); box.Close(); },
-                                box => box.GetType().Name == "MessageBoxForm"),
-                    Ui.On<Form>(f => Find<Button>(f, "btCancel").PerformClick(), f => f.GetType().Name != "MessageBoxForm")));
-            }
-            finally
-            {
-                Console.SetOut(stdout);
-            }
+            string log = RoutTab(f => { Find<TextBox>(f, "tbPathGap").Text = ""; Find<Button>(f, "btOk").PerformClick(); },
+                                 Ui.OnMessage(m => message = m));
             Assert.Equal("Invalid number", message);
-            Assert.DoesNotContain("path gap", log.ToString());
+            Assert.DoesNotContain("path gap", log);
         }
     }
 }

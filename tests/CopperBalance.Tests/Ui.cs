@@ -54,6 +54,13 @@ namespace CopperBalance.Tests
             return queue.Count == 0;
         }
 
+        /// <summary>Closes the open message box, handing its text to seen.</summary>
+        public static Step OnMessage(Action<string> seen) => On<Form>(box =>
+        {
+            seen((string)box.GetType().GetField("msgbox_text", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(box));
+            box.Close();
+        }, box => box.GetType().Name == "MessageBoxForm");
+
         /// <summary>The form's control (field) of that name.</summary>
         public static T Get<T>(Form form, string name) where T : class
             => form.GetType().GetField(name, BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public)?.GetValue(form) as T

@@ -153,44 +153,29 @@ Public Class ExtractBOMTests
     End Sub
 
     ' Row ranges: each entry "$first:$last," with rows 1 to 65536, else the whole used range.
-    <Theory>
-    <InlineData("$2:$5,", "A2:A5,")>
-    <InlineData("$2:$3,$5:$5,", "A2:A3,A5:A5,")>
-    <InlineData("$2:$5", "A2:A5")>
-    <InlineData("", "A1:A5")>
-    <InlineData("$2:$5,$7,", "A1:A5")>
-    <InlineData("2:5,", "A1:A5")>
-    <InlineData("$2:$x,", "A1:A5")>
-    <InlineData("$0:$3,", "A1:A5")>
-    <InlineData("$1:$70000,", "A1:A5")>
-    Public Sub RowRanges_AreValidatedAsTyped(ranges As String, label As String)
-        Dim file As String = Sample("bom.csv")
-        Dim widths(14) As Integer
-        Dim shown As String = Nothing
-        CallDll(file, widths,
-            OnBom(Sub(f)
-                      f.Get(Of TextBox)("txtColumnRefDeg").Text = "A"
-                      f.Get(Of TextBox)("txtRowRanges").Text = ranges
-                      shown = f.Get(Of Label)("lblRangeRefDes").Text
-                      f.Press("cmdCancel")
-                  End Sub))
-
-        Assert.Equal(label, shown)
-    End Sub
-
     ' Column letters: A to Z, then AA to IV; a letter and a digit, or a column past IV, is none.
     <Theory>
-    <InlineData("AZ", "AZ1:AZ5")>
-    <InlineData("A1", "<<NONE>>")>
-    <InlineData("JA", "<<NONE>>")>
-    <InlineData("IW", "<<NONE>>")>
-    Public Sub ColumnLetters_AreValidatedAsTyped(column As String, label As String)
+    <InlineData("A", "$2:$5,", "A2:A5,")>
+    <InlineData("A", "$2:$3,$5:$5,", "A2:A3,A5:A5,")>
+    <InlineData("A", "$2:$5", "A2:A5")>
+    <InlineData("A", "", "A1:A5")>
+    <InlineData("A", "$2:$5,$7,", "A1:A5")>
+    <InlineData("A", "2:5,", "A1:A5")>
+    <InlineData("A", "$2:$x,", "A1:A5")>
+    <InlineData("A", "$0:$3,", "A1:A5")>
+    <InlineData("A", "$1:$70000,", "A1:A5")>
+    <InlineData("AZ", "", "AZ1:AZ5")>
+    <InlineData("A1", "", "<<NONE>>")>
+    <InlineData("JA", "", "<<NONE>>")>
+    <InlineData("IW", "", "<<NONE>>")>
+    Public Sub ColumnAndRowRanges_AreValidatedAsTyped(column As String, ranges As String, label As String)
         Dim file As String = Sample("bom.csv")
         Dim widths(14) As Integer
         Dim shown As String = Nothing
         CallDll(file, widths,
             OnBom(Sub(f)
                       f.Get(Of TextBox)("txtColumnRefDeg").Text = column
+                      f.Get(Of TextBox)("txtRowRanges").Text = ranges
                       shown = f.Get(Of Label)("lblRangeRefDes").Text
                       f.Press("cmdCancel")
                   End Sub))
